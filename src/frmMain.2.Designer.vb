@@ -1,0 +1,55 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cboColor As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents mnuBld As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuBldInfo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuBldDetail As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ColumnHeader7 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents radResult1 As System.Windows.Forms.RadioButton
+    Friend WithEvents radResult0 As System.Windows.Forms.RadioButton
+    Friend WithEvents lblContents3 As System.Windows.Forms.Label
+    Friend WithEvents lnkUserLoadList As System.Windows.Forms.LinkLabel
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents lvUserLoad As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader8 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader9 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents imgListBeamLoad As System.Windows.Forms.ImageList
+    Friend WithEvents radResult4 As System.Windows.Forms.RadioButton
+    Friend WithEvents radResult2 As System.Windows.Forms.RadioButton
+    Friend WithEvents radResult6 As System.Windows.Forms.RadioButton
+    Friend WithEvents chkMoment As System.Windows.Forms.CheckBox
+    Friend WithEvents radResult8 As System.Windows.Forms.RadioButton
+    Friend WithEvents radResult7 As System.Windows.Forms.RadioButton
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents lblStatus As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents imgListBeam As System.Windows.Forms.ImageList
+    Friend WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
+    Friend WithEvents PrintDocument1 As System.Drawing.Printing.PrintDocument
+    Friend WithEvents mnuOpen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuName As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSave As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuPrnStyle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPageSetup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPrint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPreview As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuRecentFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuEnd As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PageSetupDialog1 As System.Windows.Forms.PageSetupDialog
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents mnuRecent0 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRecent1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRecent2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRecent3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRecent4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRun As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCalc As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuResult As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuView As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuZoomIn As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuZoomOut As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+End Class
