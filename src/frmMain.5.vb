@@ -125,7 +125,7 @@ Partial Public Class frmMain
             'draw autocanti
             For i = 0 To shape.xnum - 1
                 For j = 0 To shape.ynum - 1
-                    For dir = 1 To 4
+                    For dir As Integer = 1 To 4
                         ' The cantilever beam for direction dir is stored at plan slot maxZoom +
                         ' dir, which is 11 to 14 with maxZoom = 10. The y user load also sits at
                         ' slot maxZoom, so changing this constant moves those plan slots as well

@@ -63,14 +63,9 @@ Partial Public Class frmMain
     Private hFont As Integer
     Private wFont As Integer
     Private Const viewFrame As Integer = 4
-    Private yNode As Object
-    Private calcChanged As Object
-    Private saveChanged As Object
     Private Const keyStart As String = "Software\Structure\ezWall\Startup"
     Private Const urlRoot As String = "https://www.wallcalc.example/ezwall/"
-    Private winStat As Object
     Private pathRecent As String
     Private pathList1 As String
     Private pathList2 As String
-    Private opening As Object
 End Class
