@@ -59,6 +59,8 @@ Partial Public Class frmMain
         For k = 0 To 3
             initFloorList(k)
         Next
+        ' The plan being edited is reloaded first, so switching back to floor 0 stores no old data.
+        plan = getPlanData(CInt(curFloor))
         tabContents.SelectedIndex = 0                   '初期化のためにタブ切り替えのコードがある
         cboTarget.SelectedIndex = 0
         ' plan is reloaded for floor 0 so the canvas matches the selected floor.
