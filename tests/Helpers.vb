@@ -42,6 +42,21 @@ Module Helpers
         Return res
     End Function
 
+    ''' <summary>Calls a private member of the form (a handler or a routine) by name.</summary>
+    Function callPrivate(f As Object, name As String, ParamArray args() As Object) As Object
+        Return f.GetType().GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, args)
+    End Function
+
+    Function getPrivate(f As Object, name As String) As Object
+        Return f.GetType().GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+    End Function
+
+    ''' <summary>Clicks the canvas at node (i, j) of the plan, offset by (dx, dy) pixels.</summary>
+    Sub clickNode(f As frmMain, i As Integer, j As Integer, Optional dx As Integer = 0, Optional dy As Integer = 0)
+        Dim vp(,,) As Integer = getPrivate(f, "viewPlan")
+        callPrivate(f, "picCanvas_MouseClick", f.picCanvas, New MouseEventArgs(MouseButtons.Left, 1, vp(i, j, 0) + dx, vp(i, j, 1) + dy, 0))
+    End Sub
+
     Sub pump()
         Application.DoEvents()
     End Sub
