@@ -163,7 +163,7 @@ Partial Class frmBldMove
         Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(82, 15)
         Me.Label4.TabIndex = 10
-        Me.Label4.Text = "正 : 左 . 負 : 右"
+        Me.Label4.Text = "正 : 右 . 負 : 左"
         '
         'Label5
         '

@@ -119,6 +119,10 @@ Public Class frmBldMove
                     For j As Integer = 0 To shape.ynum - 2
                         Dim len As Integer
                         len = shape.ylen(j) - move(i, j) + move(i, j + 1)
+                        If len < 1 Then
+                            showError("Y方向の移動量がスパン長を超えています")
+                            Exit Sub
+                        End If
                     Next
                 Next
             End If
