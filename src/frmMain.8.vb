@@ -294,8 +294,11 @@ Partial Public Class frmMain
             FilePut(1, listSubBeam.Count) : FilePut(1, listSubBeam)
             FilePut(1, listSlabSet.Count) : FilePut(1, listSlabSet)
             FilePut(1, listUserLoad.Count) : FilePut(1, listUserLoad)
+            ' FilePut takes one-dimensional arrays only, so each plan goes through a flat copy.
+            Dim flat(listFloor(0).dati.Length - 1) As Integer
             For k As Integer = 0 To 3
-                FilePut(1, listFloor(k).dati)
+                Buffer.BlockCopy(listFloor(k).dati, 0, flat, 0, flat.Length * 4)
+                FilePut(1, flat)
             Next
             FilePut(1, print)
             FileClose(1)
@@ -342,8 +345,10 @@ Partial Public Class frmMain
             FileGet(1, n)
             For i = 0 To n - 1 : initUserLoadList(i) : Next
             FileGet(1, listUserLoad)
+            Dim flat(listFloor(0).dati.Length - 1) As Integer
             For k As Integer = 0 To 3
-                FileGet(1, listFloor(k).dati)
+                FileGet(1, flat)
+                Buffer.BlockCopy(flat, 0, listFloor(k).dati, 0, flat.Length * 4)
             Next
             FileGet(1, print)
             FileClose(1)
