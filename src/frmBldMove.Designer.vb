@@ -129,7 +129,7 @@ Partial Class frmBldMove
         Me.btnCancel.Location = New System.Drawing.Point(216, 356)
         Me.btnCancel.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
         Me.btnCancel.Name = "btnCancel"
-        Me.btnCancel.Size = New System.Drawing.Size(68, 24)
+        Me.btnCancel.Size = New System.Drawing.Size(68, 26)
         Me.btnCancel.TabIndex = 1
         Me.btnCancel.Text = "中止"
         Me.btnCancel.UseVisualStyleBackColor = True
@@ -140,7 +140,7 @@ Partial Class frmBldMove
         Me.btnOk.Location = New System.Drawing.Point(140, 356)
         Me.btnOk.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
         Me.btnOk.Name = "btnOk"
-        Me.btnOk.Size = New System.Drawing.Size(68, 24)
+        Me.btnOk.Size = New System.Drawing.Size(68, 26)
         Me.btnOk.TabIndex = 0
         Me.btnOk.Text = "完了"
         Me.btnOk.UseVisualStyleBackColor = True

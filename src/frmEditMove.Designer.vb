@@ -83,7 +83,7 @@ Partial Class frmEditMove
         Me.btnOk.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.btnOk.Location = New System.Drawing.Point(96, 104)
         Me.btnOk.Name = "btnOk"
-        Me.btnOk.Size = New System.Drawing.Size(68, 24)
+        Me.btnOk.Size = New System.Drawing.Size(68, 26)
         Me.btnOk.TabIndex = 1
         Me.btnOk.Text = "完了"
         Me.btnOk.UseVisualStyleBackColor = True
@@ -94,7 +94,7 @@ Partial Class frmEditMove
         Me.btnCancel.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.btnCancel.Location = New System.Drawing.Point(172, 104)
         Me.btnCancel.Name = "btnCancel"
-        Me.btnCancel.Size = New System.Drawing.Size(68, 24)
+        Me.btnCancel.Size = New System.Drawing.Size(68, 26)
         Me.btnCancel.TabIndex = 2
         Me.btnCancel.Text = "中止"
         Me.btnCancel.UseVisualStyleBackColor = True

@@ -585,21 +585,21 @@ Partial Public Class frmMain
     '== Open Website
     Private Sub btnHelp_Click(sender As Object, e As EventArgs) Handles btnHelp.Click   'ヘルプボタン
 
-        System.Diagnostics.Process.Start("https://www.vendor.example/ezwall/ezwall.html")
+        openDoc("https://www.vendor.example/ezwall/ezwall.html")
 
     End Sub
 
     '== Open Manual
     Private Sub mnuManual_Click(sender As Object, e As EventArgs) Handles mnuManual.Click
 
-        System.Diagnostics.Process.Start("https://www.vendor.example/ezwall/manual.pdf")
+        openDoc("https://www.vendor.example/ezwall/manual.pdf")
 
     End Sub
 
     '== Call ShowHelp Event
     Private Sub mnuShowHelp_Click(sender As Object, e As EventArgs) Handles mnuShowHelp.Click
 
-        System.Diagnostics.Process.Start("https://www.vendor.example/ezwall/ezwall.html")
+        openDoc("https://www.vendor.example/ezwall/ezwall.html")
 
     End Sub
 
@@ -609,7 +609,7 @@ Partial Public Class frmMain
         ' curDir is joined with no separator, so it must end with a backslash.
         Dim filePath As String = curDir & "docs\tutrial.pdf"
         If File.Exists(filePath) Then
-            System.Diagnostics.Process.Start(filePath)
+            openDoc(filePath)
         Else
             showError("ファイルが見つかりません")
         End If
@@ -621,7 +621,7 @@ Partial Public Class frmMain
 
         Dim filePath As String = curDir & "docs\history.htm"
         If File.Exists(filePath) Then
-            System.Diagnostics.Process.Start(filePath)
+            openDoc(filePath)
         Else
             showError("ファイルが見つかりません")
         End If
@@ -640,6 +640,20 @@ Partial Public Class frmMain
 
     End Sub
 
+
+    '== ブラウザや文書を開く. 失敗してもプログラムは終了しない
+    Private Sub openDoc(ByVal target As String)
+        Try
+            System.Diagnostics.Process.Start(target)
+        Catch ex As System.ComponentModel.Win32Exception
+            ' Mono finds the desktop opener but does not run it, so it is started by name.
+            Try
+                System.Diagnostics.Process.Start("xdg-open", """" & target & """")
+            Catch
+                showError("開くことができません : " & target)
+            End Try
+        End Try
+    End Sub
 
     '== Show AboutBox
     Private Sub mnuAbout_Click(sender As Object, e As EventArgs) Handles mnuAbout.Click

@@ -69,7 +69,7 @@ Public Class CanvasTests
         clickNode(f, 0, 0) : clickNode(f, 2, 0)
         p = plan(f)
         Assert.Equal({0, 0, 0}, {p(0, 0, 0), p(0, 0, 4), p(0, 0, 6)})
-        f.Close()
+        closeMain(f)
     End Sub
 
     <Fact>
@@ -88,7 +88,7 @@ Public Class CanvasTests
         pick(f.lvSlabSet, "CF1")
         clickNode(f, 0, 0, 30, 30)
         Assert.Equal(2, plan(f)(0, 0, 15))
-        f.Close()
+        closeMain(f)
     End Sub
 
     <Fact>
@@ -100,7 +100,7 @@ Public Class CanvasTests
         t.Stop()
         Assert.Equal(0, plan(f)(0, 0, 0))
         Assert.Equal(0, plan(f)(0, 0, 2))
-        f.Close()
+        closeMain(f)
     End Sub
 
     <Fact>
@@ -120,7 +120,7 @@ Public Class CanvasTests
         f.tabContents.SelectedIndex = 0
         Assert.Equal(1, CInt(getPrivate(f, "curFloor")))
         Assert.Equal(1, plan(f)(0, 0, 0))
-        f.Close()
+        closeMain(f)
     End Sub
 
 End Class

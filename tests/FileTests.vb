@@ -43,7 +43,7 @@ Public Class FileTests
         Assert.True(print.prnItem(5))
         Assert.Equal("ezwtest - かんたん壁式構造", f.Text)
         Assert.Equal("1 (" & path & ")", f.mnuRecent0.Text)
-        f.Close()
+        closeMain(f)
     End Sub
 
 End Class

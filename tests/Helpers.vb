@@ -57,6 +57,12 @@ Module Helpers
         callPrivate(f, "picCanvas_MouseClick", f.picCanvas, New MouseEventArgs(MouseButtons.Left, 1, vp(i, j, 0) + dx, vp(i, j, 1) + dy, 0))
     End Sub
 
+    ''' <summary>Closes the main window without the unsaved-changes prompt.</summary>
+    Sub closeMain(f As frmMain)
+        f.GetType().GetField("saveChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, 0)
+        f.Close()
+    End Sub
+
     Sub pump()
         Application.DoEvents()
     End Sub
