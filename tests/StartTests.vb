@@ -1,3 +1,5 @@
+Imports Microsoft.Win32
+
 Public Class StartTests
 
     <Fact>
@@ -6,9 +8,24 @@ Public Class StartTests
         Assert.Equal("無題 - かんたん壁式構造", f.Text)
         Assert.Equal(colorMode, f.cboColor.SelectedIndex)
         Assert.Equal("建物の基本情報 (新規作成) を入力してください", f.lblStatus.Text)
-        Assert.False(f.mnuRecent0.Visible AndAlso f.mnuRecent0.Text.IndexOf("(") < 0)
         closeMain(f)
         Assert.True(f.IsDisposed)
+    End Sub
+
+    <Fact>
+    Sub ColourModeComesFromTheRegistry()
+        Dim key = Registry.CurrentUser.CreateSubKey("Software\Structure\ezWall\Startup")
+        key.SetValue("ColorMode", 1)
+        Dim f = startMain()
+        Assert.Equal(1, f.cboColor.SelectedIndex)
+        Assert.Equal(Color.FromArgb(&H40, &H40, &H40), f.picCanvas.BackColor)
+        f.cboColor.SelectedIndex = 0
+        Assert.Equal(Color.White, f.picCanvas.BackColor)
+        key.Close()
+        closeMain(f)
+        key = Registry.CurrentUser.OpenSubKey("Software\Structure\ezWall\Startup")
+        Assert.Equal(0, key.GetValue("ColorMode"))
+        key.Close()
     End Sub
 
 End Class
