@@ -63,6 +63,30 @@ Module Helpers
         f.Close()
     End Sub
 
+    ' A 3 x 3 grid on three levels with a beam, a cantilever beam, a wall, a slab set, a
+    ' cantilever slab set and an additional load in the lists, as the dialogs would leave them.
+    Function newModel() As frmMain
+        Dim f = startMain()
+        shape.xnum = 3 : shape.ynum = 3 : shape.znum = 3
+        For i As Integer = 0 To 2
+            shape.xname(i) = "X" & (i + 1) : shape.yname(i) = "Y" & (i + 1) : shape.zname(i) = CStr(i)
+            shape.xlen(i) = 6000 : shape.ylen(i) = 5000 : shape.zlen(i) = 3000
+        Next
+        initBeamList(1) : listBeam(1).name = "G1" : listBeam(1).dati(0) = 300 : listBeam(1).dati(1) = 600
+        initBeamList(2) : listBeam(2).name = "CG1" : listBeam(2).type = 1 : listBeam(2).dati(20) = 1500
+        initWallList(1) : listWall(1).name = "W1" : listWall(1).dati(9) = 180
+        ReDim Preserve listSlab(1) : listSlab(1).name = "S1"
+        initSubBeamList(1) : listSubBeam(1).name = "B1"
+        initSlabSetList(1) : listSlabSet(1).name = "F1" : listSlabSet(1).dati(4) = 1 : listSlabSet(1).dati(9) = 1
+        initSlabSetList(2) : listSlabSet(2).name = "CF1" : listSlabSet(2).type = 1 : listSlabSet(2).dati(0) = 5
+        listSlabSet(2).dati(4) = 1 : listSlabSet(2).dati(7) = 1
+        initUserLoadList(1) : listUserLoad(1).name = "L1" : listUserLoad(1).type = 2
+        For Each m In {"setPosPlan", "setPosFrame", "setScale", "initTarget", "initBeamLv", "initWallLv", "initSlabSetLv", "initUserLoadLv"}
+            callPrivate(f, m)
+        Next
+        Return f
+    End Function
+
     Sub pump()
         Application.DoEvents()
     End Sub
