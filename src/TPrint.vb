@@ -1296,6 +1296,57 @@ Public Class TPrint
             g.DrawString(listBeam(index).name, fnt, Brushes.Black, pos.X, pos.Y - chry - r)
         End If
     End Sub
+
+    ''' <summary>
+    ''' Draws one elevation on the screen canvas with the report's own drawing (printFrame). unit
+    ''' is the canvas scale in mm per pixel; xpos holds the axis ticks, ypos the level lines and
+    ''' axis the nodes along the frame line, all in pixels. item is the report item: 2 軸組図, 14
+    ''' to 18 the result items, and any higher number the result model lines alone. done is
+    ''' calcDone.
+    ''' </summary>
+    Public Sub drawFrameView(g As Drawing.Graphics, unit As Single, xpos() As Single, ypos() As Single,
+                             axis() As Single, target As Integer, item As Integer, done As Integer)
+        Dim fnt As System.Drawing.Font = New System.Drawing.Font(fontMincho, fontSize2)
+        chry = fnt.GetHeight(g)
+        chrx = chry / 2
+        line_h = 1.5 * chry
+        pr_line_width = 0.3
+        prnUnit = unit
+        curContents = item
+        calc = done
+        printFrame(g, xpos, ypos, axis, target)
+    End Sub
+
+    ''' <summary>
+    ''' Draws only the seismic moment diagrams of item 18 (prnMomentCurve) on an elevation that
+    ''' drawFrameView has drawn with the result model lines. sign is 1 for the positive direction
+    ''' of the seismic force and -1 for the negative one, which mirrors every diagram.
+    ''' </summary>
+    Public Sub drawMomentView(g As Drawing.Graphics, xpos() As Single, ypos() As Single, target As Integer, sign As Integer)
+        Dim yg(4) As Single
+        For iz = 0 To shape.znum - 1
+            yg(iz) = ypos(iz) + infoFrame(target).stdBeam(iz) / 2 / prnUnit
+        Next
+        For iz = shape.znum - 2 To 0 Step -1
+            Dim x1 As Single = xpos(0)
+            For i = 1 To zoneInfo(target, iz, 0)
+                Dim info() As Integer = getOneZone(target, iz, i)
+                Dim x2 As Single = x1 + info(1) / prnUnit
+                If info(2) = 1 Then         '梁. 1階は下端の梁も
+                    For Each k As Integer In If(iz = 0, {5, 6}, {5})
+                        Dim y As Single = If(k = 5, yg(iz + 1), yg(iz))
+                        Dim d1 As Single = x1 - listWallBeam(info(5)).dati(6) / prnUnit
+                        Dim d2 As Single = x2 + listWallBeam(info(5)).dati(7) / prnUnit
+                        prnMomentCurve(g, d1, y, d2, y, 0, sign * listWallBeam(info(k)).resf(10), sign * listWallBeam(info(k)).resf(11))
+                    Next
+                ElseIf info(2) = 2 Then     '耐力壁
+                    Dim x0 As Single = (x1 + x2) / 2
+                    prnMomentCurve(g, x0, yg(iz + 1), x0, yg(iz), 1, sign * listWallCol(info(4)).resf(3), sign * listWallCol(info(4)).resf(4))
+                End If
+                x1 = x2
+            Next
+        Next
+    End Sub
 #End Region
 #Region "リスト出力"
     Private Function pageLoadList(g As Drawing.Graphics) As Integer

@@ -60,6 +60,11 @@ Partial Class frmShowResult
         '
         Me.imgListXY.ImageStream = CType(resources.GetObject("imgListXY.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.imgListXY.TransparentColor = System.Drawing.Color.Transparent
+        ' The resx holds no image stream (Mono cannot write one), so three blank images take the keys;
+        ' SetKeyName on an empty list throws.
+        For i As Integer = 0 To 2
+            Me.imgListXY.Images.Add(New System.Drawing.Bitmap(16, 16))
+        Next
         Me.imgListXY.Images.SetKeyName(0, "x20.png")
         Me.imgListXY.Images.SetKeyName(1, "y20.png")
         Me.imgListXY.Images.SetKeyName(2, "xy20.png")

@@ -252,7 +252,8 @@ Public Class frmSubMemb
                         idKind = listSlabSet(listFloor(nz).dati(ni, nj, 6)).dati(0)
                         Select Case idKind
                             Case 0
-                                setInfoSlab(listFloor(nz).dati(ni, nj, 6), lx, ly, nz, ni, ni + listFloor(nz).dati(ni, nj, 7), nj, nj + listFloor(nz).dati(ni, nj, 8))
+                                ' The slab of a kind 0 set is its dati(4), a listSlab index.
+                                setInfoSlab(listSlabSet(listFloor(nz).dati(ni, nj, 6)).dati(4), lx, ly, nz, ni, ni + listFloor(nz).dati(ni, nj, 7), nj, nj + listFloor(nz).dati(ni, nj, 8))
                             Case 1, 2
                                 slabDivideX(listFloor(nz).dati(ni, nj, 6), lx, ly, nz, ni, ni + listFloor(nz).dati(ni, nj, 7), nj, nj + listFloor(nz).dati(ni, nj, 8))
                             Case 3, 4
@@ -1074,6 +1075,10 @@ Public Class frmSubMemb
         ' along the split are shifted onto their segment by setLoadParam. Half of each unit's edge
         ' total across the split is added as a type 4 point load at pos. At most three entries
         ' result per side, which matches arrays sized 0 to 2.
+        ' The callers pass the slab-set slabs (dati(4..6), listSlab indices); getWload needs their
+        ' listLoad entries.
+        idLoad1 = listSlab(idLoad1).loadIndex
+        idLoad2 = listSlab(idLoad2).loadIndex
         sumLoadx = 0
         sumLoady = 0
 

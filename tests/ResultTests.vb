@@ -1,0 +1,215 @@
+' Results after a calculation: the elevation views, the result window, the slab and sub-beam XML
+' export and the ezWallMat stand-in.
+Public Class ResultTests
+
+    Private Const flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+
+    Private Shared Function invoke(o As Object, name As String, ParamArray args() As Object) As Object
+        Return o.GetType().GetMethod(name, flags).Invoke(o, args)
+    End Function
+
+    Private Shared Function field(o As Object, name As String) As Object
+        Return o.GetType().GetField(name, flags).GetValue(o)
+    End Function
+
+    ''' <summary>
+    ''' X1-X3 (4000, 3000), Y1-Y2 (5000), levels 1, 2, R. Beams on all levels, walls on both
+    ''' storeys (one with an opening), a cantilever at X1 on Y1 on levels 2 and R, snow 30 cm.
+    ''' Slab set F1 (X sub-beam B1, slab S2 = load 住宅) on level 2 at X1-X2, F2 (slab S1 = load
+    ''' 屋根) elsewhere; the indices of slab sets, slabs and loads differ on purpose.
+    ''' </summary>
+    Private Shared Sub buildModel()
+        initShape()
+        initShape2()
+        shape.xnum = 3 : shape.ynum = 2 : shape.znum = 3
+        shape.xlen(0) = 4000 : shape.xlen(1) = 3000 : shape.ylen(0) = 5000
+        shape.zlen(0) = 3000 : shape.zlen(1) = 2900
+        For i = 0 To 2
+            shape.xname(i) = "X" & (i + 1)
+            shape.yname(i) = "Y" & (i + 1)
+            shape.zname(i) = {"1", "2", "R"}(i)
+            shape.stdBeam(i) = 600
+        Next
+        shape.height = 6.0
+        shape.dati(12) = 1 : shape.dati(13) = 30
+
+        initBeamList(1) : listBeam(1).name = "G1" : listBeam(1).dati(0) = 200 : listBeam(1).dati(1) = 600
+        initBeamList(2) : listBeam(2).name = "CG1" : listBeam(2).type = 1
+        listBeam(2).dati(0) = 200 : listBeam(2).dati(1) = 500 : listBeam(2).dati(20) = 1500
+        initWallList(1) : listWall(1).name = "W18" : listWall(1).dati(9) = 180
+        initWallList(2) : listWall(2).name = "W18A" : listWall(2).dati(9) = 180
+        listWall(2).dati(0) = 1 : listWall(2).dati(1) = 1000 : listWall(2).dati(2) = 900
+        listWall(2).dati(3) = 1500 : listWall(2).dati(4) = 1200
+        For k = 1 To 2
+            initLoadList(k)
+            listLoad(k).name = {"", "住宅", "屋根"}(k)
+            listLoad(k).dati(0) = 2000 + 1000 * k : listLoad(k).dati(5) = 1800 : listLoad(k).dati(6) = 600
+            listLoad(k).dati(7) = 1 : listLoad(k).dati(8) = 120 + 30 * k
+            listLoad(k).total(0) = listLoad(k).dati(0)
+            listLoad(k).total(1) = listLoad(k).dati(0) + 1800 : listLoad(k).total(2) = listLoad(k).dati(0) + 600
+        Next
+        ReDim Preserve listSlab(2)
+        listSlab(1).name = "S1" : listSlab(1).loadIndex = 2
+        listSlab(2).name = "S2" : listSlab(2).loadIndex = 1
+        initSubBeamList(1) : listSubBeam(1).name = "B1" : listSubBeam(1).dati(0) = 150 : listSubBeam(1).dati(1) = 450
+        initSlabSetList(1) : listSlabSet(1).name = "F1" : listSlabSet(1).dati(0) = 1
+        listSlabSet(1).dati(4) = 2 : listSlabSet(1).dati(5) = 2 : listSlabSet(1).dati(7) = 1 : listSlabSet(1).dati(9) = 2
+        initSlabSetList(2) : listSlabSet(2).name = "F2" : listSlabSet(2).dati(4) = 1 : listSlabSet(2).dati(9) = 1
+
+        For k = 0 To 2
+            Dim d(,,) As Integer = listFloor(k).dati
+            For i = 0 To 1
+                For j = 0 To 1
+                    d(i, j, 0) = 1 : d(i, j, 1) = 1
+                Next
+            Next
+            For i = 0 To 2
+                d(i, 0, 2) = 1 : d(i, 0, 3) = 1
+            Next
+            If k < 2 Then   '壁
+                d(0, 0, 4) = 2 : d(1, 0, 4) = 1 : d(0, 1, 4) = 1 : d(1, 1, 4) = 1
+                d(0, 0, 5) = 1 : d(2, 0, 5) = 1
+            End If
+            If k > 0 Then   '床組と片持梁
+                For i = 0 To 1
+                    d(i, 0, 6) = 2 : d(i, 0, 7) = 1 : d(i, 0, 8) = 1
+                Next
+                d(0, 0, maxAxis) = 2
+            End If
+        Next
+        listFloor(1).dati(0, 0, 6) = 1
+    End Sub
+
+    ''' <summary>Starts the program, builds the model, turns to the elevation and calculates.</summary>
+    Private Shared Function calcModel() As frmMain
+        Dim f = startMain()
+        buildModel()
+        f.GetType().GetField("isPlanView", flags).SetValue(f, False)
+        invoke(f, "setPosPlan")
+        invoke(f, "setPosFrame")
+        invoke(f, "setScale")
+        invoke(f, "btnCalc_Click", f.btnCalc, EventArgs.Empty)
+        Assert.Equal(2, CInt(field(f, "calcDone")))
+        Return f
+    End Function
+
+    Private Shared Function draw(f As frmMain) As Bitmap
+        Dim bmp As New Bitmap(f.picCanvas.Width, f.picCanvas.Height)
+        Using g = Graphics.FromImage(bmp)
+            invoke(f, "drawFrame", g)
+        End Using
+        Return bmp
+    End Function
+
+    <Fact>
+    Sub EachResultViewDrawsEachFrame()
+        Dim f = calcModel()
+        Dim radios() As RadioButton = {f.radResult0, f.radResult1, f.radResult2, f.radResult3, f.radResult4,
+                                       f.radResult5, f.radResult6, f.radResult7, f.radResult8, f.radResult9}
+        For fr = 0 To shape.ynum + shape.xnum - 1
+            f.GetType().GetField("curFrame", flags).SetValue(f, fr)
+            For v = 0 To 9
+                radios(v).Checked = True
+                Assert.Equal(v, CInt(field(f, "curResult")))
+                draw(f).Dispose()
+            Next
+        Next
+        f.Close()
+    End Sub
+
+    <Fact>
+    Sub ChkMomentFlipsTheSeismicMomentDiagram()
+        Dim f = calcModel()
+        f.radResult6.Checked = True
+        Dim plus = draw(f)
+        f.chkMoment.Checked = True
+        Dim minus = draw(f)
+        Dim differ = 0
+        For x = 0 To plus.Width - 1 Step 2
+            For y = 0 To plus.Height - 1 Step 2
+                If plus.GetPixel(x, y) <> minus.GetPixel(x, y) Then differ += 1
+            Next
+        Next
+        Assert.True(differ > 50)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Sub ResultWindowShowsEachItem()
+        Dim f = calcModel()
+        Dim rows As New List(Of Integer)
+        Dim area As String = ""
+        Dim t = answerModal(Function(w)
+                                If Not TypeOf w Is frmShowResult Then Return False
+                                Dim r As frmShowResult = w
+                                For Each rb In {r.radSumWall1, r.radSumWall2, r.radWeight, r.radEload, r.radTau, r.radRatio, r.radRe}
+                                    rb.Checked = True
+                                    rows.Add(r.lvResult.Items.Count)
+                                Next
+                                r.radSumWall1.Checked = True
+                                area = r.lvResult.Items(0).SubItems(1).Text
+                                r.Close()
+                                Return True
+                            End Function)
+        ' as btnResult does
+        Dim fr As New frmShowResult
+        fr.ShowDialog()
+        t.Stop()
+        Assert.Equal({4, 4, 18, 2, 4, 10, 2}, rows.ToArray())
+        Assert.Equal("35.0", area)      '7 m x 5 m
+        f.Close()
+    End Sub
+
+    <Fact>
+    Sub SlabAndSubBeamExportIsWellFormedXml()
+        Dim f = calcModel()
+        Dim fr As New frmSubMemb With {.done = 2}
+        fr.Show()
+        Dim slab = Path.Combine(Path.GetTempPath(), "ezwtest.r01.xml")
+        Dim beam = Path.Combine(Path.GetTempPath(), "ezwtest.r17.xml")
+        invoke(fr, "calcSlab")
+        Assert.Equal(3, invoke(fr, "writeSlab", slab))
+        invoke(fr, "calcSubBeam")
+        Assert.Equal(1, invoke(fr, "writeSubBeam", beam))
+        fr.Close()
+        Dim x As New Xml.XmlDocument
+        x.Load(slab)
+        ' F2 on R holds slab S1 (屋根: 180 mm, 4.0 kN/m2)
+        Dim r = x.SelectSingleNode("//Record[starts-with(Name, 'S1 : R')]")
+        Assert.Equal("180", r.SelectSingleNode("t").InnerText)
+        Assert.Equal("4.00", r.SelectSingleNode("w").InnerText)
+        x.Load(beam)
+        ' sub-beam B1 of F1 carries slab S2 (住宅: 3.0 kN/m2)
+        Assert.Equal("B1", x.SelectSingleNode("//Span[@Name]/@Name").Value)
+        Assert.Equal("3.00", x.SelectSingleNode("//Val[@Name='w']").InnerText)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Sub MemberDesignStandInPrintsTheWorkFolder()
+        Dim f = calcModel()
+        Const keyStart = "Software\Structure\ezWall\Startup"
+        Dim key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(keyStart, True)
+        key.SetValue("PageNum2", 5)
+        key.Close()
+        ' ezWallMat.exe is placed beside ezWall.exe; a missing one shows a message box
+        curDir = AppDomain.CurrentDomain.BaseDirectory & "\"
+        File.Delete(pathWork & "ezwmat.txt")
+        Dim t = answerModal(Function(w) pressButton(w, "OK"))
+        runMatExe(99)
+        t.Stop()
+        Dim report = File.ReadAllText(pathWork & "ezwmat.txt")
+        Assert.Contains(": G1 (", report)
+        Assert.Contains(": CG1 (", report)
+        Assert.Contains(listWallBeam(2).resf(17).ToString("0.00"), report)
+        Assert.Contains("- 5 -", report)
+        Dim pages = report.Split(ControlChars.FormFeed).Length - 1
+        key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(keyStart)
+        Assert.Equal(5 + pages, CInt(key.GetValue("PageNum2")))
+        key.Close()
+        invoke(f, "killWallMat")
+        Assert.False(File.Exists(pathWork & "ezwmat.txt"))
+        f.Close()
+    End Sub
+
+End Class
