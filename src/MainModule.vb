@@ -1599,7 +1599,8 @@ Module MainModule
                 Case 3
                     buf = pathCantiBeam
                 Case Else
-                    buf = pathWork
+                    ' Without the trailing separator, which would escape the closing quote.
+                    buf = pathWork.TrimEnd("\"c, "/"c)
             End Select
 
             If job < 4 Then

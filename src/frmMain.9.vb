@@ -9,6 +9,8 @@ Partial Public Class frmMain
             initDrawPlan(e.Graphics)
             ' The picked node is repainted here, so the mark survives any redraw.
             If viewContents = 0 AndAlso xNode >= 0 Then drawNode(e.Graphics, xNode, yNode, 1)
+        Else
+            drawFrame(e.Graphics)
         End If
     End Sub
 
