@@ -85,6 +85,7 @@ Partial Class frmBldDetail
         '
         Me.cboArea.Items.AddRange(New Object() {"自動計算", "直接入力"})
         Me.cboArea.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboArea.ItemHeight = 20
         Me.cboArea.Location = New System.Drawing.Point(270, 12)
         Me.cboArea.Size = New System.Drawing.Size(180, 23)
         Me.cboArea.TabIndex = 1
@@ -101,6 +102,7 @@ Partial Class frmBldDetail
         '
         Me.cboBeam.Items.AddRange(New Object() {"各通りごとに自動計算", "直接入力"})
         Me.cboBeam.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboBeam.ItemHeight = 20
         Me.cboBeam.Location = New System.Drawing.Point(270, 42)
         Me.cboBeam.Size = New System.Drawing.Size(180, 23)
         Me.cboBeam.TabIndex = 2
@@ -117,6 +119,7 @@ Partial Class frmBldDetail
         '
         Me.cboSlab.Items.AddRange(New Object() {"自動計算", "直接入力"})
         Me.cboSlab.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboSlab.ItemHeight = 20
         Me.cboSlab.Location = New System.Drawing.Point(270, 72)
         Me.cboSlab.Size = New System.Drawing.Size(180, 23)
         Me.cboSlab.TabIndex = 3
@@ -220,6 +223,7 @@ Partial Class frmBldDetail
         '
         Me.cboSnow.Items.AddRange(New Object() {"なし", "一般区域", "多雪区域"})
         Me.cboSnow.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboSnow.ItemHeight = 20
         Me.cboSnow.Location = New System.Drawing.Point(120, 330)
         Me.cboSnow.Size = New System.Drawing.Size(110, 23)
         Me.cboSnow.TabIndex = 8
@@ -331,6 +335,7 @@ Partial Class frmBldDetail
         '
         Me.cboBar.Items.AddRange(New Object() {"D13以下 : SD295  D16以上 : SD345", "D16以下 : SD295  D19以上 : SD345"})
         Me.cboBar.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboBar.ItemHeight = 20
         Me.cboBar.Location = New System.Drawing.Point(160, 478)
         Me.cboBar.Size = New System.Drawing.Size(290, 23)
         Me.cboBar.TabIndex = 13
@@ -354,6 +359,7 @@ Partial Class frmBldDetail
         '
         Me.cboTorsion.Items.AddRange(New Object() {"行わない", "行う"})
         Me.cboTorsion.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboTorsion.ItemHeight = 20
         Me.cboTorsion.Location = New System.Drawing.Point(330, 510)
         Me.cboTorsion.Size = New System.Drawing.Size(120, 23)
         Me.cboTorsion.TabIndex = 14
@@ -370,6 +376,7 @@ Partial Class frmBldDetail
         '
         Me.cboBaseStress.Items.AddRange(New Object() {"行わない", "行う"})
         Me.cboBaseStress.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboBaseStress.ItemHeight = 20
         Me.cboBaseStress.Location = New System.Drawing.Point(330, 538)
         Me.cboBaseStress.Size = New System.Drawing.Size(120, 23)
         Me.cboBaseStress.TabIndex = 15
@@ -393,6 +400,7 @@ Partial Class frmBldDetail
         '
         Me.cboMomentPos.Items.AddRange(New Object() {"構造階高芯", "梁面"})
         Me.cboMomentPos.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboMomentPos.ItemHeight = 20
         Me.cboMomentPos.Location = New System.Drawing.Point(330, 570)
         Me.cboMomentPos.Size = New System.Drawing.Size(120, 23)
         Me.cboMomentPos.TabIndex = 16
@@ -431,7 +439,7 @@ Partial Class frmBldDetail
         '
         Me.btnOk.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.btnOk.Location = New System.Drawing.Point(306, 642)
-        Me.btnOk.Size = New System.Drawing.Size(68, 28)
+        Me.btnOk.Size = New System.Drawing.Size(68, 26)
         Me.btnOk.TabIndex = 0
         Me.btnOk.Text = "完了"
         Me.btnOk.UseVisualStyleBackColor = True
@@ -442,7 +450,7 @@ Partial Class frmBldDetail
         Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnCancel.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.btnCancel.Location = New System.Drawing.Point(382, 642)
-        Me.btnCancel.Size = New System.Drawing.Size(68, 28)
+        Me.btnCancel.Size = New System.Drawing.Size(68, 26)
         Me.btnCancel.TabIndex = 18
         Me.btnCancel.Text = "中止"
         Me.btnCancel.UseVisualStyleBackColor = True

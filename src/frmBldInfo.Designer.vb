@@ -185,7 +185,7 @@ Partial Class frmBldInfo
         '
         Me.btnOk.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.btnOk.Location = New System.Drawing.Point(444, 402)
-        Me.btnOk.Size = New System.Drawing.Size(68, 28)
+        Me.btnOk.Size = New System.Drawing.Size(68, 26)
         Me.btnOk.TabIndex = 0
         Me.btnOk.Text = "完了"
         Me.btnOk.UseVisualStyleBackColor = True
@@ -196,7 +196,7 @@ Partial Class frmBldInfo
         Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnCancel.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.btnCancel.Location = New System.Drawing.Point(520, 402)
-        Me.btnCancel.Size = New System.Drawing.Size(68, 28)
+        Me.btnCancel.Size = New System.Drawing.Size(68, 26)
         Me.btnCancel.TabIndex = 9
         Me.btnCancel.Text = "中止"
         Me.btnCancel.UseVisualStyleBackColor = True

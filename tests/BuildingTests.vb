@@ -26,11 +26,6 @@ Public Class BuildingTests
         Return f
     End Function
 
-    Private Sub closeMain(f As frmMain)
-        f.GetType().GetField("saveChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, 0)
-        f.Close()
-    End Sub
-
     <Fact>
     Sub NewBuildingGivesGridFloorsAndCanvas()
         Dim f = newBuilding()
