@@ -46,6 +46,11 @@ Public Class frmPreview
         prevHeight = rc.Height
         prevZoom = zoomList(cboZoom.SelectedIndex)
         prevStyle = PrintPreviewControl1.Columns
+        ' Mono's preview leaves its own controller on the document, so a later Print would draw
+        ' into the preview again instead of reaching the printer.
+        If PrintPreviewControl1.Document IsNot Nothing Then
+            PrintPreviewControl1.Document.PrintController = New Printing.StandardPrintController
+        End If
     End Sub
 
     Private Sub btnPrint_Click(sender As Object, e As EventArgs) Handles btnPrint.Click

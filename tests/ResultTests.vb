@@ -81,7 +81,7 @@ Public Class ResultTests
     End Sub
 
     ''' <summary>Starts the program, builds the model, turns to the elevation and calculates.</summary>
-    Private Shared Function calcModel() As frmMain
+    Friend Shared Function calcModel() As frmMain
         Dim f = startMain()
         buildModel()
         f.GetType().GetField("isPlanView", flags).SetValue(f, False)
@@ -114,7 +114,7 @@ Public Class ResultTests
                 draw(f).Dispose()
             Next
         Next
-        f.Close()
+        closeMain(f)
     End Sub
 
     <Fact>
@@ -131,7 +131,7 @@ Public Class ResultTests
             Next
         Next
         Assert.True(differ > 50)
-        f.Close()
+        closeMain(f)
     End Sub
 
     <Fact>
@@ -157,7 +157,7 @@ Public Class ResultTests
         t.Stop()
         Assert.Equal({4, 4, 18, 2, 4, 10, 2}, rows.ToArray())
         Assert.Equal("35.0", area)      '7 m x 5 m
-        f.Close()
+        closeMain(f)
     End Sub
 
     <Fact>
@@ -182,7 +182,7 @@ Public Class ResultTests
         ' sub-beam B1 of F1 carries slab S2 (住宅: 3.0 kN/m2)
         Assert.Equal("B1", x.SelectSingleNode("//Span[@Name]/@Name").Value)
         Assert.Equal("3.00", x.SelectSingleNode("//Val[@Name='w']").InnerText)
-        f.Close()
+        closeMain(f)
     End Sub
 
     <Fact>
@@ -209,7 +209,7 @@ Public Class ResultTests
         key.Close()
         invoke(f, "killWallMat")
         Assert.False(File.Exists(pathWork & "ezwmat.txt"))
-        f.Close()
+        closeMain(f)
     End Sub
 
 End Class
