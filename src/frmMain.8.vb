@@ -356,7 +356,9 @@ Partial Public Class frmMain
             FileClose(1)
             ok = False
             showError("ファイルを読み込めません")
+            shape = New BldInfo
             initShape()
+            shape2 = New BldInfo2
             initData()
         End Try
 

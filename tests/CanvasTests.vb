@@ -4,11 +4,6 @@ Public Class CanvasTests
         Return getPrivate(f, "plan")
     End Function
 
-    Private Sub pick(lv As ListView, name As String)
-        For Each it As ListViewItem In lv.Items
-            it.Selected = (it.Text = name)
-        Next
-    End Sub
 
     <Fact>
     Sub BeamsWallsSlabsAndLoadsArePlacedAndRemoved()

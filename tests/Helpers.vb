@@ -57,6 +57,14 @@ Module Helpers
         callPrivate(f, "picCanvas_MouseClick", f.picCanvas, New MouseEventArgs(MouseButtons.Left, 1, vp(i, j, 0) + dx, vp(i, j, 1) + dy, 0))
     End Sub
 
+    ''' <summary>Answers Mono's file dialog: types the path into its file-name box and presses the button.</summary>
+    Function answerFileDialog(m As Form, filePath As String, buttonText As String) As Boolean
+        Dim boxes = allControls(m).FindAll(Function(c) c.GetType() Is GetType(ComboBox))
+        If boxes.Count < 2 Then Return False
+        boxes(1).Text = filePath
+        Return pressButton(m, buttonText)
+    End Function
+
     ''' <summary>Closes the main window without the unsaved-changes prompt.</summary>
     Sub closeMain(f As frmMain)
         f.GetType().GetField("saveChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, 0)
@@ -86,6 +94,12 @@ Module Helpers
         Next
         Return f
     End Function
+
+    Sub pick(lv As ListView, name As String)
+        For Each it As ListViewItem In lv.Items
+            it.Selected = (it.Text = name)
+        Next
+    End Sub
 
     Sub pump()
         Application.DoEvents()
