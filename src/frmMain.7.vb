@@ -134,10 +134,10 @@ Partial Public Class frmMain
         '--- Delete 床組 + 小梁
         If showConfirm("この階の床組の配置データをすべて削除します. よろしいですか?", 0) <> 1 Then Exit Sub
         Dim i, j, v As Integer
-        ' Floor cells run only to xnum-2 and ynum-2, one fewer per axis than the grid points used
-        ' for beams and walls. With xnum = 5, i runs 0 to 3.
-        For i = 0 To shape.xnum - 2
-            For j = 0 To shape.ynum - 2
+        ' Every grid point is visited: the cantilever slabs of the last X and Y axes (slots 18 and
+        ' 16) sit there, where slot 6 is always empty.
+        For i = 0 To shape.xnum - 1
+            For j = 0 To shape.ynum - 1
                 '--- 床組
                 If (plan(i, j, 6) > 0) Then
                     If (listSlabSet(plan(i, j, 6)).used > 0) Then listSlabSet(plan(i, j, 6)).used -= 1

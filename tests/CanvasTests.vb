@@ -94,4 +94,53 @@ Public Class CanvasTests
         closeMain(f)
     End Sub
 
+    <Fact>
+    Sub DeleteMenusClearTheirMembers()
+        Dim f = newModel()
+        f.cboTarget.SelectedIndex = 2
+        pick(f.lvBeam, "G1")
+        clickNode(f, 0, 2) : clickNode(f, 1, 2)
+        pick(f.lvBeam, "CG1")
+        clickNode(f, 0, 2) : clickNode(f, 0, 2, 0, -60)  ' above the last Y line: direction 4
+        clickNode(f, 1, 2) : clickNode(f, 1, 2, 0, -60)
+        f.tabContents.SelectedIndex = 1
+        pick(f.lvWall, "W1")
+        clickNode(f, 0, 2, 40, 0)
+        f.tabContents.SelectedIndex = 2
+        pick(f.lvSlabSet, "CF1")
+        clickNode(f, 0, 2, 30, -30)
+        Assert.Equal({1, 2}, {plan(f)(0, 2, 4), plan(f)(0, 2, 16)})
+
+        Dim t = answerModal(Function(m) pressButton(m, "Yes") OrElse pressButton(m, "はい"))
+        f.mnuDelSlab.PerformClick()
+        Assert.Equal(0, plan(f)(0, 2, 16))
+        f.mnuDelWall.PerformClick()
+        Assert.Equal({0, 1}, {plan(f)(0, 2, 4), plan(f)(0, 2, 0)})
+        f.mnuDelAll.PerformClick()
+        t.Stop()
+        Assert.Equal(0, CInt(getPrivate(f, "curFloor")))
+        f.cboTarget.SelectedIndex = 2                    ' the old plan of this floor does not come back
+        Assert.Equal({0, 0}, {plan(f)(0, 2, 0), listFloor(2).dati(0, 2, 0)})
+        closeMain(f)
+    End Sub
+
+    <Fact>
+    Sub ListCleanupDeletesOnlyWhatNothingUses()
+        Dim f = newModel()
+        pick(f.lvBeam, "G1")
+        clickNode(f, 0, 0) : clickNode(f, 1, 0)
+        f.tabContents.SelectedIndex = 3
+        pick(f.lvUserLoad, "L1")
+        clickNode(f, 0, 0, 40, 0)
+        Dim t = answerModal(Function(m) pressButton(m, "Yes") OrElse pressButton(m, "はい"))
+        f.mnuListClean.PerformClick()
+        t.Stop()
+        ' CG1, W1, both slab sets, then the slab and the sub-beam only they used
+        Assert.Equal({0, -1, -1, -1, -1, -1, -1, 0}, {listBeam(1).used - 1, listBeam(2).used, listWall(1).used, listSlab(1).used,
+                     listSubBeam(1).used, listSlabSet(1).used, listSlabSet(2).used, listUserLoad(1).used - 1})
+        Assert.Equal(2, f.lvBeam.Items.Count)
+        Assert.Equal(5, f.lvInfo.Items.Count)
+        closeMain(f)
+    End Sub
+
 End Class

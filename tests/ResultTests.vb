@@ -90,6 +90,7 @@ Public Class ResultTests
         invoke(f, "setScale")
         invoke(f, "btnCalc_Click", f.btnCalc, EventArgs.Empty)
         Assert.Equal(2, CInt(field(f, "calcDone")))
+        Assert.Equal(" 計算が終了しました", f.lvInfo.Items(f.lvInfo.Items.Count - 1).Text)
         Return f
     End Function
 
