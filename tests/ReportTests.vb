@@ -47,4 +47,19 @@ Public Class ReportTests
         closeMain(f)
     End Sub
 
+    <Fact>
+    Sub PageSetupSetsTheOrientation()
+        Dim f = startMain()
+        Dim t = answerModal(Function(m)
+                                Dim land = allControls(m).Find(Function(c) TypeOf c Is RadioButton AndAlso c.Text.Contains("andscape"))
+                                If land Is Nothing Then Return False
+                                CType(land, RadioButton).Checked = True
+                                Return pressButton(m, "OK")
+                            End Function)
+        f.mnuPageSetup.PerformClick()
+        t.Stop()
+        Assert.True(f.PrintDocument1.DefaultPageSettings.Landscape)
+        closeMain(f)
+    End Sub
+
 End Class
