@@ -154,7 +154,7 @@ Partial Public Class frmMain
 
     Private Sub setLenPix()
         ' Each step lowers the length per pixel by 2.5, so a higher zoomNum draws larger. A 7000
-        ' span is 200 px at zoom 0 and 560 px at zoom 9.
+        ' span is 200 px at zoom 0 and 700 px at zoom 10 (maxZoom).
         Select Case zoomNum
             Case 0
                 lenPix = 35
@@ -176,6 +176,8 @@ Partial Public Class frmMain
                 lenPix = 15
             Case 9
                 lenPix = 12.5
+            Case 10
+                lenPix = 10
             Case Else
                 lenPix = 25
         End Select

@@ -143,4 +143,18 @@ Public Class CanvasTests
         closeMain(f)
     End Sub
 
+    <Fact>
+    Sub EachZoomStepEnlargesTheCanvas()
+        Dim f = newModel()
+        Dim w As Integer = f.picCanvas.Width
+        Do While f.btnZoomIn.Enabled                     ' from the default zoom up to maxZoom
+            f.btnZoomIn.PerformClick()
+            Assert.True(f.picCanvas.Width > w)
+            w = f.picCanvas.Width
+        Loop
+        f.mnuZoomOut.PerformClick()
+        Assert.True(f.picCanvas.Width < w)
+        closeMain(f)
+    End Sub
+
 End Class

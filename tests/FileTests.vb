@@ -40,6 +40,9 @@ Public Class FileTests
         f.mnuRecent0.PerformClick()
         Assert.Equal("外壁", listWall(1).memo)
         closeMain(f)
+        f = startMain()                                  ' the next start reads the recent files
+        Assert.Equal("1 (" & path & ")", f.mnuRecent0.Text)
+        closeMain(f)
     End Sub
 
     <Fact>
