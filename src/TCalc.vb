@@ -1342,9 +1342,11 @@ Public Class TCalc
     Private Sub loadCantiSlab(ByVal numz As Integer, ByVal x As Integer, ByVal y As Integer, ByVal dir As Integer, ByVal idSlab As Integer, ByVal snow As Integer)
         Dim la As Integer, lb As Integer
         Dim id_slab As Integer, id_beam As Integer
+        ' dati(4) is the slab (listSlab); its floor load is the slab's loadIndex.
+        Dim idLoad As Integer = listSlab(listSlabSet(idSlab).dati(4)).loadIndex
         If snow > 0 Then
-            If listSlabSet(idSlab).dati(4) > 0 Then
-                If listLoad(listSlabSet(idSlab).dati(4)).dati(7) = 0 Then
+            If idLoad > 0 Then
+                If listLoad(idLoad).dati(7) = 0 Then
                     Exit Sub
                 End If
             End If
@@ -1382,7 +1384,7 @@ Public Class TCalc
         Dim loadyc(,) As Double = Nothing
         Dim num_loadx As Integer = 0
         Dim num_loadyc As Integer = 0
-        loadOneSlab(numz, la, lb, listSlabSet(idSlab).dati(4), snow, loadx, loadyc, num_loadx, num_loadyc)
+        loadOneSlab(numz, la, lb, idLoad, snow, loadx, loadyc, num_loadx, num_loadyc)
         If num_loadx >= 0 And num_loadyc >= 0 Then
             Dim sum As Double = 0
             For i = 0 To num_loadx
@@ -1403,7 +1405,7 @@ Public Class TCalc
             If dir <= 2 Then
                 ' The edge load lying along the crossing frame goes to that frame's main beam.
                 loadProvide(shape.ynum + x, fl, y, y + listFloor(numz).dati(x, y, 3), loadyc, num_loadyc, snow)
-                loadbyc = loadSubBeam(numz, listSlabSet(idSlab).dati(4), lb, 0)
+                loadbyc = loadSubBeam(numz, listSlabSet(idSlab).dati(7), lb, 0)
                 Dim pitch As Double = 0.001 * la
                 ' Each cantilever carries its whole side edge, with the resultant at mid-length,
                 ' plus half the tip edge and half the tip beam at the tip. With la 1500, side 4,
@@ -1413,7 +1415,7 @@ Public Class TCalc
                 sav = sum + 0.5 * sumc + loadbyc(0)
             Else
                 loadProvide(y, fl, x, x + listFloor(numz).dati(x, y, 1), loadx, num_loadx, snow)
-                loadbyc = loadSubBeam(numz, listSlabSet(idSlab).dati(4), la, 0)
+                loadbyc = loadSubBeam(numz, listSlabSet(idSlab).dati(7), la, 0)
                 Dim pitch As Double = 0.001 * lb
                 sax = 0.5 * sumc * pitch + (0.5 * sum + loadbyc(0)) * pitch
                 sav = sumc + 0.5 * sum + loadbyc(0)

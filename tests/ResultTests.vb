@@ -81,14 +81,17 @@ Public Class ResultTests
     End Sub
 
     ''' <summary>Starts the program, builds the model, turns to the elevation and calculates.</summary>
-    Friend Shared Function calcModel() As frmMain
+    Friend Shared Function calcModel(Optional addToModel As Action = Nothing) As frmMain
         Dim f = startMain()
         buildModel()
+        If addToModel IsNot Nothing Then addToModel()
         f.GetType().GetField("isPlanView", flags).SetValue(f, False)
         invoke(f, "setPosPlan")
         invoke(f, "setPosFrame")
         invoke(f, "setScale")
+        Dim t = answerModal(Function(m) pressButton(m, "OK"))   ' an error box must not hang the test
         invoke(f, "btnCalc_Click", f.btnCalc, EventArgs.Empty)
+        t.Stop()
         Assert.Equal(2, CInt(field(f, "calcDone")))
         Assert.Equal(" 計算が終了しました", f.lvInfo.Items(f.lvInfo.Items.Count - 1).Text)
         Return f
@@ -158,6 +161,27 @@ Public Class ResultTests
         t.Stop()
         Assert.Equal({4, 4, 18, 2, 4, 10, 2}, rows.ToArray())
         Assert.Equal("35.0", area)      '7 m x 5 m
+        closeMain(f)
+    End Sub
+
+    <Fact>
+    Sub CantileverSlabTakesTheLoadOfItsSlab()
+        ' CF1 on the -X edge between X1/Y1 and X1/Y2 on levels 2 and R: slab S2 (住宅, load 1)
+        ' and tip beam B1. The slab's load, not the slab's own index, must be loaded.
+        Dim f = calcModel(Sub()
+                              initSlabSetList(3) : listSlabSet(3).name = "CF1" : listSlabSet(3).type = 1
+                              listSlabSet(3).dati(0) = 5 : listSlabSet(3).dati(4) = 2 : listSlabSet(3).dati(7) = 1
+                              listLoad(1).dati(7) = 0                ' 住宅 takes no snow
+                              For k = 1 To 2
+                                  listFloor(k).dati(0, 1, maxAxis) = 2
+                                  listFloor(k).dati(0, 0, 17) = 3
+                              Next
+                          End Sub)
+        Dim withSlab = listCantiBeam(1).resf(0)
+        Assert.Equal(0.0, listCantiBeam(1).resf(4))    ' no snow on the 住宅 slab
+        closeMain(f)
+        f = calcModel()
+        Assert.True(withSlab > listCantiBeam(1).resf(0))
         closeMain(f)
     End Sub
 
