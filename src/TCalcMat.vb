@@ -633,10 +633,10 @@ Public Class TCalcMat
 
             '曲げ補強筋の総断面積barのdt(距離)の計算
             If jko(i) = 0 Then '上端筋か下端筋の選定
-                dtSide = barDt(dati(0), dati(1), dati(4 * i), dati(4 * i + 1), datf(3))
+                dtSide = barDt(dati(0), dati(1), dati(4 + 4 * i), dati(5 + 4 * i), datf(3))
                 barSum = barAt(dati(0)) * (dati(4 + 4 * i) + dati(5 + 4 * i))
             Else
-                dtSide = barDt(dati(0), dati(1), dati(4 * i + 2), dati(4 * i + 3), datf(3))
+                dtSide = barDt(dati(0), dati(1), dati(6 + 4 * i), dati(7 + 4 * i), datf(3))
                 barSum = barAt(dati(0)) * (dati(6 + 4 * i) + dati(7 + 4 * i))
             End If
 

@@ -186,6 +186,24 @@ Public Class ResultTests
     End Sub
 
     <Fact>
+    Sub SecondLayerBarsMoveTheEffectiveDepth()
+        ' The same four top bars at the left end, in one layer and then in two: only the effective
+        ' depth differs, and with it the left-end bending ratios.
+        Dim ratios = Function(layer2 As Integer)
+                         Dim f = calcModel(Sub()
+                                               listBeam(1).dati(3) = 4 - layer2 : listBeam(1).dati(4) = layer2
+                                           End Sub)
+                         Dim r As New List(Of Double)
+                         For i = 1 To listWallBeam.Count - 1
+                             r.Add(listWallBeam(i).resf(13)) : r.Add(listWallBeam(i).resf(17))
+                         Next
+                         closeMain(f)
+                         Return r
+                     End Function
+        Assert.NotEqual(ratios(0), ratios(2))
+    End Sub
+
+    <Fact>
     Sub SlabAndSubBeamExportIsWellFormedXml()
         Dim f = calcModel()
         Dim fr As New frmSubMemb With {.done = 2}
