@@ -1116,7 +1116,7 @@ Public Class TPrint
                         If iz = 0 Then prnReverse(g, CStr(info(6)), (x1 + x2) / 2, y11, 0)  '1階のみ下端の識別番号
                     ElseIf curContents = 15 Or curContents = 16 Then   'Cmq M
                         Dim ii() As Integer = getOneZone(target, iz, i)
-                        Dim nn As Integer = If(curContents = 2, 0, 5)
+                        Dim nn As Integer = If(curContents = 15, 0, 5)    '荷重項 resf(0..4), 常時 resf(5..9)
                         For kk = 0 To 2
                             s(kk) = listWallBeam(ii(5)).resf(nn + kk).ToString("0.0")
                         Next

@@ -122,6 +122,28 @@ Public Class ResultTests
     End Sub
 
     <Fact>
+    Sub LoadTermsViewShowsTheLoadTerms()
+        ' View 2 prints the beams' load terms resf(0..4); clearing them must change the drawing.
+        Dim f = calcModel()
+        f.radResult2.Checked = True
+        Dim before = draw(f)
+        For i = 1 To listWallBeam.Count - 1
+            For k = 0 To 4
+                listWallBeam(i).resf(k) = 0
+            Next
+        Next
+        Dim after = draw(f)
+        Dim differ = 0
+        For x = 0 To before.Width - 1 Step 2
+            For y = 0 To before.Height - 1 Step 2
+                If before.GetPixel(x, y) <> after.GetPixel(x, y) Then differ += 1
+            Next
+        Next
+        Assert.True(differ > 20)
+        closeMain(f)
+    End Sub
+
+    <Fact>
     Sub ChkMomentFlipsTheSeismicMomentDiagram()
         Dim f = calcModel()
         f.radResult6.Checked = True
