@@ -13,29 +13,8 @@ Partial Public Class frmMain
             End Select
         End If
 
-        ' initShape and initShape2 size the arrays only; the counts, the shift direction and the
-        ' other plain fields of the old building go too.
-        shape = New BldInfo
-        initShape()
-        shape2 = New BldInfo2
-        initShape2()
-        initData()
-        calcDone = 0
-        calcChanged = 0
-        saveChanged = 0
-        lvInfo.Items.Clear()
-        ' plan is loaded before initControl, whose tab and floor resets must find the new floor 0.
-        isPlanView = True
-        curFloor = 0
-        plan = getPlanData(0)
-        initControl()
-        setPosPlan()
-        setPosFrame()
-        setScale()
-        setStatus()
-        setTitleBar()
-        initStatusBar()
-        picCanvas.Refresh()
+        clearModel()
+        showModel()
 
         showBldInfo()
 
@@ -106,13 +85,8 @@ Partial Public Class frmMain
         setPosFrame()
         If curFloor > shape.znum - 1 Then curFloor = shape.znum - 1
         plan = getPlanData(CInt(curFloor))
+        ' cboTarget's handler takes the first floor or frame of the new list.
         initTarget()
-        If isPlanView Then
-            curFloor = cboTarget.SelectedIndex
-            plan = getPlanData(CInt(curFloor))
-        Else
-            curFrame = cboTarget.SelectedIndex
-        End If
         setScale()
         setStatus()
         initStatusBar()

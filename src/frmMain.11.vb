@@ -7,93 +7,54 @@ Partial Public Class frmMain
     ' pathList2) before the dialog opens, and read back when the dialog is cancelled.
 
     Private Sub lnkBeamList_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkBeamList.LinkClicked
-        Dim n As Integer = tempBeamList(pathList1)
-        Using fr As New frmBeamList
-            If fr.ShowDialog() = DialogResult.OK Then
-                initBeamLv()
-                listEdited()
-            Else
-                tempBeamList(pathList1, n)
-            End If
-        End Using
-        File.Delete(pathList1)
+        editList(New frmBeamList, AddressOf tempBeamList, AddressOf initBeamLv)
     End Sub
 
     Private Sub lnkWallList_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkWallList.LinkClicked
-        Dim n As Integer = tempWallList(pathList1)
-        Using fr As New frmWallList
-            If fr.ShowDialog() = DialogResult.OK Then
-                initWallLv()
-                listEdited()
-            Else
-                tempWallList(pathList1, n)
-            End If
-        End Using
-        File.Delete(pathList1)
+        editList(New frmWallList, AddressOf tempWallList, AddressOf initWallLv)
     End Sub
 
     ' 床荷重とスラブ
     Private Sub lnkLoadList_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkLoadList.LinkClicked
-        Dim n As Integer = tempLoadList(pathList1)
-        Dim n2 As Integer = tempSlabList(pathList2)
-        Using fr As New frmLoadList
-            If fr.ShowDialog() = DialogResult.OK Then
-                listEdited()
-            Else
-                tempLoadList(pathList1, n)
-                tempSlabList(pathList2, n2)
-            End If
-        End Using
-        File.Delete(pathList1)
-        File.Delete(pathList2)
+        editList(New frmLoadList, AddressOf tempLoadList, Nothing, AddressOf tempSlabList)
     End Sub
 
     Private Sub lnkSubBeam_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkSubBeam.LinkClicked
-        Dim n As Integer = tempSubBeamList(pathList1)
-        Using fr As New frmSubBeamList
-            If fr.ShowDialog() = DialogResult.OK Then
-                listEdited()
-            Else
-                tempSubBeamList(pathList1, n)
-            End If
-        End Using
-        File.Delete(pathList1)
+        editList(New frmSubBeamList, AddressOf tempSubBeamList)
     End Sub
 
     Private Sub lnkSlabSet_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkSlabSet.LinkClicked
-        Dim n As Integer = tempSlabSetList(pathList1)
-        Using fr As New frmSlabSetList
-            If fr.ShowDialog() = DialogResult.OK Then
-                initSlabSetLv()
-                listEdited()
-            Else
-                tempSlabSetList(pathList1, n)
-            End If
-        End Using
-        File.Delete(pathList1)
+        editList(New frmSlabSetList, AddressOf tempSlabSetList, AddressOf initSlabSetLv)
     End Sub
 
     Private Sub lnkUserLoadList_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkUserLoadList.LinkClicked
-        Dim n As Integer = tempUserLoadList(pathList1)
-        Using fr As New frmUserLoadList
-            If fr.ShowDialog() = DialogResult.OK Then
-                initUserLoadLv()
-                listEdited()
-            Else
-                tempUserLoadList(pathList1, n)
-            End If
-        End Using
-        File.Delete(pathList1)
+        editList(New frmUserLoadList, AddressOf tempUserLoadList, AddressOf initUserLoadLv)
     End Sub
 
     ''' <summary>
-    ''' After a list dialog's OK: names, depths and cantilever lengths are drawn, and in elevation
-    ''' the level spacing depends on the beam depths.
+    ''' Opens a list dialog. keep is the list's temp*List routine (keep2 that of a second list),
+    ''' lvInit the refresh of the tab's list view, where the list has one. After OK: names, depths
+    ''' and cantilever lengths are drawn, and in elevation the level spacing depends on the beam
+    ''' depths.
     ''' </summary>
-    Private Sub listEdited()
-        If Not isPlanView Then setScale()
-        picCanvas.Refresh()
-        setChanged(1)
+    Private Sub editList(ByVal fr As Form, ByVal keep As Func(Of String, Integer, Integer),
+                         Optional ByVal lvInit As Action = Nothing,
+                         Optional ByVal keep2 As Func(Of String, Integer, Integer) = Nothing)
+        Dim n As Integer = keep(pathList1, 0)
+        Dim n2 As Integer = If(keep2 Is Nothing, 0, keep2(pathList2, 0))
+        Using fr
+            If fr.ShowDialog() = DialogResult.OK Then
+                If lvInit IsNot Nothing Then lvInit()
+                If Not isPlanView Then setScale()
+                picCanvas.Refresh()
+                setChanged(1)
+            Else
+                keep(pathList1, n)
+                If keep2 IsNot Nothing Then keep2(pathList2, n2)
+            End If
+        End Using
+        File.Delete(pathList1)
+        If keep2 IsNot Nothing Then File.Delete(pathList2)
     End Sub
 
 End Class

@@ -316,8 +316,7 @@ Partial Public Class frmMain
         Dim n As Integer, i As Integer
         ' Every list is sized by its init routine first, because FileGet fills arrays as they
         ' are dimensioned.
-        initShape()
-        initData()
+        clearModel()
         Try
             FileOpen(1, filePath, OpenMode.Binary, OpenAccess.Read)
             FileGet(1, n)
@@ -356,16 +355,27 @@ Partial Public Class frmMain
             FileClose(1)
             ok = False
             showError("ファイルを読み込めません")
-            shape = New BldInfo
-            initShape()
-            shape2 = New BldInfo2
-            initData()
+            clearModel()
         End Try
 
         If ok Then
             curPath = filePath
             curName = Path.GetFileNameWithoutExtension(filePath)
         End If
+        showModel()
+        If ok Then setRecentFile(filePath)
+    End Sub
+
+    '== 空のモデル. initShape と initShape2 は配列を作るだけなので, 軸数や移動方向なども消す
+    Private Sub clearModel()
+        shape = New BldInfo
+        initShape()
+        shape2 = New BldInfo2
+        initData()
+    End Sub
+
+    '== 新しいモデル (新規作成, 読み込み) を最初の階から表示する. 結果とメッセージは消す
+    Private Sub showModel()
         setTitleBar()
         saveChanged = 0
         calcChanged = 0
@@ -373,6 +383,8 @@ Partial Public Class frmMain
         lvInfo.Items.Clear()
         setPosPlan()
         setPosFrame()
+        ' plan is loaded before initControl, whose tab and floor resets must find the new floor 0.
+        isPlanView = True
         curFloor = 0
         plan = getPlanData(0)
         initControl()
@@ -380,7 +392,6 @@ Partial Public Class frmMain
         setStatus()
         initStatusBar()
         picCanvas.Refresh()
-        If ok Then setRecentFile(filePath)
     End Sub
 
     '== 起動後に一度だけ: 引数に .ezw ファイルがあれば開く
