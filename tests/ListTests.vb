@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ' The member-list links of the main window and the dialogs they open.
 Public Class ListTests
 
@@ -21,7 +19,7 @@ Public Class ListTests
                                    boxes += 1
                                    Return pressButton(x, "OK")
                                End Function)
-        GetType(frmMain).GetMethod(link & "_LinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {Nothing, Nothing})
+        callPrivate(f, link & "_LinkClicked", Nothing, Nothing)
         tDlg.Stop()
         tMsg.Stop()
         Return boxes

@@ -4,14 +4,6 @@ Public Class ResultTests
 
     Private Const flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
 
-    Private Shared Function invoke(o As Object, name As String, ParamArray args() As Object) As Object
-        Return o.GetType().GetMethod(name, flags).Invoke(o, args)
-    End Function
-
-    Private Shared Function field(o As Object, name As String) As Object
-        Return o.GetType().GetField(name, flags).GetValue(o)
-    End Function
-
     ''' <summary>
     ''' X1-X3 (4000, 3000), Y1-Y2 (5000), levels 1, 2, R. Beams on all levels, walls on both
     ''' storeys (one with an opening), a cantilever at X1 on Y1 on levels 2 and R, snow 30 cm.
@@ -86,13 +78,13 @@ Public Class ResultTests
         buildModel()
         If addToModel IsNot Nothing Then addToModel()
         f.GetType().GetField("isPlanView", flags).SetValue(f, False)
-        invoke(f, "setPosPlan")
-        invoke(f, "setPosFrame")
-        invoke(f, "setScale")
+        callPrivate(f, "setPosPlan")
+        callPrivate(f, "setPosFrame")
+        callPrivate(f, "setScale")
         Dim t = answerModal(Function(m) pressButton(m, "OK"))   ' an error box must not hang the test
-        invoke(f, "btnCalc_Click", f.btnCalc, EventArgs.Empty)
+        callPrivate(f, "btnCalc_Click", f.btnCalc, EventArgs.Empty)
         t.Stop()
-        Assert.Equal(2, CInt(field(f, "calcDone")))
+        Assert.Equal(2, CInt(getPrivate(f, "calcDone")))
         Assert.Equal(" 計算が終了しました", f.lvInfo.Items(f.lvInfo.Items.Count - 1).Text)
         Return f
     End Function
@@ -100,7 +92,7 @@ Public Class ResultTests
     Private Shared Function draw(f As frmMain) As Bitmap
         Dim bmp As New Bitmap(f.picCanvas.Width, f.picCanvas.Height)
         Using g = Graphics.FromImage(bmp)
-            invoke(f, "drawFrame", g)
+            callPrivate(f, "drawFrame", g)
         End Using
         Return bmp
     End Function
@@ -114,7 +106,7 @@ Public Class ResultTests
             f.GetType().GetField("curFrame", flags).SetValue(f, fr)
             For v = 0 To 9
                 radios(v).Checked = True
-                Assert.Equal(v, CInt(field(f, "curResult")))
+                Assert.Equal(v, CInt(getPrivate(f, "curResult")))
                 draw(f).Dispose()
             Next
         Next
@@ -232,10 +224,10 @@ Public Class ResultTests
         fr.Show()
         Dim slab = Path.Combine(Path.GetTempPath(), "ezwtest.r01.xml")
         Dim beam = Path.Combine(Path.GetTempPath(), "ezwtest.r17.xml")
-        invoke(fr, "calcSlab")
-        Assert.Equal(3, invoke(fr, "writeSlab", slab))
-        invoke(fr, "calcSubBeam")
-        Assert.Equal(1, invoke(fr, "writeSubBeam", beam))
+        callPrivate(fr, "calcSlab")
+        Assert.Equal(3, callPrivate(fr, "writeSlab", slab))
+        callPrivate(fr, "calcSubBeam")
+        Assert.Equal(1, callPrivate(fr, "writeSubBeam", beam))
         fr.Close()
         Dim x As New Xml.XmlDocument
         x.Load(slab)
@@ -272,7 +264,7 @@ Public Class ResultTests
         key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(keyStart)
         Assert.Equal(5 + pages, CInt(key.GetValue("PageNum2")))
         key.Close()
-        invoke(f, "killWallMat")
+        callPrivate(f, "killWallMat")
         Assert.False(File.Exists(pathWork & "ezwmat.txt"))
         closeMain(f)
     End Sub
