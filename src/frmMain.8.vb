@@ -383,12 +383,13 @@ Partial Public Class frmMain
         lvInfo.Items.Clear()
         setPosPlan()
         setPosFrame()
-        ' plan is loaded before initControl, whose tab and floor resets must find the new floor 0.
+        ' plan and the scale are set before initControl, whose tab and floor resets repaint the
+        ' new floor 0.
         isPlanView = True
         curFloor = 0
         plan = getPlanData(0)
-        initControl()
         setScale()
+        initControl()
         setStatus()
         initStatusBar()
         picCanvas.Refresh()

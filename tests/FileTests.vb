@@ -9,9 +9,11 @@ Public Class FileTests
         initLoadList(1) : listLoad(1).name = "床" : listLoad(1).loadName(0) = "仕上" : listLoad(1).total(1) = 5400
         listSlab(1).loadIndex = 1
         listUserLoad(1).param(2) = 1.25
-        f.cboTarget.SelectedIndex = 2
         pick(f.lvBeam, "G1")
         clickNode(f, 0, 0) : clickNode(f, 1, 0)
+        f.tabContents.SelectedIndex = 1
+        pick(f.lvWall, "W1")
+        clickNode(f, 0, 0, 40, 0)
         print.title = "test" : print.prnItem(5) = True
         Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "ezwtest.ezw")
         File.Delete(path)
@@ -21,10 +23,13 @@ Public Class FileTests
         Assert.Equal("ezwtest - かんたん壁式構造", f.Text)
         Assert.Equal("1 (" & path & ")", f.mnuRecent0.Text)
 
-        initShape() : initShape2() : callPrivate(f, "initData")
+        closeMain(f)
+        f = startMain()                                  ' opening is the first thing a new window does
         t = answerModal(Function(m) answerFileDialog(m, path, "Open"))
         f.mnuOpen.PerformClick()
         t.Stop()
+        pump()
+        Assert.True(f.Visible)
         Assert.Equal({3, 3, 3}, {shape.xnum, shape.ynum, shape.znum})
         Assert.Equal({12.5, 6.3}, {shape.area(1), shape.height})
         Assert.Equal({2, 300}, {shape.dati(12), shape2.move(1, 1)})
@@ -32,7 +37,7 @@ Public Class FileTests
         Assert.Equal("仕上", listLoad(1).loadName(0))
         Assert.Equal({5400, 1}, {listLoad(1).total(1), listSlab(1).loadIndex})
         Assert.Equal(1.25, listUserLoad(1).param(2))
-        Assert.Equal(1, listFloor(2).dati(0, 0, 0))
+        Assert.Equal({1, 1}, {listFloor(0).dati(0, 0, 0), listFloor(0).dati(0, 0, 4)})
         Assert.Equal("test", print.title)
         Assert.True(print.prnItem(5))
 
