@@ -1599,7 +1599,7 @@ Module MainModule
                 Case 3
                     buf = pathCantiBeam
                 Case Else
-                    ' Without the trailing separator, which would escape the closing quote.
+                    ' Without the trailing separator: "…\" is an unfinished quote to Mono's process start.
                     buf = pathWork.TrimEnd("\"c, "/"c)
             End Select
 

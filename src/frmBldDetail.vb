@@ -66,11 +66,6 @@ Public Class frmBldDetail
     End Sub
 
     Private Sub btnOk_Click(sender As Object, e As EventArgs) Handles btnOk.Click
-        ' Fc goes under a square root (√(18/Fc)) in the calculation, so it must be positive.
-        If strToInt(txtFc.Text) < 1 Then
-            showError("コンクリートの Fc を入力してください")
-            Exit Sub
-        End If
         dgvLevel.EndEdit()
 
         For i As Integer = 0 To shape.znum - 1

@@ -63,7 +63,7 @@ Public Class frmSlabSetList
         txtPos2.Enabled = second > 0
         lblPos2.Text = If(isY, "下辺大梁からの距離", "左辺大梁からの距離")
 
-        Dim pos() As String = slabPos(layout(kind, second))
+        Dim pos() As String = slabPos(slabLayout(kind, second))
         For i As Integer = 0 To 2
             slabLabels(i).Text = "スラブ " & pos(i)
             slabs(i).Enabled = i = 0 Or pos(i) <> ""
@@ -74,7 +74,7 @@ Public Class frmSlabSetList
     ''' The layout code dati(9): 1 if kind 0; 2 + secondary beam if kind 1 or 2; 5 + secondary beam
     ''' if kind 3 or 4. 片持床 does not use it (0).
     ''' </summary>
-    Private Function layout(ByVal kind As Integer, ByVal second As Integer) As Integer
+    Private Function slabLayout(ByVal kind As Integer, ByVal second As Integer) As Integer
         Select Case kind
             Case 0 : Return 1
             Case 1, 2 : Return 2 + second
@@ -113,7 +113,7 @@ Public Class frmSlabSetList
             Next
             .dati(7) = If(cboSub1.Enabled, pickedIndex(cboSub1, AddressOf findSubBeamName), 0)
             .dati(8) = If(cboSub2.Enabled, pickedIndex(cboSub2, AddressOf findSubBeamName), 0)
-            .dati(9) = layout(kind, .dati(1))
+            .dati(9) = slabLayout(kind, .dati(1))
             .type = If(kind = 5, 1, 0)
             .imgIndex = .type + 1
         End With

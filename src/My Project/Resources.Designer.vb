@@ -2,9 +2,6 @@
 ' The project's own resources (My Project\Resources.resx), strongly typed.
 '------------------------------------------------------------------------------
 
-Option Strict On
-Option Explicit On
-
 Namespace My.Resources
 
     <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
