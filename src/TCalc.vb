@@ -2771,6 +2771,7 @@ Public Class TCalc
                 area(i) = listResult(i).resf(0)
             Else
                 area(i) = shape.area(i)
+                listResult(i).resf(0) = area(i)
             End If
             If area(i) < 0.1 Then
                 numInfo += 1
@@ -2868,7 +2869,8 @@ Public Class TCalc
             listResult(iz).resf(28) = len(iz)
             For im = 0 To 1
                 listResult(iz).resf(10 + 3 * im) = totalWall(iz, im)
-                ' Wall length divided by the slab area resf(0) of the level above the storey.
+                ' Wall length divided by the floor area resf(0) of the level above the storey: the
+                ' slab area, or the area entered directly, stored there above.
                 listResult(iz).resf(11 + 3 * im) = totalWall(iz, im) / listResult(iz + 1).resf(0)
                 listResult(iz).resf(12 + 3 * im) = totalWall1(iz, im)
                 ' resf(29+im) is minTw × length / Σ(length × thickness). The required ratio
@@ -2936,7 +2938,7 @@ Public Class TCalc
         If shape.basement = 0 Then
             dataEload(0, 2) = 1.0#
             dataEload(0, 3) = 1.0#
-            dataEload(0, 4) = amt
+            dataEload(0, 4) = kariwl * amt
             If shape.znum = 2 Then
                 dataEload(0, 1) = dataEload(0, 0)
                 dataEload(0, 5) = kariwl * amt * dataEload(0, 1)
@@ -2964,7 +2966,7 @@ Public Class TCalc
             ' plus everything above.
             dataEload(1, 2) = 1.0#
             dataEload(1, 3) = 1.0#
-            dataEload(1, 4) = amt
+            dataEload(1, 4) = kariwl * amt
             For i = 1 To shape.znum - 2
                 dataEload(i, 1) = dataEload(i, 0)
                 For j = i + 1 To shape.znum - 2

@@ -123,10 +123,10 @@ Public Class TPrint
                 Select Case index
                     Case 1  '平面図
                         prnContents(index) = -1
-                    Case 13
-                        ' Item 13 is selected only when shape.dati(11) is positive.
+                    Case 19
+                        ' Item 19 is selected only when shape.dati(11) is positive.
                         If shape.dati(11) > 0 Then prnContents(index) = -1
-                    Case 2, 14, 15, 16, 17     '軸組図・架構モデル・荷重項・応力
+                    Case 2, 14, 15, 16, 17, 18     '軸組図・架構モデル・荷重項・応力
                         '軸組図は必ず複数頁印刷
                         prnContents(index) = -2  '複ページ
                     Case 3 '荷重リスト
@@ -153,10 +153,6 @@ Public Class TPrint
                             If listUserLoad(ic).used > 0 Then cont += 1
                         Next
                         prnContents(index) = cont
-                    Case 18
-                        ' The page count of item 18 comes directly from shape.dati(11), so a zero
-                        ' there leaves the item at 0.
-                        prnContents(index) = shape.dati(11)
                     Case Else
                         prnContents(index) = 1   '単頁
                 End Select

@@ -460,6 +460,9 @@ Partial Public Class frmMain
             prnPageCount = 1
             PrintDocument1.PrinterSettings = PrintDialog1.PrinterSettings
             PrintDocument1.Print()
+            ' Mono's print dialog wrapped the document's controller on OK; a later preview would
+            ' keep it and print to the printer. frmPreview resets it the same way.
+            PrintDocument1.PrintController = New StandardPrintController
         End If
 
     End Sub

@@ -48,6 +48,44 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Sub WallSumAndSeismicStressPrintWithoutSoilReaction()
+        ' 地反力の計算 is off: items 13 and 18 print, item 19 (地中梁の地反力) does not.
+        Dim f = ResultTests.calcModel()
+        Dim items As New List(Of Integer)
+        AddHandler f.PrintDocument1.QueryPageSettings, Sub() items.Add(CInt(getPrivate(getPrivate(f, "printing"), "curContents")))
+        initPrint() : print.prnItem(13) = True : print.prnItem(18) = True : print.prnItem(19) = True
+        Dim t = answerModal(Function(m)
+                                If prnPageCount <> 0 Then Return False  ' pages still being drawn
+                                m.Close()
+                                Return True
+                            End Function)
+        f.btnPreview.PerformClick()
+        t.Stop()
+        Assert.Equal({13, 18}, items.Distinct().ToArray())
+        closeMain(f)
+    End Sub
+
+    <Fact>
+    Sub PreviewAfterPrintDrawsIntoThePreview()
+        ' プレビュー, 印刷 and OK, then プレビュー again: the second preview must not go to the printer.
+        Dim f = newModel()
+        Dim previews As New List(Of Boolean)
+        AddHandler f.PrintDocument1.BeginPrint, Sub() previews.Add(f.PrintDocument1.PrintController.IsPreview)
+        initPrint() : print.prnItem(0) = True
+        Dim t = answerModal(Function(m)
+                                If Not TypeOf m Is frmPreview Then Return pressButton(m, "OK")  ' the printer dialog
+                                If prnPageCount <> 0 Then Return False
+                                If previews.Count = 1 Then CType(m, frmPreview).btnPrint.PerformClick() Else m.Close()
+                                Return True
+                            End Function)
+        f.btnPreview.PerformClick()
+        f.btnPreview.PerformClick()
+        t.Stop()
+        Assert.Equal({True, False, True}, previews.ToArray())
+        closeMain(f)
+    End Sub
+
+    <Fact>
     Sub PageSetupSetsTheOrientation()
         Dim f = startMain()
         Dim t = answerModal(Function(m)

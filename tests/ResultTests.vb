@@ -82,11 +82,29 @@ Public Class ResultTests
         callPrivate(f, "setPosFrame")
         callPrivate(f, "setScale")
         Dim t = answerModal(Function(m) pressButton(m, "OK"))   ' an error box must not hang the test
-        callPrivate(f, "btnCalc_Click", f.btnCalc, EventArgs.Empty)
+        f.btnCalc.PerformClick()
         t.Stop()
         Assert.Equal(2, CInt(getPrivate(f, "calcDone")))
         Assert.Equal(" 計算が終了しました", f.lvInfo.Items(f.lvInfo.Items.Count - 1).Text)
         Return f
+    End Function
+
+    ''' <summary>Opens the result window with btnResult, picks a view and returns its rows.</summary>
+    Private Shared Function resultRows(f As frmMain, view As Func(Of frmShowResult, RadioButton)) As List(Of String())
+        Dim rows As New List(Of String())
+        Dim t = answerModal(Function(w)
+                                If Not TypeOf w Is frmShowResult Then Return False
+                                Dim r As frmShowResult = w
+                                view(r).Checked = True
+                                For Each it As ListViewItem In r.lvResult.Items
+                                    rows.Add(it.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(c) c.Text).ToArray())
+                                Next
+                                r.Close()
+                                Return True
+                            End Function)
+        f.btnResult.PerformClick()
+        t.Stop()
+        Return rows
     End Function
 
     Private Shared Function draw(f As frmMain) As Bitmap
@@ -175,6 +193,26 @@ Public Class ResultTests
         t.Stop()
         Assert.Equal({4, 4, 18, 2, 4, 10, 2}, rows.ToArray())
         Assert.Equal("35.0", area)      '7 m x 5 m
+        closeMain(f)
+    End Sub
+
+    <Fact>
+    Sub StoreyOneTakesTheZoneFactor()
+        Dim f = calcModel(Sub() shape.dati(3) = 90)     ' 地域係数 0.9
+        Dim rows = resultRows(f, Function(r) r.radEload)
+        Assert.Equal("0.18", rows.Last()(5))            ' C of storey 1, listed last
+        closeMain(f)
+    End Sub
+
+    <Fact>
+    Sub WallCheckUsesTheAreasEnteredDirectly()
+        ' 床面積 直接入力: 50 m2 on each floor instead of the 35 m2 of slabs.
+        Dim f = calcModel(Sub()
+                              shape.dati(0) = 1 : shape.area(1) = 50 : shape.area(2) = 50
+                          End Sub)
+        Dim rows = resultRows(f, Function(r) r.radSumWall1)
+        Assert.Equal("50.0", rows(1)(1))                ' X, storey 1
+        Assert.Equal(CStr(Int(listResult(0).resf(10) / 50)), rows(1)(3))
         closeMain(f)
     End Sub
 
