@@ -21,7 +21,7 @@ Public Class BuildingTests
     Private Function newBuilding() As frmMain
         Dim f = startMain()
         Dim t = answerModal(Function(d) fillInfo(d, {6000, 5000, 6000}, {5000, 5000}, {3000, 3000}))
-        callPrivate(f, "mnuNew_Click", f.mnuNew, EventArgs.Empty)
+        f.mnuNew.PerformClick()
         t.Stop()
         Return f
     End Function
@@ -55,7 +55,7 @@ Public Class BuildingTests
                                 fr.btnOk.PerformClick()
                                 Return True
                             End Function)
-        callPrivate(f, "mnuBldDetail_Click", f.mnuBldDetail, EventArgs.Empty)
+        f.mnuBldDetail.PerformClick()
         t.Stop()
         Assert.Equal({1, 90, 2, 50, 0, 21}, {shape.dati(0), shape.dati(3), shape.dati(12), shape.dati(13), shape.dati(8), shape.dati(7)})
         Assert.Equal(120.5, shape.area(2))
@@ -85,7 +85,7 @@ Public Class BuildingTests
                                 fr.btnCancel.PerformClick()
                                 Return True
                             End Function)
-        callPrivate(f, "mnuBldInfo_Click", f.mnuBldInfo, EventArgs.Empty)
+        f.mnuBldInfo.PerformClick()
         t.Stop()
         Assert.True(refused)
         Assert.Equal({4, "X1"}, {shape.xnum, shape.xname(0)})
@@ -103,7 +103,7 @@ Public Class BuildingTests
         listFloor(2).dati(0, 0, 2) = 1                          ' on the dropped level
         shape2.dir = 1 : shape2.move(1, 0) = 500
         Dim t = answerModal(Function(d) fillInfo(d, {6000, 5000}, {5000, 5000}, {3000}))
-        callPrivate(f, "mnuBldInfo_Click", f.mnuBldInfo, EventArgs.Empty)
+        f.mnuBldInfo.PerformClick()
         t.Stop()
         p = getPrivate(f, "plan")
         Assert.Equal({1, 1, 0, 0, 0, 0}, {p(0, 0, 0), p(0, 0, 1), p(1, 0, 0), p(1, 0, 1), p(2, 0, 0), p(2, 0, 1)})
@@ -129,7 +129,7 @@ Public Class BuildingTests
                                     stage = 1
                                     fr.radMove1.Checked = True
                                     fr.lvMove.Items(3).Selected = True    ' X2 / Y1
-                                    fr.BeginInvoke(Sub() callPrivate(fr, "lnkUpdate_LinkClicked", fr.lnkUpdate, Nothing))
+                                    fr.BeginInvoke(Sub() clickLink(fr.lnkUpdate))
                                     Return False
                                 End If
                                 If fr.lvMove.Items(3).SubItems(2).Text <> "500" Then Return False

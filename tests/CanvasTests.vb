@@ -80,9 +80,9 @@ Public Class CanvasTests
         pick(f.lvBeam, "G1")
         f.cboTarget.SelectedIndex = 1
         clickNode(f, 0, 0) : clickNode(f, 1, 0)
-        callPrivate(f, "lnkNext_LinkClicked", f.lnkNext, Nothing)
+        clickLink(f.lnkNext)
         clickNode(f, 0, 0) : clickNode(f, 0, 1)
-        callPrivate(f, "lnkBefore_LinkClicked", f.lnkBefore, Nothing)
+        clickLink(f.lnkBefore)
         Assert.Equal(1, plan(f)(0, 0, 0))
         Assert.Equal(0, plan(f)(0, 0, 2))
         Assert.Equal(1, listFloor(2).dati(0, 0, 2))

@@ -51,6 +51,28 @@ Module Helpers
         Return f.GetType().GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
     End Function
 
+    ''' <summary>Clicks a link as a user would: the link raises its own LinkClicked event.</summary>
+    Sub clickLink(l As LinkLabel)
+        GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(l, {New LinkLabelLinkClickedEventArgs(l.Links(0))})
+    End Sub
+
+    ''' <summary>Waits for the process that this test run started from a file named name; Nothing if none.</summary>
+    Function childProcess(name As String) As Process
+        Dim thisRun As Integer = Process.GetCurrentProcess().Id
+        For n As Integer = 1 To 100
+            For Each p In Process.GetProcesses()
+                Try
+                    Dim stat As String = File.ReadAllText("/proc/" & p.Id & "/stat")     ' the parent id follows the name's ")" and the state
+                    If CInt(stat.Substring(stat.LastIndexOf(")") + 2).Split(" "c)(1)) = thisRun AndAlso
+                       File.ReadAllText("/proc/" & p.Id & "/cmdline").Contains(name) Then Return p
+                Catch ex As IOException
+                End Try
+            Next
+            Threading.Thread.Sleep(100)
+        Next
+        Return Nothing
+    End Function
+
     ''' <summary>Clicks the canvas at node (i, j) of the plan, offset by (dx, dy) pixels.</summary>
     Sub clickNode(f As frmMain, i As Integer, j As Integer, Optional dx As Integer = 0, Optional dy As Integer = 0)
         Dim vp(,,) As Integer = getPrivate(f, "viewPlan")

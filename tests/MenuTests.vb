@@ -43,7 +43,7 @@ Public Class MenuTests
         curDir = binDir
         f.mnuUpdate.PerformClick()
         Dim ok = opened(log, "wiseupdt")
-        Process.Start("pkill", "-f wiseupdt.exe").WaitForExit()
+        childProcess("wiseupdt.exe").Kill()
         Assert.True(ok)
         closeMain(f)
     End Sub

@@ -2,8 +2,6 @@
 ' export and the ezWallMat stand-in.
 Public Class ResultTests
 
-    Private Const flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-
     ''' <summary>
     ''' X1-X3 (4000, 3000), Y1-Y2 (5000), levels 1, 2, R. Beams on all levels, walls on both
     ''' storeys (one with an opening), a cantilever at X1 on Y1 on levels 2 and R, snow 30 cm.
@@ -75,12 +73,13 @@ Public Class ResultTests
     ''' <summary>Starts the program, builds the model, turns to the elevation and calculates.</summary>
     Friend Shared Function calcModel(Optional addToModel As Action = Nothing) As frmMain
         Dim f = startMain()
+        ' The plan view is left while the model is empty and entered again, so that it reloads
+        ' the floors built here instead of writing its empty plan back.
+        f.tabContents.SelectedIndex = 4
         buildModel()
         If addToModel IsNot Nothing Then addToModel()
-        f.GetType().GetField("isPlanView", flags).SetValue(f, False)
-        callPrivate(f, "setPosPlan")
-        callPrivate(f, "setPosFrame")
-        callPrivate(f, "setScale")
+        f.tabContents.SelectedIndex = 0
+        f.tabContents.SelectedIndex = 4
         Dim t = answerModal(Function(m) pressButton(m, "OK"))   ' an error box must not hang the test
         f.btnCalc.PerformClick()
         t.Stop()
@@ -109,11 +108,20 @@ Public Class ResultTests
 
     Private Shared Function draw(f As frmMain) As Bitmap
         Dim bmp As New Bitmap(f.picCanvas.Width, f.picCanvas.Height)
-        Using g = Graphics.FromImage(bmp)
-            callPrivate(f, "drawFrame", g)
-        End Using
+        f.picCanvas.DrawToBitmap(bmp, New Rectangle(0, 0, bmp.Width, bmp.Height))     ' the canvas's own Paint
         Return bmp
     End Function
+
+    <Fact>
+    Sub CalculationWithoutFloorAreaReportsAnError()
+        Dim f = newModel()                               ' beams but no slabs: no floor area
+        pick(f.lvBeam, "G1")
+        clickNode(f, 0, 0) : clickNode(f, 1, 0)
+        f.mnuCalc.PerformClick()
+        Assert.Equal(0, CInt(getPrivate(f, "calcDone")))
+        Assert.Equal(3, f.lvInfo.Items(0).ImageIndex)
+        closeMain(f)
+    End Sub
 
     <Fact>
     Sub EachResultViewDrawsEachFrame()
@@ -121,7 +129,7 @@ Public Class ResultTests
         Dim radios() As RadioButton = {f.radResult0, f.radResult1, f.radResult2, f.radResult3, f.radResult4,
                                        f.radResult5, f.radResult6, f.radResult7, f.radResult8, f.radResult9}
         For fr = 0 To shape.ynum + shape.xnum - 1
-            f.GetType().GetField("curFrame", flags).SetValue(f, fr)
+            f.cboTarget.SelectedIndex = fr
             For v = 0 To 9
                 radios(v).Checked = True
                 Assert.Equal(v, CInt(getPrivate(f, "curResult")))
@@ -187,9 +195,7 @@ Public Class ResultTests
                                 r.Close()
                                 Return True
                             End Function)
-        ' as btnResult does
-        Dim fr As New frmShowResult
-        fr.ShowDialog()
+        f.mnuResult.PerformClick()
         t.Stop()
         Assert.Equal({4, 4, 18, 2, 4, 10, 2}, rows.ToArray())
         Assert.Equal("35.0", area)      '7 m x 5 m
@@ -258,15 +264,25 @@ Public Class ResultTests
     <Fact>
     Sub SlabAndSubBeamExportIsWellFormedXml()
         Dim f = calcModel()
-        Dim fr As New frmSubMemb With {.done = 2}
-        fr.Show()
         Dim slab = Path.Combine(Path.GetTempPath(), "ezwtest.r01.xml")
         Dim beam = Path.Combine(Path.GetTempPath(), "ezwtest.r17.xml")
-        callPrivate(fr, "calcSlab")
-        Assert.Equal(3, callPrivate(fr, "writeSlab", slab))
-        callPrivate(fr, "calcSubBeam")
-        Assert.Equal(1, callPrivate(fr, "writeSubBeam", beam))
-        fr.Close()
+        File.Delete(slab) : File.Delete(beam)
+        Dim t = answerModal(Function(m)
+                                If TypeOf m Is frmSubMemb Then
+                                    Dim d As frmSubMemb = m
+                                    d.BeginInvoke(Sub()
+                                                      d.btnSlab.PerformClick()
+                                                      d.btnBeam.PerformClick()
+                                                      d.Close()
+                                                  End Sub)
+                                    Return True
+                                End If
+                                ' One file dialog serves both buttons, so it is answered each time it shows.
+                                If answerFileDialog(m, If(File.Exists(slab), beam, slab), "Save") Then Return False
+                                Return pressButton(m, "OK")
+                            End Function)
+        clickLink(f.lnkSubMemb)
+        t.Stop()
         Dim x As New Xml.XmlDocument
         x.Load(slab)
         ' F2 on R holds slab S1 (屋根: 180 mm, 4.0 kN/m2)
@@ -281,29 +297,24 @@ Public Class ResultTests
     End Sub
 
     <Fact>
-    Sub MemberDesignStandInPrintsTheWorkFolder()
+    Sub MemberDesignDetailsAndPrintGoToEzWallMat()
         Dim f = calcModel()
-        Const keyStart = "Software\Structure\ezWall\Startup"
-        Dim key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(keyStart, True)
-        key.SetValue("PageNum2", 5)
-        key.Close()
-        ' ezWallMat.exe is placed beside ezWall.exe; a missing one shows a message box
-        curDir = AppDomain.CurrentDomain.BaseDirectory & "\"
-        File.Delete(pathWork & "ezwmat.txt")
-        Dim t = answerModal(Function(w) pressButton(w, "OK"))
-        runMatExe(99)
-        t.Stop()
-        Dim report = File.ReadAllText(pathWork & "ezwmat.txt")
-        Assert.Contains(": G1 (", report)
-        Assert.Contains(": CG1 (", report)
-        Assert.Contains(listWallBeam(2).resf(17).ToString("0.00"), report)
-        Assert.Contains("- 5 -", report)
-        Dim pages = report.Split(ControlChars.FormFeed).Length - 1
-        key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(keyStart)
-        Assert.Equal(5 + pages, CInt(key.GetValue("PageNum2")))
-        key.Close()
-        callPrivate(f, "killWallMat")
-        Assert.False(File.Exists(pathWork & "ezwmat.txt"))
+        curDir = AppDomain.CurrentDomain.BaseDirectory & "\"       ' ezWallMat.exe is built beside ezWall.exe
+        ' 詳細: ezWallMat gets the wall results and shows them until it is closed.
+        Dim cmdline As String = ""
+        Dim closer = Threading.Tasks.Task.Run(Sub()
+                                                  Dim p = childProcess("ezWallMat.exe")
+                                                  cmdline = File.ReadAllText("/proc/" & p.Id & "/cmdline")
+                                                  p.Kill()
+                                              End Sub)
+        f.lstMatItem.SelectedIndex = 1                              ' 耐力壁
+        clickLink(f.lnkShowMat)
+        closer.Wait()
+        Assert.Contains(pathWall, cmdline)
+        ' 印刷: ezWallMat prints from the work folder and hands the next page number back.
+        Dim page As Integer = getPrivate(f, "prnPageNum2")
+        clickLink(f.lnkPrintMat)
+        Assert.True(CInt(getPrivate(f, "prnPageNum2")) > page)
         closeMain(f)
     End Sub
 

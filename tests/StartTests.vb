@@ -28,4 +28,22 @@ Public Class StartTests
         key.Close()
     End Sub
 
+    <Fact>
+    Sub ExitWithChangesAsksToSave()
+        Dim f = newModel()
+        pick(f.lvBeam, "G1")
+        clickNode(f, 0, 0) : clickNode(f, 1, 0)          ' an unsaved change
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "ezwexit.ezw")
+        File.Delete(path)
+        Dim answer As String = "Cancel"
+        Dim t = answerModal(Function(m) answerFileDialog(m, path, "Save") OrElse (m.Text = "確認" AndAlso pressButton(m, answer)))
+        f.mnuEnd.PerformClick()
+        Assert.False(f.IsDisposed)                       ' キャンセル keeps the window
+        answer = "Yes"
+        f.Close()
+        t.Stop()
+        Assert.True(f.IsDisposed)                        ' はい saves, then the window closes
+        Assert.True(File.Exists(path))
+    End Sub
+
 End Class
