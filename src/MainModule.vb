@@ -350,6 +350,7 @@ Module MainModule
     Sub initSubBeamList(ByVal index As Integer)
         ReDim Preserve listSubBeam(index)
         ReDim listSubBeam(index).dati(9)
+        listSubBeam(index).name = ""
         listSubBeam(index).used = 0
     End Sub
 

@@ -234,6 +234,7 @@ Partial Public Class frmMain
         initWallList(0)
         initLoadList(0)
         ReDim listSlab(0)
+        listSlab(0).name = ""
         initSubBeamList(0)
         initSlabSetList(0)
         initUserLoadList(0)

@@ -46,6 +46,10 @@ Public Class CanvasTests
     <Fact>
     Sub CantileverBeamsCarryACantileverSlab()
         Dim f = newModel()
+        listSlabSet(2).dati(7) = 0                       ' 先端小梁 なし: its name is drawn too
+        Dim crash As Exception = Nothing
+        Dim onCrash As Threading.ThreadExceptionEventHandler = Sub(s, e) crash = e.Exception
+        AddHandler Application.ThreadException, onCrash  ' a paint error (red cross) lands here
         pick(f.lvBeam, "G1")
         clickNode(f, 0, 0) : clickNode(f, 1, 0)
         pick(f.lvBeam, "CG1")
@@ -59,7 +63,10 @@ Public Class CanvasTests
         pick(f.lvSlabSet, "CF1")
         clickNode(f, 0, 0, 30, 30)
         Assert.Equal(2, plan(f)(0, 0, 15))
+        f.picCanvas.Refresh()
         closeMain(f)
+        RemoveHandler Application.ThreadException, onCrash
+        Assert.Null(crash)
     End Sub
 
     <Fact>

@@ -54,7 +54,8 @@ Module Helpers
     ''' <summary>Clicks the canvas at node (i, j) of the plan, offset by (dx, dy) pixels.</summary>
     Sub clickNode(f As frmMain, i As Integer, j As Integer, Optional dx As Integer = 0, Optional dy As Integer = 0)
         Dim vp(,,) As Integer = getPrivate(f, "viewPlan")
-        callPrivate(f, "picCanvas_MouseClick", f.picCanvas, New MouseEventArgs(MouseButtons.Left, 1, vp(i, j, 0) + dx, vp(i, j, 1) + dy, 0))
+        GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(
+            f.picCanvas, {New MouseEventArgs(MouseButtons.Left, 1, vp(i, j, 0) + dx, vp(i, j, 1) + dy, 0)})
     End Sub
 
     ''' <summary>Answers Mono's file dialog: types the path into its file-name box and presses the button.</summary>
