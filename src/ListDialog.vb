@@ -19,10 +19,11 @@ Module ListDialog
     End Function
 
     ''' <summary>
-    ''' An entry placed on the plan (used > 0) cannot be deleted. Shows the error and returns False.
+    ''' An entry that listRefCount finds referenced cannot be deleted: list is the place of its list
+    ''' there (0 大梁 to 6 追加荷重), index the entry. Shows the error and returns False.
     ''' </summary>
-    Function checkUnused(ByVal used As Integer) As Boolean
-        If used > 0 Then
+    Function checkUnused(ByVal list As Integer, ByVal index As Integer) As Boolean
+        If listRefCount()(list)(index) > 0 Then
             showError("使用中のため削除できません")
             Return False
         End If

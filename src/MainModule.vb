@@ -866,6 +866,51 @@ Module MainModule
         sumUserLoadList = num
     End Function
 
+    ''' <summary>
+    ''' References to each entry of {大梁, 壁, 床荷重, スラブ, 小梁, 床組, 追加荷重}: from the placements
+    ''' in listFloor, slabs and sub-beams from the slab sets kept (used >= 0), loads from the slabs kept.
+    ''' </summary>
+    Function listRefCount() As Integer()()
+        Dim refBeam(listBeam.Count - 1) As Integer
+        Dim refWall(listWall.Count - 1) As Integer
+        Dim refLoad(listLoad.Count - 1) As Integer
+        Dim refSlab(listSlab.Count - 1) As Integer
+        Dim refSubBeam(listSubBeam.Count - 1) As Integer
+        Dim refSlabSet(listSlabSet.Count - 1) As Integer
+        Dim refUserLoad(listUserLoad.Count - 1) As Integer
+        Dim v As Integer
+
+        For k As Integer = 0 To listFloor.Count - 1
+            For i As Integer = 0 To maxAxis
+                For j As Integer = 0 To maxAxis
+                    For Each v In {0, 2, 11, 12, 13, 14}
+                        refBeam(listFloor(k).dati(i, j, v)) += 1
+                    Next
+                    refWall(listFloor(k).dati(i, j, 4)) += 1
+                    refWall(listFloor(k).dati(i, j, 5)) += 1
+                    For Each v In {6, 15, 16, 17, 18}
+                        refSlabSet(listFloor(k).dati(i, j, v)) += 1
+                    Next
+                    refUserLoad(listFloor(k).dati(i, j, 9)) += 1
+                    refUserLoad(listFloor(k).dati(i, j, 10)) += 1
+                Next
+            Next
+        Next
+        For i As Integer = 1 To listSlabSet.Count - 1
+            If listSlabSet(i).used >= 0 Then
+                For v = 4 To 6
+                    refSlab(listSlabSet(i).dati(v)) += 1
+                Next
+                refSubBeam(listSlabSet(i).dati(7)) += 1
+                refSubBeam(listSlabSet(i).dati(8)) += 1
+            End If
+        Next
+        For i As Integer = 1 To listSlab.Count - 1
+            If listSlab(i).used >= 0 Then refLoad(listSlab(i).loadIndex) += 1
+        Next
+        Return {refBeam, refWall, refLoad, refSlab, refSubBeam, refSlabSet, refUserLoad}
+    End Function
+
     ' 平面計画を作成する
     Function makeFrameData(ByVal target As Integer, ByRef frame(,,) As Integer) As Integer
         Dim i, ix As Integer

@@ -101,7 +101,7 @@ Public Class frmBeamList
     End Sub
 
     Private Sub btnDelete_Click(sender As Object, e As EventArgs) Handles btnDelete.Click
-        If Not checkUnused(listBeam(cur).used) Then Exit Sub
+        If Not checkUnused(0, cur) Then Exit Sub
         listBeam(cur).used = -1
         initLv(0)
     End Sub

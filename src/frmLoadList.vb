@@ -134,7 +134,7 @@ Public Class frmLoadList
     End Sub
 
     Private Sub btnDelete_Click(sender As Object, e As EventArgs) Handles btnDelete.Click
-        If Not checkUnused(listLoad(cur).used) Then Exit Sub
+        If Not checkUnused(2, cur) Then Exit Sub
         listLoad(cur).used = -1
         initLv(0)
     End Sub
@@ -158,7 +158,7 @@ Public Class frmLoadList
     End Sub
 
     Private Sub btnSlabDelete_Click(sender As Object, e As EventArgs) Handles btnSlabDelete.Click
-        If Not checkUnused(listSlab(curSlab).used) Then Exit Sub
+        If Not checkUnused(3, curSlab) Then Exit Sub
         listSlab(curSlab).used = -1
         initSlabLv(0)
     End Sub

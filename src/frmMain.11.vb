@@ -40,6 +40,8 @@ Partial Public Class frmMain
     Private Sub editList(ByVal fr As Form, ByVal keep As Func(Of String, Integer, Integer),
                          Optional ByVal lvInit As Action = Nothing,
                          Optional ByVal keep2 As Func(Of String, Integer, Integer) = Nothing)
+        ' The plan being edited is stored first so the delete checks see the current placements.
+        If isPlanView Then putPlanData()
         Dim n As Integer = keep(pathList1, 0)
         Dim n2 As Integer = If(keep2 Is Nothing, 0, keep2(pathList2, 0))
         Using fr

@@ -207,54 +207,18 @@ Partial Public Class frmMain
     '== 配置と他のリストから参照されていないリストを削除 (used = -1). 戻り値は削除数
     '   {大梁, 壁, 床荷重, スラブ, 小梁, 床組, 追加荷重}
     Private Function listCleanup() As Integer()
-        Dim refBeam(listBeam.Count - 1) As Integer
-        Dim refWall(listWall.Count - 1) As Integer
-        Dim refLoad(listLoad.Count - 1) As Integer
-        Dim refSlab(listSlab.Count - 1) As Integer
-        Dim refSubBeam(listSubBeam.Count - 1) As Integer
-        Dim refSlabSet(listSlabSet.Count - 1) As Integer
-        Dim refUserLoad(listUserLoad.Count - 1) As Integer
-        Dim v As Integer
-
-        For k As Integer = 0 To listFloor.Count - 1
-            For i As Integer = 0 To maxAxis
-                For j As Integer = 0 To maxAxis
-                    For Each v In {0, 2, 11, 12, 13, 14}
-                        refBeam(listFloor(k).dati(i, j, v)) += 1
-                    Next
-                    refWall(listFloor(k).dati(i, j, 4)) += 1
-                    refWall(listFloor(k).dati(i, j, 5)) += 1
-                    For Each v In {6, 15, 16, 17, 18}
-                        refSlabSet(listFloor(k).dati(i, j, v)) += 1
-                    Next
-                    refUserLoad(listFloor(k).dati(i, j, 9)) += 1
-                    refUserLoad(listFloor(k).dati(i, j, 10)) += 1
-                Next
-            Next
-        Next
-
+        Dim ref()() As Integer = listRefCount()
         Dim del(6) As Integer
-        del(0) = deleteUnused(refBeam, Function(i) listBeam(i).used, Sub(i) listBeam(i).used = -1)
-        del(1) = deleteUnused(refWall, Function(i) listWall(i).used, Sub(i) listWall(i).used = -1)
-        del(5) = deleteUnused(refSlabSet, Function(i) listSlabSet(i).used, Sub(i) listSlabSet(i).used = -1)
-        del(6) = deleteUnused(refUserLoad, Function(i) listUserLoad(i).used, Sub(i) listUserLoad(i).used = -1)
+        del(0) = deleteUnused(ref(0), Function(i) listBeam(i).used, Sub(i) listBeam(i).used = -1)
+        del(1) = deleteUnused(ref(1), Function(i) listWall(i).used, Sub(i) listWall(i).used = -1)
+        del(5) = deleteUnused(ref(5), Function(i) listSlabSet(i).used, Sub(i) listSlabSet(i).used = -1)
+        del(6) = deleteUnused(ref(6), Function(i) listUserLoad(i).used, Sub(i) listUserLoad(i).used = -1)
         ' Slabs and sub-beams are referenced only by the slab sets kept, and loads only by the
-        ' slabs kept.
-        For i As Integer = 1 To listSlabSet.Count - 1
-            If listSlabSet(i).used >= 0 Then
-                For v = 4 To 6
-                    refSlab(listSlabSet(i).dati(v)) += 1
-                Next
-                refSubBeam(listSlabSet(i).dati(7)) += 1
-                refSubBeam(listSlabSet(i).dati(8)) += 1
-            End If
-        Next
-        del(3) = deleteUnused(refSlab, Function(i) listSlab(i).used, Sub(i) listSlab(i).used = -1)
-        del(4) = deleteUnused(refSubBeam, Function(i) listSubBeam(i).used, Sub(i) listSubBeam(i).used = -1)
-        For i As Integer = 1 To listSlab.Count - 1
-            If listSlab(i).used >= 0 Then refLoad(listSlab(i).loadIndex) += 1
-        Next
-        del(2) = deleteUnused(refLoad, Function(i) listLoad(i).used, Sub(i) listLoad(i).used = -1)
+        ' slabs kept, so they are counted again after the deletes before them.
+        ref = listRefCount()
+        del(3) = deleteUnused(ref(3), Function(i) listSlab(i).used, Sub(i) listSlab(i).used = -1)
+        del(4) = deleteUnused(ref(4), Function(i) listSubBeam(i).used, Sub(i) listSubBeam(i).used = -1)
+        del(2) = deleteUnused(listRefCount()(2), Function(i) listLoad(i).used, Sub(i) listLoad(i).used = -1)
         Return del
     End Function
 

@@ -136,7 +136,7 @@ Public Class frmSlabSetList
     End Sub
 
     Private Sub btnDelete_Click(sender As Object, e As EventArgs) Handles btnDelete.Click
-        If Not checkUnused(listSlabSet(cur).used) Then Exit Sub
+        If Not checkUnused(5, cur) Then Exit Sub
         listSlabSet(cur).used = -1
         initLv(0)
     End Sub

@@ -73,7 +73,7 @@ Public Class frmSubBeamList
     End Sub
 
     Private Sub btnDelete_Click(sender As Object, e As EventArgs) Handles btnDelete.Click
-        If Not checkUnused(listSubBeam(cur).used) Then Exit Sub
+        If Not checkUnused(4, cur) Then Exit Sub
         listSubBeam(cur).used = -1
         initLv(0)
     End Sub

@@ -105,7 +105,7 @@ Public Class frmUserLoadList
     End Sub
 
     Private Sub btnDelete_Click(sender As Object, e As EventArgs) Handles btnDelete.Click
-        If Not checkUnused(listUserLoad(cur).used) Then Exit Sub
+        If Not checkUnused(6, cur) Then Exit Sub
         listUserLoad(cur).used = -1
         initLv(0)
     End Sub

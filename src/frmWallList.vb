@@ -100,7 +100,7 @@ Public Class frmWallList
     End Sub
 
     Private Sub btnDelete_Click(sender As Object, e As EventArgs) Handles btnDelete.Click
-        If Not checkUnused(listWall(cur).used) Then Exit Sub
+        If Not checkUnused(1, cur) Then Exit Sub
         listWall(cur).used = -1
         initLv(0)
     End Sub

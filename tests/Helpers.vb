@@ -58,6 +58,12 @@ Module Helpers
             f.picCanvas, {New MouseEventArgs(MouseButtons.Left, 1, vp(i, j, 0) + dx, vp(i, j, 1) + dy, 0)})
     End Sub
 
+    ''' <summary>Clicks a link label: raises its own LinkClicked for its first link.</summary>
+    Sub clickLink(lnk As LinkLabel)
+        GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(
+            lnk, {New LinkLabelLinkClickedEventArgs(lnk.Links(0))})
+    End Sub
+
     ''' <summary>Answers Mono's file dialog: types the path into its file-name box and presses the button.</summary>
     Function answerFileDialog(m As Form, filePath As String, buttonText As String) As Boolean
         Dim boxes = allControls(m).FindAll(Function(c) c.GetType() Is GetType(ComboBox))

@@ -19,7 +19,7 @@ Public Class ListTests
                                    boxes += 1
                                    Return pressButton(x, "OK")
                                End Function)
-        callPrivate(f, link & "_LinkClicked", Nothing, Nothing)
+        clickLink(CType(f.Controls.Find(link, True)(0), LinkLabel))
         tDlg.Stop()
         tMsg.Stop()
         Return boxes
@@ -193,21 +193,52 @@ Public Class ListTests
 
     <Fact>
     Sub DeletingAnEntryInUseIsRefused()
-        Dim f = startMain()
-        addBeam("G1", 1)
-        addBeam("G2", 0)
+        Dim f = newModel()
+        pick(f.lvBeam, "G1")
+        clickNode(f, 0, 0) : clickNode(f, 1, 0)          ' on the plan being edited
         Dim boxes = openList(Of frmBeamList)(f, "lnkBeamList",
             Sub(d)
-                d.lvList.Items(0).Selected = True
-                d.btnDelete.PerformClick()
-                d.lvList.Items(1).Selected = True
-                d.btnDelete.PerformClick()
+                pick(d.lvList, "G1") : d.btnDelete.PerformClick()
+                pick(d.lvList, "CG1") : d.btnDelete.PerformClick()
                 d.btnOk.PerformClick()
             End Sub)
         Assert.Equal(1, boxes)
         Assert.Equal({1, -1}, {listBeam(1).used, listBeam(2).used})
         Assert.Equal("梁なし,G1", lvNames(f.lvBeam))
+        closeMain(f)
+    End Sub
+
+    <Fact>
+    Sub LoadUsedByASlabIsRefused()
+        Dim f = startMain()
+        Dim boxes = openList(Of frmLoadList)(f, "lnkLoadList",
+            Sub(d)
+                d.txtName.Text = "住居" : d.btnAdd.PerformClick()
+                d.txtSlabName.Text = "S1" : d.cboSlabLoad.SelectedIndex = 1 : d.btnSlabAdd.PerformClick()
+                d.btnDelete.PerformClick()               ' 住居 is still selected
+                d.btnOk.PerformClick()
+            End Sub)
+        Assert.Equal(1, boxes)
+        Assert.Equal(0, listLoad(1).used)
         f.Dispose()
+    End Sub
+
+    <Fact>
+    Sub BeamIsDeletedAfterAllPlacementsAre()
+        Dim f = newModel()
+        pick(f.lvBeam, "G1")
+        clickNode(f, 0, 0) : clickNode(f, 1, 0)
+        Dim t = answerModal(Function(m) pressButton(m, "Yes") OrElse pressButton(m, "はい"))
+        f.mnuDelAll.PerformClick()
+        t.Stop()
+        Dim boxes = openList(Of frmBeamList)(f, "lnkBeamList",
+            Sub(d)
+                pick(d.lvList, "G1") : d.btnDelete.PerformClick()
+                d.btnOk.PerformClick()
+            End Sub)
+        Assert.Equal(0, boxes)
+        Assert.Equal(-1, listBeam(1).used)
+        closeMain(f)
     End Sub
 
 End Class
