@@ -679,7 +679,7 @@ Public Class frmSubMemb
                                         ly = listBeam(listFloor(nz).dati(ni, nj, 13 + i)).dati(20)
                                     End If
                                     If ly > 0 Then
-                                        beamCantiX(listSlabSet(listFloor(nz).dati(ni, nj, 15 + i)).dati(4), ly, nz, ni, ni + listFloor(nz).dati(ni, nj, 1), nj, i)
+                                        beamCantiX(listFloor(nz).dati(ni, nj, 15 + i), ly, nz, ni, ni + listFloor(nz).dati(ni, nj, 1), nj, i)
                                     End If
                                 End If
                             Next
@@ -696,7 +696,7 @@ Public Class frmSubMemb
                                         lx = listBeam(listFloor(nz).dati(ni, nj, 11 + i)).dati(20)
                                     End If
                                     If lx > 0 Then
-                                        beamCantiY(listSlabSet(listFloor(nz).dati(ni, nj, 17 + i)).dati(4), lx, nz, ni, nj, nj + listFloor(nz).dati(ni, nj, 3), i)
+                                        beamCantiY(listFloor(nz).dati(ni, nj, 17 + i), lx, nz, ni, nj, nj + listFloor(nz).dati(ni, nj, 3), i)
                                     End If
                                 End If
                             Next

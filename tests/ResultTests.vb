@@ -82,7 +82,7 @@ Public Class ResultTests
         callPrivate(f, "setPosFrame")
         callPrivate(f, "setScale")
         Dim t = answerModal(Function(m) pressButton(m, "OK"))   ' an error box must not hang the test
-        callPrivate(f, "btnCalc_Click", f.btnCalc, EventArgs.Empty)
+        f.btnCalc.PerformClick()
         t.Stop()
         Assert.Equal(2, CInt(getPrivate(f, "calcDone")))
         Assert.Equal(" 計算が終了しました", f.lvInfo.Items(f.lvInfo.Items.Count - 1).Text)
@@ -178,18 +178,25 @@ Public Class ResultTests
         closeMain(f)
     End Sub
 
+    ''' <summary>
+    ''' CF1 on the -X edge between X1/Y1 and X1/Y2 on levels 2 and R: slab S2 (住宅, load 1) and
+    ''' tip beam B1.
+    ''' </summary>
+    Private Shared Sub addCantiSlab()
+        initSlabSetList(3) : listSlabSet(3).name = "CF1" : listSlabSet(3).type = 1
+        listSlabSet(3).dati(0) = 5 : listSlabSet(3).dati(4) = 2 : listSlabSet(3).dati(7) = 1
+        For k = 1 To 2
+            listFloor(k).dati(0, 1, maxAxis) = 2
+            listFloor(k).dati(0, 0, 17) = 3
+        Next
+    End Sub
+
     <Fact>
     Sub CantileverSlabTakesTheLoadOfItsSlab()
-        ' CF1 on the -X edge between X1/Y1 and X1/Y2 on levels 2 and R: slab S2 (住宅, load 1)
-        ' and tip beam B1. The slab's load, not the slab's own index, must be loaded.
+        ' The slab's load, not the slab's own index, must be loaded.
         Dim f = calcModel(Sub()
-                              initSlabSetList(3) : listSlabSet(3).name = "CF1" : listSlabSet(3).type = 1
-                              listSlabSet(3).dati(0) = 5 : listSlabSet(3).dati(4) = 2 : listSlabSet(3).dati(7) = 1
+                              addCantiSlab()
                               listLoad(1).dati(7) = 0                ' 住宅 takes no snow
-                              For k = 1 To 2
-                                  listFloor(k).dati(0, 1, maxAxis) = 2
-                                  listFloor(k).dati(0, 0, 17) = 3
-                              Next
                           End Sub)
         Dim withSlab = listCantiBeam(1).resf(0)
         Assert.Equal(0.0, listCantiBeam(1).resf(4))    ' no snow on the 住宅 slab
@@ -239,6 +246,29 @@ Public Class ResultTests
         ' sub-beam B1 of F1 carries slab S2 (住宅: 3.0 kN/m2)
         Assert.Equal("B1", x.SelectSingleNode("//Span[@Name]/@Name").Value)
         Assert.Equal("3.00", x.SelectSingleNode("//Val[@Name='w']").InnerText)
+        closeMain(f)
+    End Sub
+
+    <Fact>
+    Sub SubBeamExportHoldsTheTipSubBeam()
+        Dim f = calcModel(AddressOf addCantiSlab)
+        Dim beam = Path.Combine(Path.GetTempPath(), "ezwtip.r17.xml")
+        File.Delete(beam)
+        ' A timer does not tick while its own handler waits, so the inner windows have their own.
+        Dim tInner = answerModal(Function(m) answerFileDialog(m, beam, "Save") OrElse pressButton(m, "OK"))
+        Dim t = answerModal(Function(m)
+                                If TypeOf m IsNot frmSubMemb Then Return False
+                                CType(m, frmSubMemb).btnBeam.PerformClick()
+                                m.Close()
+                                Return True
+                            End Function)
+        clickLink(f.lnkSubMemb)
+        t.Stop()
+        tInner.Stop()
+        Dim x As New Xml.XmlDocument
+        x.Load(beam)
+        ' B1 at the tip of CF1 on levels 2 and R
+        Assert.Equal(2, x.SelectNodes("//Record[contains(Name, '片持梁先端')]").Count)
         closeMain(f)
     End Sub
 
