@@ -105,9 +105,9 @@ Module MatMain
                     s &= "  pw = " & r(7).ToString("0.00") & " %.  たわみ δ = " & r(48).ToString("0.0") & " mm.  L/δ = " & r(49).ToString("0") & vbCrLf
                 Case 1902
                     s &= "  t = " & m.datf(0) & " mm.  L = " & m.datf(1) & " mm.  pt = " & r(0).ToString("0.00") & " %" & vbCrLf
-                    s &= row("曲げ (+) M, Mr  kN･m", "0.0", r(8), r(12))
+                    s &= row("軸力 (+) N+Ne kN, Mr kN･m", "0.0", r(8), r(12))
                     s &= row("曲げ (+) 検定比", "0.00", r(13), r(14))
-                    s &= row("曲げ (-) M, Mr  kN･m", "0.0", r(16), r(20))
+                    s &= row("軸力 (-) N-Ne kN, Mr kN･m", "0.0", r(16), r(20))
                     s &= row("曲げ (-) 検定比", "0.00", r(21), r(22))
                     s &= row("せん断 Q, Qa  kN", "0.0", r(3), r(4))
                     s &= row("せん断 Q/Qa", "0.00", r(5))
