@@ -202,6 +202,19 @@ Public Class ResultTests
         closeMain(f)
     End Sub
 
+    ''' <summary>
+    ''' CF1 on the -X edge between X1/Y1 and X1/Y2 on levels 2 and R: slab S2 (住宅, load 1) and
+    ''' tip beam B1.
+    ''' </summary>
+    Private Shared Sub addCantiSlab()
+        initSlabSetList(3) : listSlabSet(3).name = "CF1" : listSlabSet(3).type = 1
+        listSlabSet(3).dati(0) = 5 : listSlabSet(3).dati(4) = 2 : listSlabSet(3).dati(7) = 1
+        For k = 1 To 2
+            listFloor(k).dati(0, 1, maxAxis) = 2
+            listFloor(k).dati(0, 0, 17) = 3
+        Next
+    End Sub
+
     <Fact>
     Sub StoreyOneTakesTheZoneFactor()
         Dim f = calcModel(Sub() shape.dati(3) = 90)     ' 地域係数 0.9
@@ -224,16 +237,10 @@ Public Class ResultTests
 
     <Fact>
     Sub CantileverSlabTakesTheLoadOfItsSlab()
-        ' CF1 on the -X edge between X1/Y1 and X1/Y2 on levels 2 and R: slab S2 (住宅, load 1)
-        ' and tip beam B1. The slab's load, not the slab's own index, must be loaded.
+        ' The slab's load, not the slab's own index, must be loaded.
         Dim f = calcModel(Sub()
-                              initSlabSetList(3) : listSlabSet(3).name = "CF1" : listSlabSet(3).type = 1
-                              listSlabSet(3).dati(0) = 5 : listSlabSet(3).dati(4) = 2 : listSlabSet(3).dati(7) = 1
+                              addCantiSlab()
                               listLoad(1).dati(7) = 0                ' 住宅 takes no snow
-                              For k = 1 To 2
-                                  listFloor(k).dati(0, 1, maxAxis) = 2
-                                  listFloor(k).dati(0, 0, 17) = 3
-                              Next
                           End Sub)
         Dim withSlab = listCantiBeam(1).resf(0)
         Assert.Equal(0.0, listCantiBeam(1).resf(4))    ' no snow on the 住宅 slab
@@ -263,7 +270,7 @@ Public Class ResultTests
 
     <Fact>
     Sub SlabAndSubBeamExportIsWellFormedXml()
-        Dim f = calcModel()
+        Dim f = calcModel(AddressOf addCantiSlab)
         Dim slab = Path.Combine(Path.GetTempPath(), "ezwtest.r01.xml")
         Dim beam = Path.Combine(Path.GetTempPath(), "ezwtest.r17.xml")
         File.Delete(slab) : File.Delete(beam)
@@ -293,6 +300,8 @@ Public Class ResultTests
         ' sub-beam B1 of F1 carries slab S2 (住宅: 3.0 kN/m2)
         Assert.Equal("B1", x.SelectSingleNode("//Span[@Name]/@Name").Value)
         Assert.Equal("3.00", x.SelectSingleNode("//Val[@Name='w']").InnerText)
+        ' B1 at the tip of CF1 on levels 2 and R
+        Assert.Equal(2, x.SelectNodes("//Record[contains(Name, '片持梁先端')]").Count)
         closeMain(f)
     End Sub
 
