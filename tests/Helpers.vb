@@ -88,10 +88,11 @@ Module Helpers
         Return pressButton(m, buttonText)
     End Function
 
-    ''' <summary>Closes the main window without the unsaved-changes prompt.</summary>
+    ''' <summary>Closes the main window, answering いいえ if it asks to save.</summary>
     Sub closeMain(f As frmMain)
-        f.GetType().GetField("saveChanged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, 0)
+        Dim t = answerModal(Function(m) m.Text = "確認" AndAlso pressButton(m, "No"))
         f.Close()
+        t.Stop()
     End Sub
 
     ' A 3 x 3 grid on three levels with a beam, a cantilever beam, a wall, a slab set, a

@@ -37,12 +37,13 @@ Public Class StartTests
         File.Delete(path)
         Dim answer As String = "Cancel"
         Dim t = answerModal(Function(m) answerFileDialog(m, path, "Save") OrElse (m.Text = "確認" AndAlso pressButton(m, answer)))
-        f.mnuEnd.PerformClick()
-        Assert.False(f.IsDisposed)                       ' キャンセル keeps the window
-        answer = "Yes"
         f.Close()
+        Dim keptOpen As Boolean = Not f.IsDisposed      ' キャンセル keeps the window
+        answer = "Yes"
+        If keptOpen Then f.mnuEnd.PerformClick()        ' はい saves, then the window closes
         t.Stop()
-        Assert.True(f.IsDisposed)                        ' はい saves, then the window closes
+        Assert.True(keptOpen)
+        Assert.True(f.IsDisposed)
         Assert.True(File.Exists(path))
     End Sub
 
