@@ -1,6 +1,7 @@
 Imports System.Linq
 
 Public Class BuildingTests
+    Inherits WindowTest
 
     ' Fills the building-information dialog: spans per direction (axes = spans + 1), then 完了.
     Private Function fillInfo(d As Form, xs() As Integer, ys() As Integer, zs() As Integer) As Boolean

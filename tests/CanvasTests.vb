@@ -1,4 +1,5 @@
 Public Class CanvasTests
+    Inherits WindowTest
 
     Private Function plan(f As frmMain) As Integer(,,)
         Return getPrivate(f, "plan")

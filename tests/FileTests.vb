@@ -1,4 +1,5 @@
 Public Class FileTests
+    Inherits WindowTest
 
     <Fact>
     Sub SaveAsOpenAndRecentBringTheModelBack()

@@ -2,6 +2,7 @@ Imports System.Drawing.Printing
 
 ' The report dialogs on their own; the jobs through frmMain's menus are tested with frmMain.
 Public Class FormsTests
+    Inherits WindowTest
 
     <Fact>
     Sub SetPrintWithoutResultsKeepsResultItems()

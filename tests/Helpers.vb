@@ -1,7 +1,11 @@
+Imports System.Linq
+
 ' Shared by the tests: runs the program's forms on the test thread and answers modal windows.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Module Helpers
+
+    Friend ReadOnly timers As New List(Of Timer)
 
     ''' <summary>
     ''' Starts a timer that, while the next modal call runs, hands each newly opened form to
@@ -11,6 +15,7 @@ Module Helpers
         Dim seen As New List(Of Form)
         For Each f As Form In Application.OpenForms : seen.Add(f) : Next
         Dim t As New Timer With {.Interval = 200}
+        timers.Add(t)
         AddHandler t.Tick, Sub()
                                Dim forms As New List(Of Form)
                                For Each f As Form In Application.OpenForms : forms.Add(f) : Next
@@ -138,3 +143,20 @@ Module Helpers
     End Function
 
 End Module
+
+''' <summary>
+''' Every test class: after each test, passed or failed, no answering timer runs on and no main
+''' window is left to ask a later test whether to save.
+''' </summary>
+Public MustInherit Class WindowTest
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each t In timers : t.Stop() : Next
+        timers.Clear()
+        For Each f In Application.OpenForms.OfType(Of frmMain)().ToList()
+            closeMain(f)
+        Next
+    End Sub
+
+End Class

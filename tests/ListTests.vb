@@ -1,5 +1,6 @@
 ' The member-list links of the main window and the dialogs they open.
 Public Class ListTests
+    Inherits WindowTest
 
     ''' <summary>
     ''' Clicks a list link of f; the dialog of type T is answered by fill, every message box with OK.

@@ -1,4 +1,5 @@
 Public Class MenuTests
+    Inherits WindowTest
 
     Private ReadOnly binDir As String = Path.GetDirectoryName(New Uri(GetType(MenuTests).Assembly.CodeBase).LocalPath) & "/"
 

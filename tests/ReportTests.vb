@@ -1,4 +1,5 @@
 Public Class ReportTests
+    Inherits WindowTest
 
     Private Function pdfPages(file As String) As Integer
         Dim p = Process.Start(New ProcessStartInfo("pdfinfo", """" & file & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})

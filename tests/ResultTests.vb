@@ -1,6 +1,7 @@
 ' Results after a calculation: the elevation views, the result window, the slab and sub-beam XML
 ' export and the ezWallMat stand-in.
 Public Class ResultTests
+    Inherits WindowTest
 
     ''' <summary>
     ''' X1-X3 (4000, 3000), Y1-Y2 (5000), levels 1, 2, R. Beams on all levels, walls on both

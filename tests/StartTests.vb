@@ -1,6 +1,7 @@
 Imports Microsoft.Win32
 
 Public Class StartTests
+    Inherits WindowTest
 
     <Fact>
     Sub MainWindowStartsAndCloses()
