@@ -47,11 +47,6 @@ Module Helpers
         Return res
     End Function
 
-    ''' <summary>Calls a private member of the form (a handler or a routine) by name.</summary>
-    Function callPrivate(f As Object, name As String, ParamArray args() As Object) As Object
-        Return f.GetType().GetMethod(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, args)
-    End Function
-
     Function getPrivate(f As Object, name As String) As Object
         Return f.GetType().GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
     End Function
@@ -100,27 +95,20 @@ Module Helpers
         t.Stop()
     End Sub
 
-    ' A 3 x 3 grid on three levels with a beam, a cantilever beam, a wall, a slab set, a
-    ' cantilever slab set and an additional load in the lists, as the dialogs would leave them.
+    ''' <summary>Where newModel opens its copy of the model, so a save goes there.</summary>
+    Friend ReadOnly modelPath As String = Path.Combine(Path.GetTempPath(), "ezwmodel.ezw")
+
+    ''' <summary>
+    ''' Starts the program and opens (開く) tests/data/model.ezw, made with the program's own dialogs:
+    ''' a 3 x 3 grid (6000, 5000) on three levels, beam G1, cantilever beam CG1, wall W1, slab S1,
+    ''' sub-beam B1, slab set F1 (S1), cantilever slab set CF1 (S1, tip B1) and additional load L1.
+    ''' </summary>
     Function newModel() As frmMain
         Dim f = startMain()
-        shape.xnum = 3 : shape.ynum = 3 : shape.znum = 3
-        For i As Integer = 0 To 2
-            shape.xname(i) = "X" & (i + 1) : shape.yname(i) = "Y" & (i + 1) : shape.zname(i) = CStr(i)
-            shape.xlen(i) = 6000 : shape.ylen(i) = 5000 : shape.zlen(i) = 3000
-        Next
-        initBeamList(1) : listBeam(1).name = "G1" : listBeam(1).dati(0) = 300 : listBeam(1).dati(1) = 600
-        initBeamList(2) : listBeam(2).name = "CG1" : listBeam(2).type = 1 : listBeam(2).dati(20) = 1500
-        initWallList(1) : listWall(1).name = "W1" : listWall(1).dati(9) = 180
-        ReDim Preserve listSlab(1) : listSlab(1).name = "S1"
-        initSubBeamList(1) : listSubBeam(1).name = "B1"
-        initSlabSetList(1) : listSlabSet(1).name = "F1" : listSlabSet(1).dati(4) = 1 : listSlabSet(1).dati(9) = 1
-        initSlabSetList(2) : listSlabSet(2).name = "CF1" : listSlabSet(2).type = 1 : listSlabSet(2).dati(0) = 5
-        listSlabSet(2).dati(4) = 1 : listSlabSet(2).dati(7) = 1
-        initUserLoadList(1) : listUserLoad(1).name = "L1" : listUserLoad(1).type = 2
-        For Each m In {"setPosPlan", "setPosFrame", "setScale", "initTarget", "initBeamLv", "initWallLv", "initSlabSetLv", "initUserLoadLv"}
-            callPrivate(f, m)
-        Next
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data", "model.ezw"), modelPath, True)
+        Dim t = answerModal(Function(m) answerFileDialog(m, modelPath, "Open"))
+        f.btnOpen.PerformClick()
+        t.Stop()
         Return f
     End Function
 

@@ -34,10 +34,9 @@ Public Class StartTests
         Dim f = newModel()
         pick(f.lvBeam, "G1")
         clickNode(f, 0, 0) : clickNode(f, 1, 0)          ' an unsaved change
-        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "ezwexit.ezw")
-        File.Delete(path)
+        File.Delete(modelPath)                           ' the file the model came from
         Dim answer As String = "Cancel"
-        Dim t = answerModal(Function(m) answerFileDialog(m, path, "Save") OrElse (m.Text = "確認" AndAlso pressButton(m, answer)))
+        Dim t = answerModal(Function(m) m.Text = "確認" AndAlso pressButton(m, answer))
         f.Close()
         Dim keptOpen As Boolean = Not f.IsDisposed      ' キャンセル keeps the window
         answer = "Yes"
@@ -45,7 +44,7 @@ Public Class StartTests
         t.Stop()
         Assert.True(keptOpen)
         Assert.True(f.IsDisposed)
-        Assert.True(File.Exists(path))
+        Assert.True(File.Exists(modelPath))
     End Sub
 
 End Class
