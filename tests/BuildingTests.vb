@@ -24,7 +24,7 @@ Public Class BuildingTests
         Dim t = answerModal(Function(d) fillInfo(d, {6000, 5000, 6000}, {5000, 5000}, {3000, 3000}))
         f.mnuNew.PerformClick()
         t.Stop()
-        Assert.Equal(4, shape.xnum)                      ' a failed 新規作成 must not leave later boxes waiting
+        Assert.Equal(3, f.cboTarget.Items.Count)         ' a failed 新規作成 must not leave later boxes waiting
         Return f
     End Function
 

@@ -109,6 +109,7 @@ Module Helpers
         Dim t = answerModal(Function(m) answerFileDialog(m, modelPath, "Open"))
         f.btnOpen.PerformClick()
         t.Stop()
+        Assert.Equal(3, f.cboTarget.Items.Count)         ' a failed 開く must not leave later boxes waiting
         Return f
     End Function
 
