@@ -113,6 +113,17 @@ Public Class ResultTests
         Return bmp
     End Function
 
+    ''' <summary>How many of every other pixel in both directions differ between two drawings.</summary>
+    Private Shared Function pixelsDiffer(a As Bitmap, b As Bitmap) As Integer
+        Dim differ = 0
+        For x = 0 To a.Width - 1 Step 2
+            For y = 0 To a.Height - 1 Step 2
+                If a.GetPixel(x, y) <> b.GetPixel(x, y) Then differ += 1
+            Next
+        Next
+        Return differ
+    End Function
+
     <Fact>
     Sub CalculationWithoutFloorAreaReportsAnError()
         Dim f = newModel()                               ' beams but no slabs: no floor area
@@ -151,14 +162,7 @@ Public Class ResultTests
                 listWallBeam(i).resf(k) = 0
             Next
         Next
-        Dim after = draw(f)
-        Dim differ = 0
-        For x = 0 To before.Width - 1 Step 2
-            For y = 0 To before.Height - 1 Step 2
-                If before.GetPixel(x, y) <> after.GetPixel(x, y) Then differ += 1
-            Next
-        Next
-        Assert.True(differ > 20)
+        Assert.True(pixelsDiffer(before, draw(f)) > 20)
         closeMain(f)
     End Sub
 
@@ -168,14 +172,7 @@ Public Class ResultTests
         f.radResult6.Checked = True
         Dim plus = draw(f)
         f.chkMoment.Checked = True
-        Dim minus = draw(f)
-        Dim differ = 0
-        For x = 0 To plus.Width - 1 Step 2
-            For y = 0 To plus.Height - 1 Step 2
-                If plus.GetPixel(x, y) <> minus.GetPixel(x, y) Then differ += 1
-            Next
-        Next
-        Assert.True(differ > 50)
+        Assert.True(pixelsDiffer(plus, draw(f)) > 50)
         closeMain(f)
     End Sub
 
