@@ -156,10 +156,9 @@ Public Class TPrint
                     Case Else
                         prnContents(index) = 1   '単頁
                 End Select
-                ' First and last are recorded for every ticked item, even when its count comes out
-                ' as 0.
-                If firstContents < 0 Then firstContents = index
-                lastContents = index
+                ' First and last are recorded only for items that have something to print.
+                If firstContents < 0 And prnContents(index) <> 0 Then firstContents = index
+                If prnContents(index) <> 0 Then lastContents = index
             End If
         Next
         curContents = firstContents

@@ -67,6 +67,42 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Sub TickedItemsWithNothingToPrintAreSkipped()
+        ' No sub-beams: 7 (小梁リスト) and 8 (床組リスト) preview the pages of 8 alone. 19 alone,
+        ' with 地反力の計算 off, has nothing to print.
+        Dim f = ResultTests.calcModel(Sub()
+                                          listSlabSet(1).dati(0) = 0 : listSlabSet(1).dati(7) = 0
+                                          ReDim Preserve listSubBeam(0)
+                                      End Sub)
+        Dim items As New List(Of Integer)
+        AddHandler f.PrintDocument1.QueryPageSettings, Sub() items.Add(CInt(getPrivate(getPrivate(f, "printing"), "curContents")))
+        Dim ticked() As String = Nothing, errors = 0
+        Dim t = answerModal(Function(m)
+                                If TypeOf m Is frmSetPrint Then
+                                    For Each c In allControls(m)
+                                        If TypeOf c Is CheckBox Then CType(c, CheckBox).Checked = ticked.Contains(c.Name)
+                                    Next
+                                    Return pressButton(m, "プレビュー")
+                                End If
+                                If TypeOf m Is frmPreview AndAlso prnPageCount <> 0 AndAlso errors = 0 Then Return False
+                                If Not TypeOf m Is frmPreview Then errors += 1
+                                m.Close()
+                                Return True
+                            End Function)
+        ticked = {"chkItem7", "chkItem8"}
+        f.btnPrnStyle.PerformClick()
+        Assert.Equal({8}, items.Distinct().ToArray())
+        Assert.Equal(0, errors)
+        items.Clear()
+        ticked = {"chkItem19"}
+        f.btnPrnStyle.PerformClick()
+        t.Stop()
+        Assert.Empty(items)
+        Assert.Equal(1, errors)         ' 印刷する項目がありません
+        closeMain(f)
+    End Sub
+
+    <Fact>
     Sub PreviewAfterPrintDrawsIntoThePreview()
         ' プレビュー, 印刷 and OK, then プレビュー again: the second preview must not go to the printer.
         Dim f = newModel()
