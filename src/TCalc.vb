@@ -1154,7 +1154,7 @@ Public Class TCalc
         If snow <= 0 Then
             Dim tload() As Double
             ' Self-weight of the splitting beam, half to each end.
-            tload = loadSubBeam(numz, idBeam1, ly)
+            tload = loadSubBeam(numz, idBeam1, lx)
             backSumX += tload(0)
             frontSumX += tload(1)
 

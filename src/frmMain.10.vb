@@ -90,8 +90,8 @@ Partial Public Class frmMain
         setScale()
         setStatus()
         initStatusBar()
-        picCanvas.Refresh()
         setChanged(1)
+        picCanvas.Refresh()
 
     End Sub
 

@@ -234,6 +234,44 @@ Public Class ResultTests
     End Sub
 
     <Fact>
+    Sub SubBeamWeighsItsOwnSpan()
+        ' F1's sub-beam B1 in the 4000 x 5000 panel on level 2 spans 4.0 m along X, 5.0 m along Y.
+        Dim weight = Function(kind As Integer, slabType As Integer)
+                         Dim f = calcModel(Sub()
+                                               listSlabSet(1).dati(0) = kind : listSlabSet(1).dati(9) = slabType
+                                           End Sub)
+                         Dim row = resultRows(f, Function(r) r.radWeight).Find(Function(c) c(1) = "小梁の重量")
+                         closeMain(f)
+                         Return CDbl(row(2))
+                     End Function
+        Assert.InRange(weight(1, 2) / 4.0 - weight(3, 5) / 5.0, -0.03, 0.03)   ' X方向小梁, Y方向小梁 per metre
+    End Sub
+
+    <Fact>
+    Sub BuildingInformationLeavesNoResultsDrawn()
+        ' 地震時の応力, then 建物の基本情報 → 完了 with a new storey height: the canvas's last drawing
+        ' is the frame without results.
+        Dim f = calcModel()
+        f.radResult6.Checked = True
+        Dim painted As Bitmap = Nothing, drawing = False
+        AddHandler f.picCanvas.Paint, Sub()
+                                          If drawing Then Return
+                                          drawing = True : painted = draw(f) : drawing = False
+                                      End Sub
+        Dim t = answerModal(Function(d)
+                                Dim fr = TryCast(d, frmBldInfo)
+                                If fr Is Nothing Then Return False
+                                fr.dgvZ.Rows(0).Cells(1).Value = "3200"
+                                fr.btnOk.PerformClick()
+                                Return True
+                            End Function)
+        f.mnuBldInfo.PerformClick()
+        t.Stop()
+        Assert.Equal(0, pixelsDiffer(painted, draw(f)))
+        closeMain(f)
+    End Sub
+
+    <Fact>
     Sub CantileverSlabTakesTheLoadOfItsSlab()
         ' The slab's load, not the slab's own index, must be loaded.
         Dim f = calcModel(Sub()
