@@ -71,7 +71,7 @@ Public Class ReportTests
         ' No sub-beams: 7 (小梁リスト) and 8 (床組リスト) preview the pages of 8 alone. 19 alone,
         ' with 地反力の計算 off, has nothing to print.
         Dim f = ResultTests.calcModel(Sub()
-                                          listSlabSet(1).dati(0) = 0 : listSlabSet(1).dati(7) = 0
+                                          listSlabSet(1).dati(0) = 0 : listSlabSet(1).dati(7) = 0 : listSlabSet(1).dati(9) = 1
                                           ReDim Preserve listSubBeam(0)
                                       End Sub)
         Dim items As New List(Of Integer)
