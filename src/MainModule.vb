@@ -661,9 +661,9 @@ Module MainModule
 
     ' 符号順にならべかえる
     Function sortBeamName() As String()
-        ' Returns the sorted names of entries from index 1 with used of 0 or more. Returns Nothing
-        ' when the list holds only index 0.
-        Dim buf As String() = Nothing
+        ' Returns the sorted names of entries from index 1 with used of 0 or more, none when all
+        ' are removed. Returns Nothing when the list holds only index 0.
+        Dim buf As String() = {}
         Dim num As Integer = 0
         Dim i As Integer
 
@@ -687,7 +687,7 @@ Module MainModule
     ''' Same selection as sortBeamName, for walls.
     ''' </summary>
     Function sortWallName() As String()
-        Dim buf As String() = Nothing
+        Dim buf As String() = {}
         Dim num As Integer = 0
         Dim i As Integer
 
@@ -708,7 +708,7 @@ Module MainModule
     End Function
 
     Function sortSubBeamName() As String()
-        Dim buf As String() = Nothing
+        Dim buf As String() = {}
         Dim num As Integer = 0
         Dim i As Integer
 
@@ -729,7 +729,7 @@ Module MainModule
     End Function
 
     Function sortSlabName() As String()
-        Dim buf As String() = Nothing
+        Dim buf As String() = {}
         Dim num As Integer = 0
         Dim i As Integer
 
@@ -750,7 +750,7 @@ Module MainModule
     End Function
 
     Function sortSlabSetName() As String()
-        Dim buf As String() = Nothing
+        Dim buf As String() = {}
         Dim num As Integer = 0
         Dim i As Integer
 
@@ -771,7 +771,7 @@ Module MainModule
     End Function
 
     Function sortUserLoadName() As String()
-        Dim buf As String() = Nothing
+        Dim buf As String() = {}
         Dim num As Integer = 0
         Dim i As Integer
 
@@ -993,9 +993,8 @@ Module MainModule
     ' １つのゾーンの位置と情報を取得
     Function getOneZone(ByVal target As Integer, ByVal floor As Integer, ByVal n As Integer) As Integer()
         ' Zone n, counted from 1, sits in zoneInfo slots 6*(n-1)+1 to 6*n, and slot 0 holds the
-        ' zone count. zone(0) adds the widths of zones 1 to n, so it includes zone n's own width.
-        ' With posFrame 100 and widths 30 and 40, n = 2 gives 170, while getAllZone stores 130 as
-        ' that zone's position.
+        ' zone count. zone(0) adds the widths of zones 1 to n - 1, the start of zone n as in
+        ' getAllZone: with posFrame 100 and widths 30 and 40, n = 2 gives 130.
         Dim zone(6) As Integer
         Dim pos As Integer
         Dim i As Integer
@@ -1005,7 +1004,7 @@ Module MainModule
         Next i
 
         pos = posFrame(target, 0)
-        For i = 0 To n - 1
+        For i = 0 To n - 2
             pos += zoneInfo(target, floor, 6 * i + 1)
         Next
 
@@ -1665,6 +1664,7 @@ Module MainModule
                 ' same start error.
                 ps = System.Diagnostics.Process.Start(path, buf)
                 ps.WaitForExit()
+                ps.Dispose()
                 '終了するまで待機する
             Catch ex As System.Exception
                 showError("プログラムの起動に失敗しました")

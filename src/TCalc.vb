@@ -550,8 +550,8 @@ Public Class TCalc
 
 
         If target > -1 Then
-            ' The point on the chosen frame is grid index num of that frame.
-            Dim pos0 As Integer = posFrame(target, num)
+            ' The point on a crossing frame is its grid index num; a frame chosen directly takes pos.
+            Dim pos0 As Integer = If(frame = 0, posFrame(target, num), pos)
 
             Dim ar(,) As Integer = Nothing
             Dim nx As Integer
@@ -830,7 +830,6 @@ Public Class TCalc
                             loadOneSlabSet(iz, ix, iy, listFloor(iz).dati(ix, iy, 7), listFloor(iz).dati(ix, iy, 8), listFloor(iz).dati(ix, iy, 6), snow)
                         Else
                             loadOneSlab2(iz, ix, iy, listFloor(iz).dati(ix, iy, 7), listFloor(iz).dati(ix, iy, 8), listFloor(iz).dati(ix, iy, 6), snow)
-                            Exit For
                         End If
                     End If
                 Next iy
@@ -1405,17 +1404,17 @@ Public Class TCalc
             If dir <= 2 Then
                 ' The edge load lying along the crossing frame goes to that frame's main beam.
                 loadProvide(shape.ynum + x, fl, y, y + listFloor(numz).dati(x, y, 3), loadyc, num_loadyc, snow)
-                loadbyc = loadSubBeam(numz, listSlabSet(idSlab).dati(7), lb, 0)
+                loadbyc = If(snow = 0, loadSubBeam(numz, listSlabSet(idSlab).dati(7), lb, 0), {0.0, 0.0})
                 Dim pitch As Double = 0.001 * la
                 ' Each cantilever carries its whole side edge, with the resultant at mid-length,
                 ' plus half the tip edge and half the tip beam at the tip. With la 1500, side 4,
                 ' tip edge 6 and tip-beam half 1, the moment is 0.5 × 4 × 1.5 + (3 + 1) × 1.5 = 9
-                ' and the shear is 4 + 3 + 1 = 8.
+                ' and the shear is 4 + 3 + 1 = 8. The tip beam's own weight is not snow.
                 sax = 0.5 * sum * pitch + (0.5 * sumc + loadbyc(0)) * pitch
                 sav = sum + 0.5 * sumc + loadbyc(0)
             Else
                 loadProvide(y, fl, x, x + listFloor(numz).dati(x, y, 1), loadx, num_loadx, snow)
-                loadbyc = loadSubBeam(numz, listSlabSet(idSlab).dati(7), la, 0)
+                loadbyc = If(snow = 0, loadSubBeam(numz, listSlabSet(idSlab).dati(7), la, 0), {0.0, 0.0})
                 Dim pitch As Double = 0.001 * lb
                 sax = 0.5 * sumc * pitch + (0.5 * sum + loadbyc(0)) * pitch
                 sav = sumc + 0.5 * sum + loadbyc(0)
@@ -3216,7 +3215,7 @@ Public Class TCalc
                 For n = 1 To ix
                     If zone(n, 2) = 1 Then
                         idw = zone(n, 5)
-                        Dim tlen As Double = 0.001 * (listWallBeam(idw).dati(2) + listWallBeam(idw).dati(6) + listWallBeam(idw).dati(7))
+                        Dim tlen As Double = 0.001 * listWallBeam(idw).dati(2)
                         ' Beam shear = sum of end moments divided by the same length that
                         ' stiffBeam uses.
                         listWallBeam(idw).resf(12) = (listWallBeam(idw).resf(10) + listWallBeam(idw).resf(11)) / tlen
@@ -3238,7 +3237,7 @@ Public Class TCalc
                         Dim idb2 As Integer = listWallCol(idw).dati(5)
                         Dim sumq As Double = 0
                         ' The left beam's shear adds and the right beam's subtracts; the column
-                        ' below also gets this storey's sum.
+                        ' below also gets this column's total, which holds the storeys above.
                         If idb1 > 0 Then
                             sumq += listWallBeam(idb1).resf(12)
                         End If
@@ -3247,7 +3246,7 @@ Public Class TCalc
                         End If
                         listWallCol(idw).resf(6) += sumq
                         If listWallCol(idw).dati(8) > 0 Then
-                            listWallCol(listWallCol(idw).dati(8)).resf(6) += sumq
+                            listWallCol(listWallCol(idw).dati(8)).resf(6) += listWallCol(idw).resf(6)
                         End If
                     End If
                 Next n
@@ -3282,7 +3281,7 @@ Public Class TCalc
     Private Function stiffBeam(ByVal id As Integer) As Double
         Dim b As Double = 0.1 * listWallBeam(id).dati(0)
         Dim d As Double = 0.1 * listWallBeam(id).dati(1)
-        Dim l As Double = 0.1 * (listWallBeam(id).dati(2) + listWallBeam(id).dati(6) + listWallBeam(id).dati(7))
+        Dim l As Double = 0.1 * listWallBeam(id).dati(2)
         Dim i1 As Double = b * d * d * d / 12 / l
         Return i1
     End Function

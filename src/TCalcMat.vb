@@ -141,7 +141,7 @@ Public Class TCalcMat
             'パーツ別検討
             matOneBeam(datf, dati, resf, info)
             If info(0) > 0 Then
-                For ii = 1 To 5
+                For ii = 1 To 6
                     If info(ii) > 0 Then
                         Select Case ii
                             Case 1
@@ -837,7 +837,7 @@ Public Class TCalcMat
 
         'コンクリート強度に関する検討
         resf(25) = 0.001 * datf(2) * datf(0) * datf(1) * 0.4
-        If resf(25) < resf(8) Or resf(25) < resf(9) Then
+        If resf(25) < datf(3) + datf(4) Or resf(25) < datf(3) - datf(4) Then    '軸力 N+Ne, N-Ne
             info(3) += 1
         End If
 
@@ -940,8 +940,8 @@ Public Class TCalcMat
         resf(6) = resf(4) / resf(5)
         If resf(6) > 1.0 Then info(2) += 1
 
-        ' dati(8) adds a second check that uses datf(12) for bending and 1.5 × alp for shear. Its
-        ' failures add to the same info(1) and info(2) counts.
+        ' dati(8) adds a second check that uses datf(12) for bending, and 1.5 × alp with datf(13) for
+        ' shear. Its failures add to the same info(1) and info(2) counts.
         If dati(8) > 0 Then
             resf(10) = 0.875 * barSum * datf(12) * (datf(1) - dt4)
             resf(10) *= 0.000001    'mm3(N・mm)→k(N・mｍ)変換
@@ -950,7 +950,7 @@ Public Class TCalcMat
                 info(1) += 1
             End If
 
-            resf(12) = beamQa(datf(0), datf(1), dt4, 1.5 * alp, datf(6), 1, pw)
+            resf(12) = beamQa(datf(0), datf(1), dt4, 1.5 * alp, datf(13), 1, pw)
             resf(13) = datf(15) / resf(12)
             If resf(13) > 1 Then
                 info(2) += 1
@@ -1068,7 +1068,7 @@ Public Class TCalcMat
 
     ''' <summary>
     ''' Writes the integer 1901, the record count, and then the records to file number 1, so any
-    ''' reader must take them in that order. An exception only closes the file and is not reported.
+    ''' reader must take them in that order. An exception closes the file and is reported.
     ''' </summary>
     Private Sub writeBeamMat()
         Dim ucls As Integer = 1901
@@ -1082,6 +1082,7 @@ Public Class TCalcMat
             FileClose(1)
         Catch ex As Exception
             FileClose(1)
+            showError("ファイルを保存できません")
         End Try
     End Sub
 
@@ -1096,6 +1097,7 @@ Public Class TCalcMat
             FileClose(1)
         Catch ex As Exception
             FileClose(1)
+            showError("ファイルを保存できません")
         End Try
     End Sub
 
@@ -1110,6 +1112,7 @@ Public Class TCalcMat
             FileClose(1)
         Catch ex As Exception
             FileClose(1)
+            showError("ファイルを保存できません")
         End Try
     End Sub
 

@@ -708,6 +708,7 @@ Public Class TPrint
             Dim pos As Point = prnPos(name, (x1 + x2) / 2, (y1 + y2) / 2, 1)
             putRotate90(g, name, fnt, pos.X, pos.Y)
         End If
+        br.Dispose() : gp.Dispose()
     End Sub
 
     '指定された壁のデータを読み出して印刷
@@ -1350,7 +1351,7 @@ Public Class TPrint
             ' Space for one entry: name, up to 5 dead loads, the total, 2 live-load rows and the
             ' snow row, giving 10 rows.
             If cur_y + 10 * line_h > bottom_y Then
-                startIndex = i
+                startIndex = i - 1      '次ページはこの荷重から
                 cur_y = origin_y
                 Return 0
             End If

@@ -84,11 +84,6 @@ Public Class frmBldMove
         ' intersection.
         edited = 0
 
-        If curDir <> shape2.dir Then
-            edited += 1
-            shape2.dir = curDir
-        End If
-
         ' Bounds 11 give indices 0 to 11 per axis. With no direction chosen the array stays all
         ' zero, so every stored offset becomes 0.
         Dim move(11, 11) As Integer
@@ -126,6 +121,12 @@ Public Class frmBldMove
                     Next
                 Next
             End If
+        End If
+
+        ' The direction is stored only once the offsets pass.
+        If curDir <> shape2.dir Then
+            edited += 1
+            shape2.dir = curDir
         End If
 
         For i As Integer = 0 To shape.xnum - 1

@@ -8,7 +8,7 @@ Partial Public Class frmMain
 
         If (saveChanged > 0) Then                           '--- Editing Data is exist
             Select Case showConfirm(msgSave, 1)             '確認メッセージ (保存する)
-                Case 1 : mnuSave_Click(sender, e)           '保存する
+                Case 1 : mnuSave_Click(sender, e) : If saveChanged > 0 Then Exit Sub   '保存する
                 Case -1 : Exit Sub                          'キャンセル
             End Select
         End If

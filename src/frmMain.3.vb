@@ -181,7 +181,7 @@ Partial Public Class frmMain
             ' A first run creates the key and starts with the light theme and a non-maximised
             ' window.
             If IsNothing(key) Then
-                Registry.CurrentUser.CreateSubKey(keyStart)
+                Registry.CurrentUser.CreateSubKey(keyStart).Close()
                 colorMode = 0
                 winStat = 0
             Else

@@ -76,6 +76,7 @@ Partial Public Class frmMain
                 yl = ((yPos(i) + yPos(i + 1)) / 2) + hFont
                 drawRotate90(g, shape.ylen(i), stdFont, textBrush, ybase, yl)
             Next
+            myPen.Dispose() : myBrush.Dispose() : textBrush.Dispose()
             'draw slab and cantis
             For i = 0 To shape.xnum - 2
                 For j As Integer = 0 To shape.ynum - 2

@@ -50,6 +50,7 @@ Partial Public Class frmMain
                     Dim pa As Point = getViewPoint(x1, y1, CInt((par(0) + par(1)) / lenPix), 0, csLocal, snLocal)
                     drawArrow(g, pa.X, pa.Y, radLocal + Math.PI / 2, spenSymbol, sBrush)
                 End If
+                spenSymbol.Dispose() : sBrush.Dispose()
             Case 2
                 Dim pa(3) As Point
                 pa(0).X = x1 : pa(0).Y = y1
@@ -112,6 +113,7 @@ Partial Public Class frmMain
             drawRotate90(g, listUserLoad(index).name, stdFont,
                          markBrush, p.X + 20, p.Y)
         End If
+        markBrush.Dispose() : loadBrush.Dispose()
     End Sub
     ''' <summary>
     ''' Maps a member-local offset, x along the member and y across it, to screen pixels. Y is

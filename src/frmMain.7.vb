@@ -23,10 +23,10 @@ Partial Public Class frmMain
         '--- ファイル名を取得
         strMenuString = CType(sender, ToolStripMenuItem).Text
         intStart = strMenuString.IndexOf("(")
-        intEnd = strMenuString.IndexOf(")")               '探す文字列が見つからない場合 -1 を返す
+        intEnd = strMenuString.LastIndexOf(")")           '探す文字列が見つからない場合 -1 を返す
         ' A caption without both brackets is ignored.
         If (intStart = -1) Or (intEnd = -1) Then Exit Sub
-        ' The path is the text between the first "(" and the first ")". For "1 (C:\x.ew)",
+        ' The path is the text between the first "(" and the last ")". For "1 (C:\x.ew)",
         ' intStart is 2 and intEnd is 10, so Substring(3, 7) gives "C:\x.ew".
         filePath = strMenuString.Substring(intStart + 1, intEnd - intStart - 1)
         ' A path that no longer exists does nothing, with no message.
@@ -359,7 +359,7 @@ Partial Public Class frmMain
         If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         If (saveChanged > 0) Then                           '--- Editing Data is exist
             Select Case showConfirm(msgSave, 1)             '確認メッセージ (保存する)
-                Case 1 : mnuSave_Click(sender, e)           '保存する
+                Case 1 : mnuSave_Click(sender, e) : If saveChanged > 0 Then Exit Sub   '保存する
                 Case -1 : Exit Sub                          'キャンセル
             End Select
         End If
@@ -519,7 +519,7 @@ Partial Public Class frmMain
         ' An answer of 0 closes without saving, and -1 keeps the form open.
         If (saveChanged > 0) Then
             Select Case showConfirm(msgSave, 1)                 '確認メッセージ (保存する)
-                Case 1 : mnuSave_Click(sender, e)               '保存する
+                Case 1 : mnuSave_Click(sender, e) : e.Cancel = saveChanged > 0     '保存する (保存されなければ閉じない)
                 Case -1 : e.Cancel = True                       'キャンセル
             End Select
         End If

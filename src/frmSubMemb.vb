@@ -1472,8 +1472,8 @@ Public Class frmSubMemb
         Dim tagSubName() As String = {"基本条件", "準備計算", "応力計算", "断面計算"}
 
         For idx = 1 To sumGroup
-            ' Filled from index 1 to numBeam, so at most ten spans fit.
-            Dim tagAxisName(10, 1) As String
+            ' Filled from index 1 to numBeam, so the eleven spans of twelve axes fit.
+            Dim tagAxisName(11, 1) As String
 
             ' nz,startX,endX,startY,endY,canti
             For idy = 1 To infoGroup(idx).numBeam
@@ -1635,7 +1635,7 @@ Public Class frmSubMemb
         If strVal = "" Then
             data = data & " />"
         Else
-            data = data & ">" & Trim(strVal) & "</" & strTag & ">"
+            data = data & ">" & Security.SecurityElement.Escape(Trim(strVal)) & "</" & strTag & ">"
         End If
 
         Return data
@@ -1644,7 +1644,7 @@ Public Class frmSubMemb
     Private Function xmlProp(ByVal strPropName As String, ByVal strPropVal As String) As String
         Dim data As String
 
-        data = " " & strPropName & "='" & Trim(strPropVal) & "'"
+        data = " " & strPropName & "='" & Security.SecurityElement.Escape(Trim(strPropVal)) & "'"
         Return data
     End Function
 

@@ -118,26 +118,42 @@ Public Class BuildingTests
     <Fact>
     Sub SkewedNodeMovesThePlan()
         Dim f = newBuilding()
-        Dim stage = 0
+        ' X chosen with X2 / Y1 moved past the span: 完了 refuses it (OK to the error), and 中止
+        ' leaves no direction.
         Dim t = answerModal(Function(d)
-                                If TypeOf d Is frmEditMove Then
-                                    CType(d, frmEditMove).txtMove.Text = "500"
-                                    CType(d, frmEditMove).btnOk.PerformClick()
-                                    Return True
-                                End If
                                 Dim fr = TryCast(d, frmBldMove)
-                                If fr Is Nothing Then Return False
-                                If stage = 0 Then
-                                    stage = 1
-                                    fr.radMove1.Checked = True
-                                    fr.lvMove.Items(3).Selected = True    ' X2 / Y1
-                                    fr.BeginInvoke(Sub() clickLink(fr.lnkUpdate))
-                                    Return False
-                                End If
-                                If fr.lvMove.Items(3).SubItems(2).Text <> "500" Then Return False
-                                fr.btnOk.PerformClick()
+                                If fr Is Nothing Then Return pressButton(d, "OK")
+                                fr.radMove1.Checked = True
+                                fr.lvMove.Items(3).SubItems(2).Text = "-7000"
+                                fr.BeginInvoke(Sub()
+                                                   fr.btnOk.PerformClick()
+                                                   fr.btnCancel.PerformClick()
+                                               End Sub)
                                 Return True
                             End Function)
+        f.mnuMove.PerformClick()
+        t.Stop()
+        Assert.Equal(0, shape2.dir)
+        Dim stage = 0
+        t = answerModal(Function(d)
+                            If TypeOf d Is frmEditMove Then
+                                CType(d, frmEditMove).txtMove.Text = "500"
+                                CType(d, frmEditMove).btnOk.PerformClick()
+                                Return True
+                            End If
+                            Dim fr = TryCast(d, frmBldMove)
+                            If fr Is Nothing Then Return False
+                            If stage = 0 Then
+                                stage = 1
+                                fr.radMove1.Checked = True
+                                fr.lvMove.Items(3).Selected = True    ' X2 / Y1
+                                fr.BeginInvoke(Sub() clickLink(fr.lnkUpdate))
+                                Return False
+                            End If
+                            If fr.lvMove.Items(3).SubItems(2).Text <> "500" Then Return False
+                            fr.btnOk.PerformClick()
+                            Return True
+                        End Function)
         f.mnuMove.PerformClick()
         t.Stop()
         Assert.Equal({1, 500}, {shape2.dir, shape2.move(1, 0)})

@@ -16,7 +16,8 @@ Public Class FileTests
         pick(f.lvWall, "W1")
         clickNode(f, 0, 0, 40, 0)
         print.title = "test" : print.prnItem(5) = True
-        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "ezwtest.ezw")
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "ezw (1)", "ezwtest.ezw")     ' 最近使ったファイル shows it in brackets
+        Directory.CreateDirectory(IO.Path.GetDirectoryName(path))
         File.Delete(path)
         Dim t = answerModal(Function(m) answerFileDialog(m, path, "Save"))
         f.mnuName.PerformClick()

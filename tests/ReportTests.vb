@@ -8,12 +8,26 @@ Public Class ReportTests
         Return If(m.Success, CInt(m.Groups(1).Value), 0)
     End Function
 
+    Private ReadOnly pdfDir As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
+
+    Private Function pdfFiles() As List(Of String)
+        Return If(Directory.Exists(pdfDir), Directory.GetFiles(pdfDir, "*.pdf").ToList(), New List(Of String))
+    End Function
+
+    ''' <summary>The PDF that CUPS writes after before was taken, once it has pages; Nothing if none.</summary>
+    Private Function newPdf(before As List(Of String)) As String
+        For n As Integer = 1 To 100
+            Dim pdf = pdfFiles().Find(Function(file) Not before.Contains(file))
+            If pdf IsNot Nothing AndAlso pdfPages(pdf) > 0 Then Return pdf
+            Threading.Thread.Sleep(200)
+        Next
+        Return Nothing
+    End Function
+
     <Fact>
     Sub EveryItemIsPreviewedAndPrinted()
         Dim f = ResultTests.calcModel()
-        Dim pdfDir As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
-        Dim before As New List(Of String)
-        If Directory.Exists(pdfDir) Then before.AddRange(Directory.GetFiles(pdfDir))
+        Dim before = pdfFiles()
         Dim pages As Integer = 0
         Dim t = answerModal(Function(m)
                                 If TypeOf m Is frmSetPrint Then
@@ -33,18 +47,32 @@ Public Class ReportTests
         f.btnPrnStyle.PerformClick()
         t.Stop()
         Assert.True(pages > 20)
-        Dim pdf As String = Nothing
-        For n As Integer = 1 To 100
-            If Directory.Exists(pdfDir) Then
-                For Each file In Directory.GetFiles(pdfDir, "*.pdf")
-                    If Not before.Contains(file) Then pdf = file
-                Next
-            End If
-            If pdf IsNot Nothing AndAlso pdfPages(pdf) > 0 Then Exit For
-            Threading.Thread.Sleep(200)
-        Next
+        Dim pdf = newPdf(before)
         Assert.NotNull(pdf)
         Assert.Equal(pages, pdfPages(pdf))
+        closeMain(f)
+    End Sub
+
+    <Fact>
+    Sub ListsPrintEveryEntry()
+        ' 印刷 of 床荷重リスト with 14 loads, over a page, and 大梁リスト with every beam deleted.
+        Dim f = newModel()
+        For k = 1 To 14
+            initLoadList(k) : listLoad(k).name = "荷重" & k.ToString("00")
+        Next
+        listBeam(1).used = -1 : listBeam(2).used = -1
+        initPrint() : print.prnItem(3) = True : print.prnItem(4) = True
+        f.PrintDocument1.DefaultPageSettings.PaperSize = New Printing.PaperSize("Custom", 827, 880)   ' short: Mono's PDF cuts off the foot of an A4 page
+        Dim before = pdfFiles()
+        Dim t = answerModal(Function(m) pressButton(m, "OK"))    ' the printer dialog
+        f.btnPrint.PerformClick()
+        t.Stop()
+        Dim p = Process.Start(New ProcessStartInfo("pdftotext", """" & newPdf(before) & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim text = p.StandardOutput.ReadToEnd()
+        p.WaitForExit()
+        For k = 1 To 14
+            Assert.Contains("荷重" & k.ToString("00"), text)
+        Next
         closeMain(f)
     End Sub
 

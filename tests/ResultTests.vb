@@ -274,15 +274,129 @@ Public Class ResultTests
     <Fact>
     Sub CantileverSlabTakesTheLoadOfItsSlab()
         ' The slab's load, not the slab's own index, must be loaded.
+        Dim subBeams = Function() Enumerable.Range(0, shape.znum).Sum(Function(k) listResult(k).resf(4))  ' 小梁の重量
         Dim f = calcModel(Sub()
                               addCantiSlab()
                               listLoad(1).dati(7) = 0                ' 住宅 takes no snow
                           End Sub)
         Dim withSlab = listCantiBeam(1).resf(0)
+        Dim tipBeams = subBeams()
         Assert.Equal(0.0, listCantiBeam(1).resf(4))    ' no snow on the 住宅 slab
         closeMain(f)
         f = calcModel()
         Assert.True(withSlab > listCantiBeam(1).resf(0))
+        closeMain(f)
+        ' Snow on the 住宅 slab leaves the tip beam's weight as it was.
+        f = calcModel(AddressOf addCantiSlab)
+        Assert.Equal(tipBeams, subBeams(), 6)
+        closeMain(f)
+    End Sub
+
+    <Fact>
+    Sub CantileverRestsOnTheWallUnderItsRoot()
+        ' CG1 also at X3 on Y1, pointing +X, on levels 2 and R: it rests on the wall column under
+        ' X3, the one at X1 on the column under X1.
+        Dim f = calcModel(Sub()
+                              For k = 1 To 2
+                                  listFloor(k).dati(2, 0, 12) = 2
+                              Next
+                          End Sub)
+        Dim wall As New Dictionary(Of String, Integer)
+        For i = 1 To listCantiBeam.Count - 1
+            wall(listCantiBeam(i).dati(4) & "/" & listCantiBeam(i).dati(6)) = listCantiBeam(i).dati(7)   ' level / axis
+        Next
+        For fl = 1 To 2
+            Assert.True(wall(fl & "/2") > 0)
+            Assert.NotEqual(wall(fl & "/0"), wall(fl & "/2"))
+        Next
+        closeMain(f)
+    End Sub
+
+    ''' <summary>Y3, 4000 beyond Y2, framed and walled like Y1-Y2, with F2 in both new panels.</summary>
+    Private Shared Sub addY3()
+        shape.ynum = 3 : shape.ylen(1) = 4000
+        For k = 0 To 2
+            Dim d(,,) As Integer = listFloor(k).dati
+            For i = 0 To 1
+                d(i, 2, 0) = 1 : d(i, 2, 1) = 1
+            Next
+            For i = 0 To 2
+                d(i, 1, 2) = 1 : d(i, 1, 3) = 1
+            Next
+            If k < 2 Then d(0, 2, 4) = 1 : d(1, 2, 4) = 1 : d(0, 1, 5) = 1 : d(2, 1, 5) = 1
+            If k > 0 Then
+                For i = 0 To 1
+                    d(i, 1, 6) = 2 : d(i, 1, 7) = 1 : d(i, 1, 8) = 1
+                Next
+            End If
+        Next
+    End Sub
+
+    <Fact>
+    Sub PanelBeyondASkewedPanelIsLoaded()
+        ' X2 on Y2 shifted 500 along X (斜め軸): the panel X1-X2 / Y1-Y2 is not rectangular, and F2
+        ' in the panel after it, X1-X2 / Y2-Y3, must still load level 2.
+        Dim slabLoad = Function(placed As Boolean)
+                           Dim f = calcModel(Sub()
+                                                 addY3()
+                                                 shape2.dir = 1 : shape2.move(1, 1) = 500
+                                                 If Not placed Then listFloor(1).dati(0, 1, 6) = 0
+                                             End Sub)
+                           Dim load = listResult(1).resf(2)             ' 床の固定荷重 of level 2
+                           closeMain(f)
+                           Return load
+                       End Function
+        Assert.True(slabLoad(True) > slabLoad(False))
+    End Sub
+
+    <Fact>
+    Sub StoreyShearsReachEveryColumnBelow()
+        ' Three storeys: a wall column's axial force from the beam shears is its own storey's plus
+        ' the whole of the column above, and a beam's shear is its end moments over its span
+        ' between column centres.
+        Dim f = calcModel(Sub()
+                              shape.znum = 4 : shape.zlen(2) = 2900 : shape.height = 8.8
+                              shape.zname(2) = "3" : shape.zname(3) = "R" : shape.stdBeam(3) = 600
+                              listFloor(3).dati = listFloor(2).dati.Clone()
+                              listFloor(2).dati = listFloor(1).dati.Clone()
+                          End Sub)
+        Dim shear = Function(b As Integer) If(b > 0, listWallBeam(b).resf(12), 0.0)
+        Dim stacked = 0
+        For c = 1 To listWallCol.Count - 1
+            Dim below = listWallCol(c).dati(8)
+            If below = 0 Then Continue For
+            Dim own = shear(listWallCol(below).dati(4)) - shear(listWallCol(below).dati(5))
+            Assert.Equal(own + listWallCol(c).resf(6), listWallCol(below).resf(6), 6)
+            stacked += 1
+        Next
+        Assert.True(stacked >= 4)
+        For b = 1 To listWallBeam.Count - 1
+            Dim w = listWallBeam(b)
+            Assert.Equal(w.resf(10) + w.resf(11), w.resf(12) * 0.001 * w.dati(2), 6)
+        Next
+        closeMain(f)
+    End Sub
+
+    <Fact>
+    Sub FoundationBeamTakesTheAxisOfTheBeamAbove()
+        ' No wall at X1-X2 on Y2 in storey 1: the foundation beam there starts at X1, as does the
+        ' beam above it.
+        Dim f = calcModel(Sub() listFloor(0).dati(0, 1, 4) = 0)
+        Dim zone(,) As Integer = Nothing
+        Dim pairs = 0
+        For n = 1 To getAllZone(1, 0, zone)
+            If zone(n, 2) <> 1 OrElse zone(n, 6) = 0 Then Continue For
+            Assert.Equal(listWallBeam(zone(n, 5)).dati(12), listWallBeam(zone(n, 6)).dati(12))
+            pairs += 1
+        Next
+        Assert.True(pairs > 0)
+        closeMain(f)
+    End Sub
+
+    <Fact>
+    Sub ShallowBeamReportsItsDeflection()
+        Dim f = calcModel(Sub() listBeam(1).dati(1) = 350)         ' G1 350 deep
+        Assert.Contains(f.lvInfo.Items.Cast(Of ListViewItem)(), Function(it) it.Text.Contains("壁梁の長期たわみ量がスパンの1/250を上回ります"))
         closeMain(f)
     End Sub
 
@@ -304,11 +418,8 @@ Public Class ResultTests
         Assert.NotEqual(ratios(0), ratios(2))
     End Sub
 
-    <Fact>
-    Sub SlabAndSubBeamExportIsWellFormedXml()
-        Dim f = calcModel(AddressOf addCantiSlab)
-        Dim slab = Path.Combine(Path.GetTempPath(), "ezwtest.r01.xml")
-        Dim beam = Path.Combine(Path.GetTempPath(), "ezwtest.r17.xml")
+    ''' <summary>小梁の設計データ: 床の書き出し and 小梁の書き出し into slab and beam, then closes.</summary>
+    Private Shared Sub exportSubMemb(f As frmMain, slab As String, beam As String)
         File.Delete(slab) : File.Delete(beam)
         Dim t = answerModal(Function(m)
                                 If TypeOf m Is frmSubMemb Then
@@ -326,6 +437,14 @@ Public Class ResultTests
                             End Function)
         clickLink(f.lnkSubMemb)
         t.Stop()
+    End Sub
+
+    <Fact>
+    Sub SlabAndSubBeamExportIsWellFormedXml()
+        Dim f = calcModel(AddressOf addCantiSlab)
+        Dim slab = Path.Combine(Path.GetTempPath(), "ezwtest.r01.xml")
+        Dim beam = Path.Combine(Path.GetTempPath(), "ezwtest.r17.xml")
+        exportSubMemb(f, slab, beam)
         Dim x As New Xml.XmlDocument
         x.Load(slab)
         ' F2 on R holds slab S1 (屋根: 180 mm, 4.0 kN/m2)
@@ -338,6 +457,35 @@ Public Class ResultTests
         Assert.Equal("3.00", x.SelectSingleNode("//Val[@Name='w']").InnerText)
         ' B1 at the tip of CF1 on levels 2 and R
         Assert.Equal(2, x.SelectNodes("//Record[contains(Name, '片持梁先端')]").Count)
+        closeMain(f)
+    End Sub
+
+    <Fact>
+    Sub ElevenSubBeamsInALineExportAsOneGroup()
+        ' Twelve X axes and F1 (X sub-beam B1) in all eleven panels on level 2.
+        Dim f = calcModel(Sub()
+                              shape.xnum = 12
+                              For i = 0 To 11
+                                  shape.xname(i) = "X" & (i + 1)
+                                  If i > 1 And i < 11 Then shape.xlen(i) = 3000
+                              Next
+                              For k = 0 To 2
+                                  Dim d(,,) As Integer = listFloor(k).dati
+                                  For i = 0 To 11
+                                      d(i, 0, 0) = 1 : d(i, 0, 1) = 1 : d(i, 1, 0) = 1 : d(i, 1, 1) = 1
+                                      d(i, 0, 2) = 1 : d(i, 0, 3) = 1
+                                      If k = 1 Then d(i, 0, 6) = 1 : d(i, 0, 7) = 1 : d(i, 0, 8) = 1
+                                  Next
+                                  For v = 0 To 8 : d(11, 0, v) = 0 : d(11, 1, v) = 0 : Next
+                                  d(11, 0, 2) = 1 : d(11, 0, 3) = 1
+                              Next
+                          End Sub)
+        Dim slab = Path.Combine(Path.GetTempPath(), "ezwtest.r01.xml")
+        Dim beam = Path.Combine(Path.GetTempPath(), "ezwtest.r17.xml")
+        exportSubMemb(f, slab, beam)
+        Dim x As New Xml.XmlDocument
+        x.Load(beam)
+        Assert.Equal("X12", x.SelectNodes("//右軸")(10).InnerText)
         closeMain(f)
     End Sub
 

@@ -35,14 +35,19 @@ Public Class StartTests
         pick(f.lvBeam, "G1")
         clickNode(f, 0, 0) : clickNode(f, 1, 0)          ' an unsaved change
         File.Delete(modelPath)                           ' the file the model came from
+        Directory.CreateDirectory(modelPath)             ' which cannot be written for now
         Dim answer As String = "Cancel"
-        Dim t = answerModal(Function(m) m.Text = "確認" AndAlso pressButton(m, answer))
+        Dim t = answerModal(Function(m) If(m.Text = "確認", pressButton(m, answer), pressButton(m, "OK")))
         f.Close()
         Dim keptOpen As Boolean = Not f.IsDisposed      ' キャンセル keeps the window
         answer = "Yes"
-        If keptOpen Then f.mnuEnd.PerformClick()        ' はい saves, then the window closes
+        If keptOpen Then f.mnuEnd.PerformClick()        ' はい, the save fails (OK to its error): the window stays
+        Dim keptUnsaved As Boolean = Not f.IsDisposed
+        Directory.Delete(modelPath)
+        If keptUnsaved Then f.mnuEnd.PerformClick()     ' はい saves, then the window closes
         t.Stop()
         Assert.True(keptOpen)
+        Assert.True(keptUnsaved)
         Assert.True(f.IsDisposed)
         Assert.True(File.Exists(modelPath))
     End Sub
