@@ -1,10 +1,16 @@
 Public Class ReportTests
     Inherits WindowTest
 
-    Private Function pdfPages(file As String) As Integer
-        Dim p = Process.Start(New ProcessStartInfo("pdfinfo", """" & file & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Dim m = Text.RegularExpressions.Regex.Match(p.StandardOutput.ReadToEnd(), "Pages:\s+(\d+)")
+    ''' <summary>What a poppler tool (pdfinfo, pdftotext) writes for file.</summary>
+    Private Function pdfTool(tool As String, file As String, Optional args As String = "") As String
+        Dim p = Process.Start(New ProcessStartInfo(tool, """" & file & """" & args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim output = p.StandardOutput.ReadToEnd()
         p.WaitForExit()
+        Return output
+    End Function
+
+    Private Function pdfPages(file As String) As Integer
+        Dim m = Text.RegularExpressions.Regex.Match(pdfTool("pdfinfo", file), "Pages:\s+(\d+)")
         Return If(m.Success, CInt(m.Groups(1).Value), 0)
     End Function
 
@@ -67,9 +73,7 @@ Public Class ReportTests
         Dim t = answerModal(Function(m) pressButton(m, "OK"))    ' the printer dialog
         f.btnPrint.PerformClick()
         t.Stop()
-        Dim p = Process.Start(New ProcessStartInfo("pdftotext", """" & newPdf(before) & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        Dim text = p.StandardOutput.ReadToEnd()
-        p.WaitForExit()
+        Dim text = pdfTool("pdftotext", newPdf(before), " -")
         For k = 1 To 14
             Assert.Contains("荷重" & k.ToString("00"), text)
         Next

@@ -418,8 +418,11 @@ Public Class ResultTests
         Assert.NotEqual(ratios(0), ratios(2))
     End Sub
 
+    Private Shared ReadOnly slab As String = Path.Combine(Path.GetTempPath(), "ezwtest.r01.xml")
+    Private Shared ReadOnly beam As String = Path.Combine(Path.GetTempPath(), "ezwtest.r17.xml")
+
     ''' <summary>小梁の設計データ: 床の書き出し and 小梁の書き出し into slab and beam, then closes.</summary>
-    Private Shared Sub exportSubMemb(f As frmMain, slab As String, beam As String)
+    Private Shared Sub exportSubMemb(f As frmMain)
         File.Delete(slab) : File.Delete(beam)
         Dim t = answerModal(Function(m)
                                 If TypeOf m Is frmSubMemb Then
@@ -442,9 +445,7 @@ Public Class ResultTests
     <Fact>
     Sub SlabAndSubBeamExportIsWellFormedXml()
         Dim f = calcModel(AddressOf addCantiSlab)
-        Dim slab = Path.Combine(Path.GetTempPath(), "ezwtest.r01.xml")
-        Dim beam = Path.Combine(Path.GetTempPath(), "ezwtest.r17.xml")
-        exportSubMemb(f, slab, beam)
+        exportSubMemb(f)
         Dim x As New Xml.XmlDocument
         x.Load(slab)
         ' F2 on R holds slab S1 (屋根: 180 mm, 4.0 kN/m2)
@@ -480,9 +481,7 @@ Public Class ResultTests
                                   d(11, 0, 2) = 1 : d(11, 0, 3) = 1
                               Next
                           End Sub)
-        Dim slab = Path.Combine(Path.GetTempPath(), "ezwtest.r01.xml")
-        Dim beam = Path.Combine(Path.GetTempPath(), "ezwtest.r17.xml")
-        exportSubMemb(f, slab, beam)
+        exportSubMemb(f)
         Dim x As New Xml.XmlDocument
         x.Load(beam)
         Assert.Equal("X12", x.SelectNodes("//右軸")(10).InnerText)
