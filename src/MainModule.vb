@@ -51,7 +51,7 @@ Module MainModule
     Public listSubBeam() As OneSubBeam
 
     ' 階設定　小梁・スラブセット情報
-    Structure OneSloabSet
+    Structure OneSlabSet
         Dim name As String                         ' 設定名称
         Dim memo As String                         ' メモ
         Dim dati() As Integer                      ' 各種データ
@@ -60,7 +60,7 @@ Module MainModule
         Dim used As Integer                        ' 識別
     End Structure
 
-    Public listSlabSet() As OneSloabSet
+    Public listSlabSet() As OneSlabSet
 
     ' 用途別荷重情報
     Structure OneUserLoad
@@ -278,7 +278,7 @@ Module MainModule
     ''' move is fixed at 12 by 12, matching indices 0 to maxAxis.
     ''' </summary>
     Sub initShape2()
-        ReDim shape2.move(11, 11)
+        ReDim shape2.move(maxAxis, maxAxis)
     End Sub
     ' 階データリストの初期化
     Sub initFloorList(ByVal index As Integer)
@@ -411,7 +411,6 @@ Module MainModule
     End Sub
 
     ' フレーム情報の初期化
-    ' (pos, axis, height)
     Sub initInfoList(ByVal index As Integer, Optional ByVal message As String = "",
                      Optional ByVal imgIndex As Integer = -1, Optional ByVal floor As Integer = -1,
                      Optional ByVal frame As Integer = -1, Optional ByVal axis As Integer = -1)
@@ -511,19 +510,19 @@ Module MainModule
     ' エラーの場合は実行中止
     Sub showError(ByVal msg As String)
         ' Only shows the box; the caller must stop its own processing.
-        Dim res = MsgBox(msg, MsgBoxStyle.Critical, "エラー")
+        MsgBox(msg, MsgBoxStyle.Critical, "エラー")
     End Sub
 
     ' インフォメーションの場合は処理を継続
     Sub showInformation(ByVal msg As String)
-        Dim res = MsgBox(msg, MsgBoxStyle.Information, "情報")
+        MsgBox(msg, MsgBoxStyle.Information, "情報")
     End Sub
 
     ' 確認メッセージをだす
     Function showConfirm(ByVal msg As String, Optional ByVal flag As Integer = 0) As Integer
         ' With flag 0, a Yes/No box returns 1 for Yes and 0 for anything else. Any other flag adds
         ' Cancel, which returns -1, as does closing the box.
-        Dim res As Integer = 1
+        Dim res As Integer
 
         If flag = 0 Then
             res = MsgBox(msg, MsgBoxStyle.Question + MsgBoxStyle.YesNo, "確認")
@@ -668,7 +667,6 @@ Module MainModule
         Dim i As Integer
 
         If listBeam.Count > 1 Then
-            num = 0
             For i = 1 To listBeam.Count - 1
                 If listBeam(i).used >= 0 Then
                     ReDim Preserve buf(num)
@@ -692,7 +690,6 @@ Module MainModule
         Dim i As Integer
 
         If listWall.Count > 1 Then
-            num = 0
             For i = 1 To listWall.Count - 1
                 If listWall(i).used >= 0 Then
                     ReDim Preserve buf(num)
@@ -713,7 +710,6 @@ Module MainModule
         Dim i As Integer
 
         If listSubBeam.Count > 1 Then
-            num = 0
             For i = 1 To listSubBeam.Count - 1
                 If listSubBeam(i).used >= 0 Then
                     ReDim Preserve buf(num)
@@ -734,7 +730,6 @@ Module MainModule
         Dim i As Integer
 
         If listSlab.Count > 1 Then
-            num = 0
             For i = 1 To listSlab.Count - 1
                 If listSlab(i).used >= 0 Then
                     ReDim Preserve buf(num)
@@ -755,7 +750,6 @@ Module MainModule
         Dim i As Integer
 
         If listSlabSet.Count > 1 Then
-            num = 0
             For i = 1 To listSlabSet.Count - 1
                 If listSlabSet(i).used >= 0 Then
                     ReDim Preserve buf(num)
@@ -776,7 +770,6 @@ Module MainModule
         Dim i As Integer
 
         If listUserLoad.Count > 1 Then
-            num = 0
             For i = 1 To listUserLoad.Count - 1
                 If listUserLoad(i).used >= 0 Then
                     ReDim Preserve buf(num)
@@ -918,7 +911,7 @@ Module MainModule
 
         For i = 0 To maxAxis
             For ix = 0 To maxFloor
-                For k = 0 To 7
+                For k = 0 To numFrameData
                     frame(i, ix, k) = 0
                 Next k
             Next ix
@@ -992,20 +985,20 @@ Module MainModule
 
     ' １つのゾーンの位置と情報を取得
     Function getOneZone(ByVal target As Integer, ByVal floor As Integer, ByVal n As Integer) As Integer()
-        ' Zone n, counted from 1, sits in zoneInfo slots 6*(n-1)+1 to 6*n, and slot 0 holds the
-        ' zone count. zone(0) adds the widths of zones 1 to n - 1, the start of zone n as in
+        ' Zone n, counted from 1, sits in zoneInfo slots numZoneData*(n-1)+1 to numZoneData*n,
+        ' and slot 0 holds the zone count. zone(0) adds the widths of zones 1 to n - 1, the start of zone n as in
         ' getAllZone: with posFrame 100 and widths 30 and 40, n = 2 gives 130.
-        Dim zone(6) As Integer
+        Dim zone(numZoneData) As Integer
         Dim pos As Integer
         Dim i As Integer
 
         For i = 1 To numZoneData
-            zone(i) = zoneInfo(target, floor, 6 * (n - 1) + i)
+            zone(i) = zoneInfo(target, floor, numZoneData * (n - 1) + i)
         Next i
 
         pos = posFrame(target, 0)
         For i = 0 To n - 2
-            pos += zoneInfo(target, floor, 6 * i + 1)
+            pos += zoneInfo(target, floor, numZoneData * i + 1)
         Next
 
         zone(0) = pos
@@ -1024,12 +1017,12 @@ Module MainModule
 
         num = zoneInfo(target, floor, 0)
         ' ReDim throws away whatever array the caller passed in.
-        ReDim zone(num + 1, 6)
+        ReDim zone(num + 1, numZoneData)
         pos = posFrame(target, 0)
 
         For i = 1 To num
             For j = 1 To numZoneData
-                zone(i, j) = zoneInfo(target, floor, 6 * (i - 1) + j)
+                zone(i, j) = zoneInfo(target, floor, numZoneData * (i - 1) + j)
             Next
             zone(i, 0) = pos
             pos = pos + zone(i, 1)
@@ -1044,29 +1037,29 @@ Module MainModule
         ' at -1. With a first span of 3600, pos 0 to 3598 give 0 and 3599 gives 1. Positions past
         ' the total give the last span, and fewer than two axes give 0.
         Dim i As Integer
-        Dim buf As Integer = 0
-        Dim buf2 As Integer = 0
-        Dim num As Integer = 0
+        Dim xEnd As Integer = 0
+        Dim yEnd As Integer = 0
+        Dim span As Integer = 0
 
         If target < shape.ynum Then
-            buf = -1
+            xEnd = -1
             For i = 0 To shape.xnum - 2
-                num = i
-                buf = buf + shape.xlen(i)
-                If buf > pos Then Exit For
+                span = i
+                xEnd = xEnd + shape.xlen(i)
+                If xEnd > pos Then Exit For
             Next i
         Else
-            buf2 = -1
+            yEnd = -1
             For i = 0 To shape.ynum - 2
-                num = i
-                buf2 = buf2 + shape.ylen(i)
-                If buf2 > pos Then
+                span = i
+                yEnd = yEnd + shape.ylen(i)
+                If yEnd > pos Then
                     Exit For
                 End If
             Next
         End If
 
-        getAxisNum = num
+        getAxisNum = span
     End Function
 
     ' 平面計画データをコピーする
@@ -1603,9 +1596,9 @@ Module MainModule
     End Sub
 
     ' 入力チェックリストを作成する
-    Function strInfo(ByVal msg As String, ByVal index As Integer, Optional ByVal floor As Integer = -1,
+    Function strInfo(ByVal msg As String, ByVal imgIndex As Integer, Optional ByVal floor As Integer = -1,
                      Optional ByVal frame As Integer = -1, Optional ByVal axis As Integer = -1) As String
-        ' index 3 adds an error label and 2 a warning label; other values add none. floor -1
+        ' imgIndex 3 adds an error label and 2 a warning label; other values add none. floor -1
         ' leaves out the place text.
         Dim buf As String = ""
         Dim res As String
@@ -1614,9 +1607,9 @@ Module MainModule
 
         res = " " + msg + buf
 
-        If index = 3 Then
+        If imgIndex = 3 Then
             res = " エラー ：" + res
-        ElseIf index = 2 Then
+        ElseIf imgIndex = 2 Then
             res = " 警告 ：" + res
         End If
 
@@ -1663,9 +1656,10 @@ Module MainModule
                 ' external program ends. Any failure here, including during the wait, shows the
                 ' same start error.
                 ps = System.Diagnostics.Process.Start(path, buf)
+                '終了するまで待機する
                 ps.WaitForExit()
                 ps.Dispose()
-                '終了するまで待機する
+
             Catch ex As System.Exception
                 showError("プログラムの起動に失敗しました")
             End Try

@@ -1,6 +1,6 @@
 Public Class frmBldMove
 
-    Dim curDir As Integer
+    Dim moveDir As Integer
 
     Public edited = 0
 
@@ -15,8 +15,8 @@ Public Class frmBldMove
             radMove2.Checked = True
         End If
 
-        ' curDir tracks the radio choice; shape2.dir is written only in btnOk_Click.
-        curDir = shape2.dir
+        ' moveDir tracks the radio choice; shape2.dir is written only in btnOk_Click.
+        moveDir = shape2.dir
 
         Dim item(2) As String
         For i As Integer = 0 To shape.xnum - 1
@@ -44,15 +44,11 @@ Public Class frmBldMove
         Me.BackColor = bgColor
         Me.ForeColor = txtColor
         For Each cntl As Control In MainModule.allLinkLabel(Me)
-            With cntl
-                CType(cntl, LinkLabel).LinkColor = linkColor
-            End With
+            CType(cntl, LinkLabel).LinkColor = linkColor
         Next
         For Each cntl As Control In MainModule.allListView(Me)
-            With cntl
-                CType(cntl, ListView).BackColor = lbColor
-                CType(cntl, ListView).ForeColor = txtColor
-            End With
+            CType(cntl, ListView).BackColor = lbColor
+            CType(cntl, ListView).ForeColor = txtColor
         Next
         MainModule.setDarkButton(btnOk)
         MainModule.setDarkButton(btnCancel)
@@ -61,17 +57,17 @@ Public Class frmBldMove
     Private Sub setStatus()
         lnkUpdate.Enabled = False
         ' Editing needs a shift direction other than none and a selected row.
-        If curDir > 0 And lvMove.SelectedItems.Count > 0 Then
+        If moveDir > 0 And lvMove.SelectedItems.Count > 0 Then
             lnkUpdate.Enabled = True
         End If
     End Sub
 
     Private Sub showEditMove()
-        If curDir > 0 And lvMove.SelectedItems.Count > 0 Then
+        If moveDir > 0 And lvMove.SelectedItems.Count > 0 Then
             Dim item = lvMove.SelectedItems(0)
             Dim dlg As New frmEditMove
             dlg.lblPos.Text = item.SubItems(0).Text + " / " + item.SubItems(1).Text
-            dlg.lblDir.Text = If(curDir = 1, "X", "Y")
+            dlg.lblDir.Text = If(moveDir = 1, "X", "Y")
             dlg.txtMove.Text = item.SubItems(2).Text
             If dlg.ShowDialog = DialogResult.OK Then
                 item.SubItems(2).Text = dlg.value
@@ -84,10 +80,10 @@ Public Class frmBldMove
         ' intersection.
         edited = 0
 
-        ' Bounds 11 give indices 0 to 11 per axis. With no direction chosen the array stays all
-        ' zero, so every stored offset becomes 0.
-        Dim move(11, 11) As Integer
-        If curDir > 0 Then
+        ' Bounds maxAxis give indices 0 to maxAxis per axis, as shape2.move. With no direction
+        ' chosen the array stays all zero, so every stored offset becomes 0.
+        Dim move(maxAxis, maxAxis) As Integer
+        If moveDir > 0 Then
             For i As Integer = 0 To lvMove.Items.Count - 1
                 ' Rows were added X-major in Load, so for ynum = 3 row 7 maps back to ix 2, iy 1.
                 Dim ix As Integer = i \ shape.ynum
@@ -95,7 +91,7 @@ Public Class frmBldMove
                 Dim item = lvMove.Items(i)
                 move(ix, iy) = CInt(item.SubItems(2).Text)
             Next
-            If curDir = 1 Then
+            If moveDir = 1 Then
                 For j As Integer = 0 To shape.ynum - 1
                     For i As Integer = 0 To shape.xnum - 2
                         Dim len As Integer
@@ -124,9 +120,9 @@ Public Class frmBldMove
         End If
 
         ' The direction is stored only once the offsets pass.
-        If curDir <> shape2.dir Then
+        If moveDir <> shape2.dir Then
             edited += 1
-            shape2.dir = curDir
+            shape2.dir = moveDir
         End If
 
         For i As Integer = 0 To shape.xnum - 1
@@ -139,12 +135,13 @@ Public Class frmBldMove
         Next
 
         ' Starting at 0 keeps min at or below 0 and max at or above 0; min is taken from the first
-        ' X column only and max from the last.
+        ' axis line only and max from the last.
+
         shape2.minMovex = 0
         shape2.minMovey = 0
         shape2.maxMovex = 0
         shape2.maxMovey = 0
-        If curDir = 1 Then
+        If moveDir = 1 Then
             For j As Integer = 0 To shape.ynum - 1
                 If move(0, j) < shape2.minMovex Then
                     shape2.minMovex = move(0, j)
@@ -153,7 +150,7 @@ Public Class frmBldMove
                     shape2.maxMovex = move(shape.xnum - 1, j)
                 End If
             Next
-        ElseIf curDir = 2 Then
+        ElseIf moveDir = 2 Then
             For i As Integer = 0 To shape.xnum - 1
                 If move(i, 0) < shape2.minMovey Then
                     shape2.minMovey = move(i, 0)
@@ -183,11 +180,11 @@ Public Class frmBldMove
         End If
         ' CheckedChanged fires for both the unchecked and the checked button; the check on dir
         ' runs the reset once and only on a real change.
-        If dir <> curDir Then
+        If dir <> moveDir Then
             For i As Integer = 0 To lvMove.Items.Count - 1
                 lvMove.Items(i).SubItems(2).Text = "0"
             Next
-            curDir = dir
+            moveDir = dir
             setStatus()
         End If
     End Sub

@@ -26,7 +26,7 @@ Public Class frmLoadList
     End Sub
 
     ''' <summary>
-    ''' MainModule has no sortLoadName: the live load names, sorted, or Nothing.
+    ''' The live load names, sorted, or Nothing.
     ''' </summary>
     Private Function sortLoadName() As String()
         Dim buf As New List(Of String)

@@ -59,17 +59,17 @@ Partial Public Class frmMain
 
         If viewContents = 2 Then
             If findCell(e.X, e.Y, i, j) Then
-                Dim a As Integer = -1, b As Integer = -1
+                Dim x0 As Integer = -1, y0 As Integer = -1
                 For x As Integer = 0 To i
                     For y As Integer = 0 To j
                         If plan(x, y, 7) > 0 AndAlso plan(x, y, 8) > 0 AndAlso
                             i < x + plan(x, y, 7) AndAlso j < y + plan(x, y, 8) Then
-                            a = x : b = y
+                            x0 = x : y0 = y
                         End If
                     Next
                 Next
-                If a < 0 OrElse noSelection(lv) Then Exit Sub
-                res = makeSlab(a, b, If(isSlabRect(a, b, plan(a, b, 7), plan(a, b, 8)), 1, 0))
+                If x0 < 0 OrElse noSelection(lv) Then Exit Sub
+                res = makeSlab(x0, y0, If(isSlabRect(x0, y0, plan(x0, y0, 7), plan(x0, y0, 8)), 1, 0))
             Else
                 Dim dir As Integer = findOutside(e.X, e.Y, i)
                 If dir = 0 OrElse noSelection(lv) Then Exit Sub

@@ -5,15 +5,6 @@ Imports Microsoft.Win32
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    '=== Constants
-
-    '=== Form Level Variables
-    '--- Edit Frame
-    '--- Results
-    '--- Global Changed Flag
-    '--- Registry
-    '--- Printing
-
     '==== 保存されているファイルを実行
     Private Sub mnuRecent0_Click(sender As Object, e As EventArgs) _
                 Handles mnuRecent0.Click, mnuRecent1.Click, mnuRecent2.Click, mnuRecent3.Click, mnuRecent4.Click
@@ -687,7 +678,7 @@ Partial Public Class frmMain
 
 #End Region
 
-#Region "BUNDS"
+#Region "MEMBER DESIGN"
 
     '== Show Material
     Private Sub lnkShowMat_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkShowMat.LinkClicked

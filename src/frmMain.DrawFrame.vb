@@ -46,7 +46,7 @@ Partial Public Class frmMain
         g.DrawString(notes(view - 7), stdFont, Brushes.Black, 8, 8)
 
         If view = 9 Then
-            Dim frm(11, 4, 7) As Integer
+            Dim frm(maxAxis, maxFloor, numFrameData) As Integer
             Dim nmax As Integer = makeFrameData(f, frm)
             For iz As Integer = 0 To shape.znum - 1
                 If frm(0, iz, 6) > 0 Then stackRatio(g, listCantiBeam(frm(0, iz, 6)).resf(2), listCantiBeam(frm(0, iz, 6)).resf(3), axis(0) - 4, yg(iz), h + 2, 2, 2)

@@ -12,8 +12,8 @@ Partial Public Class frmMain
 
     Private Sub initDrawPlan(ByVal g As Graphics)
         '-------------------------------------------------------------------------------------
-        'Purpose: subroutine, inizialize the graphic object in real scale units
-        '         with point 0,0 in low left
+        'Purpose: draws the plan of the current floor (grid, slabs, cantilevers, beams, walls,
+        '         nodes, loads) in screen pixels
         'Input:   g graphic object
         '-------------------------------------------------------------------------------------
         If Not isEmpty() Then
@@ -127,17 +127,15 @@ Partial Public Class frmMain
             For i = 0 To shape.xnum - 1
                 For j = 0 To shape.ynum - 1
                     For dir As Integer = 1 To 4
-                        ' The cantilever beam for direction dir is stored at plan slot maxZoom +
-                        ' dir, which is 11 to 14 with maxZoom = 10. The y user load also sits at
-                        ' slot maxZoom, so changing this constant moves those plan slots as well
-                        ' as the zoom limit.
-                        If plan(i, j, maxZoom + dir) > 0 Then _
-                                Call drawCantiBeam(g, i, j, dir, plan(i, j, maxZoom + dir))
+                        ' The cantilever beam for direction dir is stored at plan slot 10 + dir,
+                        ' 11 to 14.
+                        If plan(i, j, 10 + dir) > 0 Then _
+                                Call drawCantiBeam(g, i, j, dir, plan(i, j, 10 + dir))
                     Next
                 Next
             Next
 
-            'draw wall in plastic free area and concrete
+            'draw walls
             For i = 0 To shape.xnum - 2
                 For j = 0 To shape.ynum - 1
                     ' Walls reuse the beam span in slot 1 (or slot 3 along y), so a wall is drawn
@@ -170,13 +168,14 @@ Partial Public Class frmMain
                 For i = 0 To shape.xnum - 2
                     For j = 0 To shape.ynum - 1
                         ' Loads along x come from slot 9 and need the x span in slot 1. Loads
-                        ' along y come from slot maxZoom and need slot 3.
+                        ' along y come from slot 10 and need slot 3.
                         If plan(i, j, 1) > 0 And plan(i, j, 9) > 0 Then Call drawUserLoad(g, i, j, 0, plan(i, j, 9))
                     Next
                 Next
                 For i = 0 To shape.xnum - 1
                     For j = 0 To shape.ynum - 2
-                        If plan(i, j, 3) > 0 And plan(i, j, maxZoom) > 0 Then Call drawUserLoad(g, i, j, 1, plan(i, j, maxZoom))
+                        If plan(i, j, 3) > 0 And plan(i, j, 10) > 0 Then Call drawUserLoad(g, i, j, 1, plan(i, j, 10))
+
                     Next
                 Next
             End If
@@ -232,7 +231,7 @@ Partial Public Class frmMain
     Private Sub drawCantiBeam(ByVal g As Graphics, ByVal nx1 As Integer, ByVal ny1 As Integer, ByVal dir As Integer, ByVal index As Integer)
         '-------------------------------------------------------------------------------------
         'Purpose: subroutine, draw cantilever beam starting from node n1
-        'Input:   graphic object, node, direction (1 left, 2 right, 3 up, else down), beam's index
+        'Input:   graphic object, node, direction (1 left, 2 right, 3 down, else up), beam's index
         '-------------------------------------------------------------------------------------
         Dim beaCanti As Integer = listBeam(index).dati(20) / lenPix
         Dim canH As Integer = 2
@@ -248,12 +247,12 @@ Partial Public Class frmMain
                 yi = viewPlan(nx1, ny1, 1) - canH
                 dx = beaCanti
                 dy = 2 * canH
-            Case 3                      'up
+            Case 3                      'down
                 xi = viewPlan(nx1, ny1, 0) - canH
                 yi = viewPlan(nx1, ny1, 1)
                 dx = 2 * canH
                 dy = beaCanti
-            Case Else                   'down
+            Case Else                   'up
                 xi = viewPlan(nx1, ny1, 0) - canH
                 yi = viewPlan(nx1, ny1, 1) - beaCanti
                 dx = 2 * canH
@@ -289,7 +288,7 @@ Partial Public Class frmMain
         Dim y1 As Integer = viewPlan(nx, ny, 1)
         Dim x2, y2, dx, dy As Integer
         Dim wallL As Integer
-        Dim wallW As Integer
+        Dim nWall As Integer
         Dim sizeW(,) As Integer
 
         If xy = 0 Then
@@ -308,9 +307,9 @@ Partial Public Class frmMain
         ' segment offsets in sizeW are in real units. For example, dx 3000 and dy 4000 give 5000.
         wallL = Math.Sqrt(dx * dx + dy * dy)    'wall's length in real scale
         ' There is room for three segments, each row holding a start and an end offset along the
-        ' wall. The loop below reads wallW rows, so infoWallPlan must return at most 3.
+        ' wall. The loop below reads nWall rows, so infoWallPlan must return at most 3.
         ReDim sizeW(2, 1)
-        wallW = infoWallPlan(wallL, index, sizeW)   'numbers of wall to draw
+        nWall = infoWallPlan(wallL, index, sizeW)   'numbers of wall to draw
 
         'begin draw
         'generate coordinates inside wall's rectangle
@@ -319,12 +318,10 @@ Partial Public Class frmMain
         Dim fwall As New GraphicsPath()
         Dim p1, p2, p3, p4 As New Point
 
-        x1 = viewPlan(nx, ny, 0)
-        y1 = viewPlan(nx, ny, 1)
         If xy = 0 Then     'wall parallel to x-axis
             Dim jx2, jy2, jx1, jy1 As Integer
-            'search node inside rectangle base of wall from x1,y1 to x2,y2
-            For i As Integer = 0 To wallW - 1
+            'one rectangle per wall segment along x1,y1 - x2,y2
+            For i As Integer = 0 To nWall - 1
                 ' Offsets are turned into pixels and placed along the screen line from x1,y1 to
                 ' x2,y2, so each segment keeps its real share of the span.
                 posOnLine(x1, y1, x2, y2, sizeW(i, 0) / lenPix, jx1, jy1)                'compute 1D intermediate coordinates
@@ -344,9 +341,9 @@ Partial Public Class frmMain
             Next
         Else            'wall parallel to y-axis
             Dim jx2, jy2, jx1, jy1 As Integer
-            'search node inside rectangle base of wall from x1,y1 to x2,y2
+            'one rectangle per wall segment along x1,y1 - x2,y2
 
-            For i As Integer = 0 To wallW - 1
+            For i As Integer = 0 To nWall - 1
                 posOnLine(x1, y1, x2, y2, sizeW(i, 0) / lenPix, jx1, jy1)                'compute 1D intermediate coordinates
                 posOnLine(x1, y1, x2, y2, sizeW(i, 1) / lenPix, jx2, jy2)
 
@@ -426,7 +423,7 @@ Partial Public Class frmMain
                 ' falls as the grid index rises, so the higher row has the smaller screen Y.
                 Call infoSlabPlan(x1, y2, x2, y1, index, lenPix, sizeS, sizeB, nSlab, nSubB)
                 ' Rows start at 1 and row 0 is never read, so at most 3 slabs and 2 subbeams fit.
-                For i = 1 To nSlab              'draw slab and subbeam recursively
+                For i = 1 To nSlab              'draw the slab parts
                     ' A zero in column 4 means the part has no slab index and is skipped.
                     If sizeS(i, 4) > 0 Then     'mustn't draw subbeams
                         g.FillRectangle(myBrush, sizeS(i, 0), sizeS(i, 1), sizeS(i, 2) - sizeS(i, 0), sizeS(i, 3) - sizeS(i, 1))
@@ -486,12 +483,12 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub drawCantiSlab(ByVal g As Graphics, ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer, ByVal dir As Integer, ByVal idSlab As Integer, ByVal idBeam As Integer)
+    Private Sub drawCantiSlab(ByVal g As Graphics, ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer, ByVal dir As Integer, ByVal idSlabSet As Integer, ByVal idBeam As Integer)
         '-------------------------------------------------------------------------------------
         ' draw cantilever area 
         ' Input:   graphic object, 
         '          x1,y1 - x2,y2 nodes of the side
-        '          dir = 1 left, 2 right, 3 up, 4 down
+        '          dir = 1 left, 2 right, 3 down, 4 up
         '          index of slab set and of cantilever beam
         '-------------------------------------------------------------------------------------
         Dim x0, y0, wx, wy As Integer
@@ -525,7 +522,7 @@ Partial Public Class frmMain
         Dim myBrush As New SolidBrush(colorArea)
         Dim textBrush As New SolidBrush(colorText)
         Dim p As Point
-        Dim subslab As Integer = listSlabSet(idSlab).dati(4)
+        Dim subslab As Integer = listSlabSet(idSlabSet).dati(4)
 
         g.FillRectangle(myBrush, x0, y0, wx, wy)
         'write plastic free area's name and its cover
@@ -534,7 +531,7 @@ Partial Public Class frmMain
 
         'draw subbeam
         myBrush.Color = colorSubBeam
-        subBeam = listSlabSet(idSlab).dati(7)
+        subBeam = listSlabSet(idSlabSet).dati(7)
         'write subbeam's name
         If dir <= 2 Then
             ' The subbeam is drawn on the free outer edge. For direction 2 that edge is beaCanti -
@@ -560,13 +557,13 @@ Partial Public Class frmMain
             textBrush.Color = If(colorMode = 0, Color.Gray, Color.DarkGray)
             Select Case dir
                 Case 1
-                    g.DrawString(listSlabSet(idSlab).name, stdFont, textBrush, xPos(x1) - wx + 8, yPos(y2) + 8)
+                    g.DrawString(listSlabSet(idSlabSet).name, stdFont, textBrush, xPos(x1) - wx + 8, yPos(y2) + 8)
                 Case 2
-                    g.DrawString(listSlabSet(idSlab).name, stdFont, textBrush, xPos(x1) + 8, yPos(y2) + 8)
+                    g.DrawString(listSlabSet(idSlabSet).name, stdFont, textBrush, xPos(x1) + 8, yPos(y2) + 8)
                 Case 3
-                    g.DrawString(listSlabSet(idSlab).name, stdFont, textBrush, xPos(x1) + 8, yPos(y1) + wy - hFont - 8)
+                    g.DrawString(listSlabSet(idSlabSet).name, stdFont, textBrush, xPos(x1) + 8, yPos(y1) + wy - hFont - 8)
                 Case 4
-                    g.DrawString(listSlabSet(idSlab).name, stdFont, textBrush, xPos(x1) + 8, yPos(y1) - hFont - 8)
+                    g.DrawString(listSlabSet(idSlabSet).name, stdFont, textBrush, xPos(x1) + 8, yPos(y1) - hFont - 8)
             End Select
         End If
     End Sub
@@ -643,10 +640,10 @@ Partial Public Class frmMain
         '         sb color brush
         'Output:  rotate text
         '-------------------------------------------------------------------------------------
-        Dim height As Integer = x1 - 4 - fn.Height
+        Dim xText As Integer = x1 - 4 - fn.Height
         ' ResetTransform clears the whole transform of g, not just this rotation, so any transform
         ' a caller set before calling here is gone afterwards.
-        g.TranslateTransform(height, y1)
+        g.TranslateTransform(xText, y1)
         g.RotateTransform(-90)
         g.DrawString(s, fn, sb, 0, 0)
         g.ResetTransform()

@@ -1,17 +1,15 @@
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-    'Required by the Windows Form Designer
-
     Dim curPath As String = ""
     Dim curName As String = ""
     ''' <summary>
-    ''' VB array bounds are inclusive, so this holds 12 entries, indices 0 to 11.
+    ''' VB array bounds are inclusive, so this holds 12 entries, indices 0 to maxAxis.
     ''' </summary>
-    Dim xPos(11) As Integer
-    Dim yPos(11) As Integer
-    Dim zPos(4) As Integer
-    Dim viewPlan(11, 11, 1) As Integer
+    Dim xPos(maxAxis) As Integer
+    Dim yPos(maxAxis) As Integer
+    Dim zPos(maxFloor) As Integer
+    Dim viewPlan(maxAxis, maxAxis, 1) As Integer
     Dim zoomNum As Integer = 4 'Default zoom
     Dim stdFont As Object = New Font("Tahoma", 8)
     Dim viewContents As Object = 0
@@ -20,8 +18,8 @@ Partial Public Class frmMain
     Dim curFrame As Object = 0
     Dim curResult As Object = 0
     Dim xNode As Object = -1, yNode As Object = -1
-    Dim plan(11, 11, 25) As Integer
-    Dim frame(11, 4, 7) As Integer
+    Dim plan(maxAxis, maxAxis, numPlanData) As Integer
+    Dim frame(maxAxis, maxFloor, numFrameData) As Integer
     Dim calcDone As Object = 0, calcChanged As Object = 0, saveChanged As Object = 0, winStat As Object = 0, opening As Object = 0
     Dim printing As Object = New TPrint
     Dim beamMethod As Object = 0

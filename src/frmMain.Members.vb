@@ -9,7 +9,7 @@ Partial Public Class frmMain
         mnuZoomIn.Enabled = btnZoomIn.Enabled
         mnuZoomOut.Enabled = btnZoomOut.Enabled
 
-        ' calcDone is declared without a type, so the comparisons are resolved at run time. 1
+        ' calcDone is declared As Object, so the comparisons are resolved at run time. 1
         ' shows the first result group; 2 shows all of them.
         Dim visStep1 As Boolean = calcDone > 0
         Dim visStep2 As Boolean = calcDone = 2
@@ -247,40 +247,40 @@ Partial Public Class frmMain
                               x2 As Integer, y2 As Integer) As Integer
         Dim result As Integer = -1
         Dim dir As Integer      '0: x-direction, 1: y-direction
-        Dim snum1 As Integer, snum2 As Integer, snum3 As Integer
+        Dim x0 As Integer, span As Integer, y0 As Integer
         If y1 = y2 Then
             dir = 0
             If x1 < x2 Then
-                snum1 = x1
-                snum2 = x2 - x1
+                x0 = x1
+                span = x2 - x1
             Else
-                snum1 = x2
-                snum2 = x1 - x2
+                x0 = x2
+                span = x1 - x2
             End If
-            snum3 = y1
+            y0 = y1
         Else
             dir = 1
             If y1 < y2 Then
-                snum3 = y1
-                snum2 = y2 - y1
+                y0 = y1
+                span = y2 - y1
             Else
-                snum3 = y2
-                snum2 = y1 - y2
+                y0 = y2
+                span = y1 - y2
             End If
-            snum1 = x1
+            x0 = x1
         End If
 
         ' A row must be selected or SelectedItems(0) throws. The lookup runs even for row 0 and is
         ' then replaced.
         Dim newb As Integer = findBeamName(lvBeam.SelectedItems(0).Text)
         If lvBeam.Items(0).Selected Then
-            newb = plan(snum1, snum3, 2 * dir)
+            newb = plan(x0, y0, 2 * dir)
             If newb > 0 Then
-                plan(snum1, snum3, 2 * dir) = 0
-                plan(snum1, snum3, 2 * dir + 1) = 0
+                plan(x0, y0, 2 * dir) = 0
+                plan(x0, y0, 2 * dir + 1) = 0
                 ' dir + 4 is the wall layer for the same direction, so the wall on the start node
                 ' goes with the beam.
-                plan(snum1, snum3, dir + 4) = 0
+                plan(x0, y0, dir + 4) = 0
                 listBeam(newb).used -= 1
                 result = 0
                 ' setSlabSpan must run before the sweep below, which drops the slab of any panel
@@ -313,25 +313,25 @@ Partial Public Class frmMain
         Else
             ' Type 0 is an ordinary beam; type 1 goes through makeCantiBeam.
             If listBeam(newb).type = 0 Then
-                plan(snum1, snum3, 2 * dir) = newb
-                plan(snum1, snum3, 2 * dir + 1) = snum2
-                If snum2 > 1 Then
+                plan(x0, y0, 2 * dir) = newb
+                plan(x0, y0, 2 * dir + 1) = span
+                If span > 1 Then
                     ' The start node holds the positive span and each inner node holds minus the
-                    ' steps left to the far end. For snum2 = 3 the nodes get 3, -2 and -1, so
+                    ' steps left to the far end. For span = 3 the nodes get 3, -2 and -1, so
                     ' Math.Abs of any entry is the distance to the beam's end, which getBeamSpanx
                     ' and getBeamSpany rely on.
-                    Dim cjoint As Integer = -snum2
+                    Dim cjoint As Integer = -span
                     If dir = 0 Then
-                        For i = snum1 + 1 To snum1 + snum2 - 1
-                            plan(i, snum3, 0) = newb
+                        For i = x0 + 1 To x0 + span - 1
+                            plan(i, y0, 0) = newb
                             cjoint += 1
-                            plan(i, snum3, 1) = cjoint
+                            plan(i, y0, 1) = cjoint
                         Next
                     Else
-                        For i = snum3 + 1 To snum3 + snum2 - 1
-                            plan(snum1, i, 2) = newb
+                        For i = y0 + 1 To y0 + span - 1
+                            plan(x0, i, 2) = newb
                             cjoint += 1
-                            plan(snum1, i, 3) = cjoint
+                            plan(x0, i, 3) = cjoint
                         Next
                     End If
                 End If
@@ -351,13 +351,12 @@ Partial Public Class frmMain
         '戻り値は設置した梁の番号
         Dim result As Integer = -1
         If lvBeam.Items(0).Selected Then
-            ' Cantilever beams are read and written as maxZoom + dir, which gives layers 11 to 14
-            ' only while maxZoom is 10. Changing the zoom limit would move them off the literal
-            ' layers 11 to 14 that makeCantiSlab and the sweeps below read.
-            Dim isc As Integer = plan(x1, y1, maxZoom + dir)
-            If isc > 0 Then
-                plan(x1, y1, maxZoom + dir) = 0
-                listBeam(isc).used -= 1
+            ' Cantilever beams sit in layers 11 to 14 (10 + dir), which makeCantiSlab and the
+            ' sweeps below read.
+            Dim oldb As Integer = plan(x1, y1, 10 + dir)
+            If oldb > 0 Then
+                plan(x1, y1, 10 + dir) = 0
+                listBeam(oldb).used -= 1
                 result = 0
 
                 setChanged(1)
@@ -403,21 +402,21 @@ Partial Public Class frmMain
         Dim newb As Integer = findBeamName(lvBeam.SelectedItems(0).Text)
         If listBeam(newb).type = 1 Then
 
-            Dim judge As Integer = 0, cant As Boolean
+            Dim judge As Integer = 0, onEdge As Boolean
             ' Only perimeter axes are accepted. dir 1 and 2 test x1, dir 3 and 4 test y1.
             If dir < 3 Then
-                cant = (x1 = 0 Or x1 = shape.xnum - 1)
+                onEdge = (x1 = 0 Or x1 = shape.xnum - 1)
             Else
-                cant = (y1 = 0 Or y1 = shape.ynum - 1)
+                onEdge = (y1 = 0 Or y1 = shape.ynum - 1)
             End If
-            If Not cant Then judge += 1
+            If Not onEdge Then judge += 1
 
             If judge > 0 Then
                 showError("片持ち梁を建物の外周部以外に配置することはできません")
                 Return result
             End If
 
-            plan(x1, y1, maxZoom + dir) = newb
+            plan(x1, y1, 10 + dir) = newb
             listBeam(newb).used += 1
             result = newb
             setChanged(1)
@@ -483,8 +482,7 @@ Partial Public Class frmMain
                 Return (x - x1)
             End If
         Loop While x < x2
-        x = x2
-        Return (x - x1)
+        Return x2 - x1
     End Function
 
     Private Function getBeamSpany(x As Integer, y1 As Integer, y2 As Integer) As Integer
@@ -496,8 +494,7 @@ Partial Public Class frmMain
                 Return (y - y1)
             End If
         Loop While y < y2
-        y = y2
-        Return (y - y1)
+        Return y2 - y1
     End Function
 
     Private Function makeWall(x1 As Integer, y1 As Integer, xy As Integer) As Integer
@@ -506,18 +503,18 @@ Partial Public Class frmMain
         If lvWall.Items(0).Selected Then
             ' 4 + xy is the same wall layer that makeBeam clears as dir + 4.
             If plan(x1, y1, 4 + xy) > 0 Then
-                Dim good As Integer = findWallName(listWall(plan(x1, y1, 4 + xy)).name)
-                listWall(good).used -= 1
+                Dim idx As Integer = findWallName(listWall(plan(x1, y1, 4 + xy)).name)
+                listWall(idx).used -= 1
                 plan(x1, y1, 4 + xy) = 0
                 setChanged(1)
                 result = 0
             End If
         Else
-            Dim good As Integer = findWallName(lvWall.SelectedItems(0).Text)
-            plan(x1, y1, 4 + xy) = good
-            listWall(good).used += 1
+            Dim idx As Integer = findWallName(lvWall.SelectedItems(0).Text)
+            plan(x1, y1, 4 + xy) = idx
+            listWall(idx).used += 1
             setChanged(1)
-            result = good
+            result = idx
         End If
         Return result
     End Function
@@ -528,18 +525,18 @@ Partial Public Class frmMain
         If lvUserLoad.Items(0).Selected Then
             ' Loads use layers 9 and 10; layer 11 onward belongs to cantilever beams.
             If plan(x1, y1, 9 + xy) > 0 Then
-                Dim good As Integer = findUserLoadName(listUserLoad(plan(x1, y1, 9 + xy)).name)
-                listUserLoad(good).used -= 1
+                Dim idx As Integer = findUserLoadName(listUserLoad(plan(x1, y1, 9 + xy)).name)
+                listUserLoad(idx).used -= 1
                 plan(x1, y1, 9 + xy) = 0
                 setChanged(1)
                 result = 0
             End If
         Else
-            Dim good As Integer = findUserLoadName(lvUserLoad.SelectedItems(0).Text)
-            plan(x1, y1, 9 + xy) = good
-            listUserLoad(good).used += 1
+            Dim idx As Integer = findUserLoadName(lvUserLoad.SelectedItems(0).Text)
+            plan(x1, y1, 9 + xy) = idx
+            listUserLoad(idx).used += 1
             setChanged(1)
-            result = good
+            result = idx
         End If
         Return result
     End Function
@@ -549,26 +546,26 @@ Partial Public Class frmMain
 
         If lvSlabSet.Items(0).Selected Then
             If plan(x1, y1, 6) > 0 Then
-                Dim good As Integer = findSlabSetName(listSlabSet(plan(x1, y1, 6)).name)
-                listSlabSet(good).used -= 1
+                Dim idx As Integer = findSlabSetName(listSlabSet(plan(x1, y1, 6)).name)
+                listSlabSet(idx).used -= 1
                 plan(x1, y1, 6) = 0
                 setChanged(1)
                 result = 0
             End If
         Else
-            Dim good As Integer = findSlabSetName(lvSlabSet.SelectedItems(0).Text)
+            Dim idx As Integer = findSlabSetName(lvSlabSet.SelectedItems(0).Text)
             ' rect = 0 marks a non-rectangular panel. Only slab sets with dati(0) = 0 may go
             ' there.
-            If rect = 0 And listSlabSet(good).dati(0) <> 0 Then
+            If rect = 0 And listSlabSet(idx).dati(0) <> 0 Then
                 '非長方形・小梁あり床組は不可
                 showError("非長方形の床組に小梁を配置することはできません")
             Else
                 ' Type 1 slab sets are placed only by makeCantiSlab.
-                If listSlabSet(good).type = 0 Then
-                    plan(x1, y1, 6) = good
-                    listSlabSet(good).used += 1
+                If listSlabSet(idx).type = 0 Then
+                    plan(x1, y1, 6) = idx
+                    listSlabSet(idx).used += 1
                     setChanged(1)
-                    result = good
+                    result = idx
                 Else
                     showError("ここに片持ち床を配置することはできません")
                 End If

@@ -80,7 +80,8 @@ Partial Public Class frmMain
         colorWall = Color.FromArgb(&HFF, &H45, 0)
         colorNode = Color.FromArgb(&H7A, &HC3, &HFF)
         colorBorder = Color.FromArgb(&HFF, &HDA, &HAF)
-        colorBeamLoad = System.Drawing.Color.FromArgb(CType(CType(91, Byte), Integer), CType(CType(170, Byte), Integer), CType(CType(255, Byte), Integer))
+        colorBeamLoad = Color.FromArgb(91, 170, 255)
+
 
         Dim cBack As Color
         Dim cCntrl As Color
@@ -270,11 +271,11 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub putPlanData()
-        ' Copies the working plan back into the current floor. Both grid axes run 0 to maxZoom
-        ' inclusive with 26 layers, so plan and dati need at least these bounds.
-        For i As Integer = 0 To maxZoom
-            For k As Integer = 0 To maxZoom
-                For m As Integer = 0 To 25
+        ' Copies the working plan back into the current floor, over the same bounds as
+        ' getPlanData.
+        For i As Integer = 0 To maxSpan
+            For k As Integer = 0 To maxSpan
+                For m As Integer = 0 To numPlanData
                     listFloor(CInt(curFloor)).dati(i, k, m) = plan(i, k, m)
                 Next
             Next

@@ -14,24 +14,24 @@ Public Class frmShowResult
     End Sub
 
     Private Sub setDarkMode()
-        Dim B0 = Color.FromArgb(56, 56, 56)
-        Dim B1 = Color.FromArgb(64, 64, 64)
-        Dim Front = Color.White
-        Dim Blue = Color.FromArgb(102, 158, 255)
+        Dim bgColor = Color.FromArgb(56, 56, 56)
+        Dim lbColor = Color.FromArgb(64, 64, 64)
+        Dim txtColor = Color.White
+        Dim linkColor = Color.FromArgb(102, 158, 255)
 
-        Me.BackColor = B0
-        Me.ForeColor = Front
+        Me.BackColor = bgColor
+        Me.ForeColor = txtColor
 
-        For Each linc As Control In allLinkLabel(Me)
-            CType(linc, LinkLabel).LinkColor = Blue
+        For Each lnk As Control In allLinkLabel(Me)
+            CType(lnk, LinkLabel).LinkColor = linkColor
         Next
         For Each ctl As Control In allListView(Me)
-            CType(ctl, ListView).BackColor = B1
-            CType(ctl, ListView).ForeColor = Front
+            CType(ctl, ListView).BackColor = lbColor
+            CType(ctl, ListView).ForeColor = txtColor
         Next
         ' lstMatItem is a ListBox, not a ListView, so it is coloured here by hand.
-        lstMatItem.BackColor = B1
-        lstMatItem.ForeColor = Front
+        lstMatItem.BackColor = lbColor
+        lstMatItem.ForeColor = txtColor
 
         setDarkButton(btnClose)
     End Sub
@@ -276,32 +276,32 @@ Public Class frmShowResult
         For Y = 0 To shape.ynum - 1
             sStr(0) = " " + shape.yname(Y)
             For Z = shape.znum - 2 To 0 Step -1
-                Dim num = 0
+                Dim img = 0
                 ' The line name and the direction image appear only on the top storey row. Lower
                 ' storeys get a blank name and image -1.
                 If Z < shape.znum - 2 Then
                     sStr(0) = ""
-                    num = -1
+                    img = -1
                 End If
                 sStr(1) = shape.zname(Z)
                 sStr(2) = listResult(Z).xratio(Y, 0).ToString("0.00")
                 sStr(3) = listResult(Z).xratio(Y, 1).ToString("0.00")
-                lvResult.Items.Add(New ListViewItem(sStr, num))
+                lvResult.Items.Add(New ListViewItem(sStr, img))
             Next
         Next
 
         For X = 0 To shape.xnum - 1
             sStr(0) = " " + shape.xname(X)
             For Z = shape.znum - 2 To 0 Step -1
-                Dim num = 1
+                Dim img = 1
                 If Z < shape.znum - 2 Then
                     sStr(0) = ""
-                    num = -1
+                    img = -1
                 End If
                 sStr(1) = shape.zname(Z)
                 sStr(2) = listResult(Z).yratio(X, 0).ToString("0.00")
                 sStr(3) = listResult(Z).yratio(X, 1).ToString("0.00")
-                lvResult.Items.Add(New ListViewItem(sStr, num))
+                lvResult.Items.Add(New ListViewItem(sStr, img))
             Next
         Next
     End Sub
@@ -309,9 +309,7 @@ Public Class frmShowResult
     Private Sub showRe()
         Me.lvResult.Clear()
 
-        Dim str As String
-        str = "gx gy : 重心位置 m. lx ly : 剛心位置 m. ex ey : 偏心距離 m. Rex Rey : 偏心率"
-        Me.lblInfo.Text = str
+        Me.lblInfo.Text = "gx gy : 重心位置 m. lx ly : 剛心位置 m. ex ey : 偏心距離 m. Rex Rey : 偏心率"
 
         lvResult.Columns.Add("階", 80, HorizontalAlignment.Left)
         lvResult.Columns.Add("gx", 40, HorizontalAlignment.Left)
@@ -376,16 +374,16 @@ Public Class frmShowResult
 
 
     Private Sub lnkShowMat_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkShowMat.LinkClicked
-        Dim num As Integer = lstMatItem.SelectedIndex
+        Dim matItem As Integer = lstMatItem.SelectedIndex
 
         ' Index 2 is the cantilever beam. A count of 1 or less is treated as having no members.
-        If num = 2 And listCantiBeam.Count <= 1 Then
+        If matItem = 2 And listCantiBeam.Count <= 1 Then
             showInformation("該当する部材がありません")
             Exit Sub
         End If
 
         ' The index is made 1-based: 1 = wall beam, 2 = bearing wall, 3 = cantilever beam.
-        runMatExe(num + 1)
+        runMatExe(matItem + 1)
     End Sub
 
 End Class
