@@ -3,7 +3,7 @@
 ''' items; each item begins on a new page and may run over several pages.
 ''' </summary>
 Public Class TPrint
-    Private chrx, chry, origin_height, origin_width As Single
+    Private chrx, chry, paper_height, paper_width As Single
     Private line_h As Single        '文字列行間隔
     Private origin_x, origin_y As Single
     Private bottom_y As Single      '印刷可能な領域の下端座標
@@ -20,7 +20,7 @@ Public Class TPrint
     Const fontSize2 As Integer = 8
 
 
-#Region "復元フラット図・軸組図出力用データ"
+#Region "フラット図・軸組図出力用データ"
     ''' <summary>
     ''' Holds at most 12 axes per direction. The same limit applies to every (11)-sized coordinate
     ''' array in this class, so shape.xnum and shape.ynum must not exceed 12.
@@ -60,14 +60,14 @@ Public Class TPrint
         'プリンター用の線幅を定義
 
         pr_line_width = 0.3
-        origin_width = page_width
-        origin_height = page_height
+        paper_width = page_width
+        paper_height = page_height
         '余白15ミリ
         origin_x = 59.055
         origin_y = 59.055
         cur_y = origin_y
         '印刷可能な領域の下端
-        bottom_y = origin_height - origin_y
+        bottom_y = paper_height - origin_y
         startIndex = 0
         ' Must run after chrx, chry and the margins are set, because the scale is fitted to the
         ' space they leave.
@@ -86,9 +86,8 @@ Public Class TPrint
     Private strData() As String
     Const separate As String = "%"
     ''' <summary>
-    ''' itemFrame, itemCmq, itemML, itemMS and itemME also serve throughout this class as plain
-    ''' indices 14 to 18 into the dati, resf and plan arrays. Changing one of these values moves
-    ''' those array reads as well as the item number.
+    ''' Report item numbers of the elevation items: 14 架構モデル, 15 梁の荷重項, and 16 to 18
+    ''' the 常時, 積雪時 and 地震時の応力.
     ''' </summary>
     Const itemFrame As Integer = 14
     Const itemCmq As Integer = 15
@@ -126,7 +125,7 @@ Public Class TPrint
                     Case 19
                         ' Item 19 is selected only when shape.dati(11) is positive.
                         If shape.dati(11) > 0 Then prnContents(index) = -1
-                    Case 2, 14, 15, 16, 17, 18     '軸組図・架構モデル・荷重項・応力
+                    Case 2, itemFrame, itemCmq, itemML, itemMS, itemME     '軸組図・架構モデル・荷重項・応力
                         '軸組図は必ず複数頁印刷
                         prnContents(index) = -2  '複ページ
                     Case 3 '荷重リスト
@@ -173,50 +172,50 @@ Public Class TPrint
     Private Sub setAxisPos()
         'この関数は柱の位置を決めて、軸組図・フレーム図出力用の座標を得る
 
-        Dim lenn As Integer = 0
+        Dim lenX As Integer = 0
         Dim len As Integer
         'Y通り間最大寸法を求める
         For iy = 0 To shape.ynum - 1
             ' posFrame rows 0 to ynum-1 are the Y lines. Each row is measured from its first to
             ' its last X axis.
             len = posFrame(iy, shape.xnum - 1) - posFrame(iy, 0)
-            If len > lenn Then lenn = len
+            If len > lenX Then lenX = len
         Next
         'Y通り間最大寸法は通り間寸法に印刷用寸法2000mmを加える
-        lenn += 2000
+        lenX += 2000
 
         'X通り間最大寸法を求める
-        Dim lenm As Integer = 0
+        Dim lenY As Integer = 0
         For ix = 0 To shape.xnum - 1
             ' X line ix is stored at posFrame row ynum + ix, after all Y lines.
             len = posFrame(ix + shape.ynum, shape.ynum - 1) - posFrame(ix + shape.ynum, 0)
-            If len > lenm Then lenm = len
+            If len > lenY Then lenY = len
         Next
         'X通り間最大寸法は通り間寸法に印刷用寸法2000mmを加える
-        lenm += 2000
+        lenY += 2000
 
         '軸組図最大高さを求める
         '軸組図最大高さは階高の合計に印刷用寸法2000mmを加える
-        Dim hm As Integer = 0
+        Dim lenZ As Integer = 0
         ' Total height is the sum of the storey heights zlen(0) to zlen(znum-2).
         For iz = 0 To shape.znum - 2
-            hm += shape.zlen(iz)
+            lenZ += shape.zlen(iz)
         Next
-        hm += 2000
+        lenZ += 2000
 
         'X軸と巾とを基準に単位を求める
-        'プリンターの印刷可能な領域はorigin_width inch, origin_height inch
-        Dim px As Single = origin_width - 2 * origin_x - 4 * chrx
-        Dim py As Single = origin_height - 2 * origin_y - 4 * chry
+        'プリンターの印刷可能な領域はpaper_width inch, paper_height inch
+        Dim px As Single = paper_width - 2 * origin_x - 4 * chrx
+        Dim py As Single = paper_height - 2 * origin_y - 4 * chry
         ' Width of the widest Y line at the requested scale. For example, 12000 mm at a scale of
         ' 100 gives 3.937 × 12000 / 100 = 472.4 units.
-        Dim qx As Single = mmToInch * lenn / print.scale '(inch)
-        Dim qy As Single = mmToInch * lenm / print.scale    '(inch)
+        Dim qx As Single = mmToInch * lenX / print.scale '(inch)
+        Dim qy As Single = mmToInch * lenY / print.scale    '(inch)
         ' sx is the drawing scale in mm per page unit. If the drawing fits at print.scale, sx is
         ' print.scale / 3.937, for example 25.4 at a scale of 100. Otherwise sx shrinks the span
         ' to the printable width px.
-        Dim sx As Single = If(qx < px, lenn / qx, lenn / px)    '(mm/point)
-        Dim sy As Single = If(qy < py, lenm / qy, lenm / py)    '(mm/point)
+        Dim sx As Single = If(qx < px, lenX / qx, lenX / px)    '(mm/point)
+        Dim sy As Single = If(qy < py, lenY / qy, lenY / py)    '(mm/point)
         ' The coarser of the two scales is taken, so that the plan fits both across and down the
         ' page.
         prnUnit = Math.Max(sx, sy)
@@ -234,10 +233,10 @@ Public Class TPrint
         For iz = 0 To shape.znum - 2
             zOrg(iz + 1) = zOrg(iz) - shape.zlen(iz) / prnUnit
         Next
-        ' lenm and hm already include 2000 mm, so each block ends up 4000 mm taller than the
+        ' lenY and lenZ already include 2000 mm, so each block ends up 4000 mm taller than the
         ' structure itself.
-        hPlan = (lenm + 2000) / prnUnit
-        hFrame = (hm + 2000) / prnUnit
+        hPlan = (lenY + 2000) / prnUnit
+        hFrame = (lenZ + 2000) / prnUnit
     End Sub
 #End Region
 
@@ -262,15 +261,15 @@ Public Class TPrint
         ' that has a non-zero entry.
         If printContents(g) = 1 Then   '印刷結果をリターンコードとして返す
             If curContents = lastContents Then Return 1
-            Dim cont As Integer = -1
+            Dim nextContents As Integer = -1
             For index = curContents + 1 To lastContents
                 If prnContents(index) <> 0 Then
-                    cont = index
+                    nextContents = index
                     Exit For
                 End If
             Next
-            If cont < 0 Then Return 1
-            curContents = cont
+            If nextContents < 0 Then Return 1
+            curContents = nextContents
         End If
         Return 0
     End Function
@@ -306,7 +305,7 @@ Public Class TPrint
             Case 1
                 '平面図
                 ret = pagePlan(g)
-            Case 2, 14, 15, 16, 17, 18
+            Case 2, itemFrame, itemCmq, itemML, itemMS, itemME
                 '軸組図
                 ret = pageFrame(g)
             Case 3
@@ -359,7 +358,6 @@ Public Class TPrint
 
     '建物概要出力
     Private Function printBasic(g As Drawing.Graphics) As Integer
-        Dim retVal As Integer = 1
 
         Dim fnt As System.Drawing.Font = New System.Drawing.Font(fontMincho, fontSize2)
 
@@ -374,8 +372,7 @@ Public Class TPrint
             s(0) = "地下1階 地上" & CStr(shape.znum - 2) & "階建"
         End If
         s(1) = "軒高 " & shape.height.ToString("0.00") & " m"
-        ' The value printed here is shape.dati(15), reached through the constant itemCmq.
-        s(2) = "( GLから1階床までの距離 " & shape.dati(itemCmq) & " mm )"
+        s(2) = "( GLから1階床までの距離 " & shape.dati(15) & " mm )"
         cur_y += line_h
         putString1(g, fnt, 0, 2, s(0) & "  " & s(1) & "  " & s(2))
         s(0) = "・各階の標準梁せい mm ( 構造階高設定用 ) : "
@@ -445,7 +442,7 @@ Public Class TPrint
         Else
             s(0) = "最深積雪量 : " & shape.dati(13) & " cm"
             s(1) = If(shape.dati(12) = 1, "( 一般区域 )", "( 多雪区域 )")
-            s(2) = "雪の単位重量 : 積雪1cmにつき " & shape.dati(itemFrame) & " N/m2"
+            s(2) = "雪の単位重量 : 積雪1cmにつき " & shape.dati(14) & " N/m2"
             cur_y += line_h
             putString1(g, fnt, 0, 2, s(0) & "  " & s(1) & "  " & s(2))
         End If
@@ -503,7 +500,7 @@ Public Class TPrint
         putString1(g, fnt, 0, 2, "https://docs.example/ezwall/manual.pdf")
 
 
-        Return retVal
+        Return 1
     End Function
 
     '平面図
@@ -560,7 +557,7 @@ Public Class TPrint
     ''' <summary>
     ''' plan(,,) layer numbers as read here: 0/1 are the x beam id and span count, 2/3 the y beam id
     ''' and span count, 4/5 the x and y wall ids, 6 to 8 the slab set and its spans, 11 to 14 the
-    ''' cantilever beams for directions 1 to 4, and 14 to 18 the cantilever slab items.
+    ''' cantilever beams for directions 1 to 4, and 15 to 18 the cantilever slab items.
     ''' </summary>
     Private Sub printPlan(g As Drawing.Graphics, xpos() As Single, ypos() As Single, node(,,) As Single,
                           plan(,,) As Integer)
@@ -600,14 +597,14 @@ Public Class TPrint
         For irow = 0 To shape.ynum - 2
             ' Cantilever slabs are read only on the outer axes: layer 17 for -x, 18 for +x, 15 for
             ' -y and 16 for +y. Each is paired with the cantilever beam in layer 11, 12, 13 or 14.
-            If plan(0, irow, itemMS) > 0 Then prnCantiSlab(g, node, fnt, 0, irow, 0, irow + plan(0, irow, 3), 1, plan(0, irow, itemMS), plan(0, irow, 11))
-            If plan(shape.xnum - 1, irow, itemME) > 0 Then _
-                    prnCantiSlab(g, node, fnt, shape.xnum - 1, irow, shape.xnum - 1, irow + plan(shape.xnum - 1, irow, 3), 2, plan(shape.xnum - 1, irow, itemME), plan(shape.xnum - 1, irow, 12))
+            If plan(0, irow, 17) > 0 Then prnCantiSlab(g, node, fnt, 0, irow, 0, irow + plan(0, irow, 3), 1, plan(0, irow, 17), plan(0, irow, 11))
+            If plan(shape.xnum - 1, irow, 18) > 0 Then _
+                    prnCantiSlab(g, node, fnt, shape.xnum - 1, irow, shape.xnum - 1, irow + plan(shape.xnum - 1, irow, 3), 2, plan(shape.xnum - 1, irow, 18), plan(shape.xnum - 1, irow, 12))
         Next
         For icol = 0 To shape.xnum - 2
-            If plan(icol, 0, itemCmq) > 0 Then prnCantiSlab(g, node, fnt, icol, 0, icol + plan(icol, 0, 1), 0, 3, plan(icol, 0, itemCmq), plan(icol, 0, 13))
-            If plan(icol, shape.ynum - 1, itemML) > 0 Then _
-                    prnCantiSlab(g, node, fnt, icol, shape.ynum - 1, icol + plan(icol, shape.ynum - 1, 1), shape.ynum - 1, 4, plan(icol, shape.ynum - 1, itemML), plan(icol, shape.ynum - 1, itemFrame))
+            If plan(icol, 0, 15) > 0 Then prnCantiSlab(g, node, fnt, icol, 0, icol + plan(icol, 0, 1), 0, 3, plan(icol, 0, 15), plan(icol, 0, 13))
+            If plan(icol, shape.ynum - 1, 16) > 0 Then _
+                    prnCantiSlab(g, node, fnt, icol, shape.ynum - 1, icol + plan(icol, shape.ynum - 1, 1), shape.ynum - 1, 4, plan(icol, shape.ynum - 1, 16), plan(icol, shape.ynum - 1, 14))
         Next
 
         '大梁
@@ -683,7 +680,7 @@ Public Class TPrint
         ' Draws a grey band of width w centred on the member line and labels it with the member
         ' name.
         Dim br As New SolidBrush(Color.FromArgb(192, 192, 192))
-        Dim wname As Single = 0.5 * chrx
+        Dim labelGap As Single = 0.5 * chrx
         Dim d As Double = 0.5 * w
         Dim gp As New System.Drawing.Drawing2D.GraphicsPath
         If xy = 0 Then
@@ -696,7 +693,7 @@ Public Class TPrint
             g.FillPath(br, gp)
             If name <> "" Then
                 Dim pos As Point = prnPos(name, (x1 + x2) / 2, (y1 + y2) / 2, 0)
-                g.DrawString(name, fnt, Brushes.Black, pos.X, pos.Y - chry - wname)
+                g.DrawString(name, fnt, Brushes.Black, pos.X, pos.Y - chry - labelGap)
             End If
         Else
             Dim p1 As New Point(x1 - d, y1)
@@ -735,7 +732,7 @@ Public Class TPrint
         ' line. infoWallPlan must not return more than three.
         Dim wallinfo(2, 1) As Integer
         Dim segNum As Integer = infoWallPlan(lw, index, wallinfo)
-        Dim nm As Integer = segNum - 1
+        Dim lastSeg As Integer = segNum - 1
 
         '壁を描く
         Dim gp As New System.Drawing.Drawing2D.GraphicsPath
@@ -743,7 +740,7 @@ Public Class TPrint
         Dim x3, y3, x4, y4 As Integer
         Dim hWidth As Single = wb / 2
         If xy = 0 Then
-            For i = 0 To nm
+            For i = 0 To lastSeg
                 posOnLine(x1, y1, x2, y2, wallinfo(i, 0) / prnUnit, x3, y3)
                 posOnLine(x1, y1, x2, y2, wallinfo(i, 1) / prnUnit, x4, y4)
                 p1.X = x3 : p1.Y = y3 - hWidth
@@ -754,7 +751,7 @@ Public Class TPrint
                 g.FillPath(Brushes.Black, gp)
             Next
         Else
-            For i = 0 To nm
+            For i = 0 To lastSeg
                 posOnLine(x1, y1, x2, y2, wallinfo(i, 0) / prnUnit, x3, y3)
                 posOnLine(x1, y1, x2, y2, wallinfo(i, 1) / prnUnit, x4, y4)
                 p1.X = x3 - hWidth : p1.Y = y3
@@ -807,31 +804,31 @@ Public Class TPrint
 
         '小梁の描画
         If bNum > 0 Then
-            Dim wname As Single = 0.5 * chrx
+            Dim subBeamWidth As Single = 0.5 * chrx
             For i = 1 To bNum
                 ' Equal start and end y means the sub-beam runs in the x direction.
                 If beamInfo(i, 1) = beamInfo(i, 3) Then     'x方向小梁
                     prnBeamPlan(g, fnt, beamInfo(i, 0), beamInfo(i, 1),
-                                beamInfo(i, 2), beamInfo(i, 3), 0, wname,
+                                beamInfo(i, 2), beamInfo(i, 3), 0, subBeamWidth,
                                 listSubBeam(beamInfo(i, 4)).name)
                     If listSubBeam(beamInfo(i, 4)).dati(2) > 0 Then   'x方向壁下小梁
                         ' The wall on the sub-beam is a black bar starting dati(5) mm from the
-                        ' beam start and running dati(4) mm. Here y holds that length.
+                        ' beam start and running dati(4) mm.
                         Dim x As Single = beamInfo(i, 0) + listSubBeam(beamInfo(i, 4)).dati(5) / prnUnit
-                        Dim y As Single = listSubBeam(beamInfo(i, 4)).dati(4) / prnUnit
-                        g.FillRectangle(Brushes.Black, x, beamInfo(i, 1) - wname / 2, y, wname)
+                        Dim wallLen As Single = listSubBeam(beamInfo(i, 4)).dati(4) / prnUnit
+                        g.FillRectangle(Brushes.Black, x, beamInfo(i, 1) - subBeamWidth / 2, wallLen, subBeamWidth)
                     End If
                 Else    'Y方向小梁
 
                     prnBeamPlan(g, fnt, beamInfo(i, 0), beamInfo(i, 1),
-                                beamInfo(i, 2), beamInfo(i, 3), 1, wname,
+                                beamInfo(i, 2), beamInfo(i, 3), 1, subBeamWidth,
                                 listSubBeam(beamInfo(i, 4)).name)
                     If listSubBeam(beamInfo(i, 4)).dati(2) > 0 Then   'y方向壁下小梁
                         ' A y-direction sub-beam is measured upward on the page, so the bar ends
-                        ' at y and starts x above it. Here x holds the wall length.
+                        ' at y and starts wallLen above it.
                         Dim y As Single = beamInfo(i, 1) - listSubBeam(beamInfo(i, 4)).dati(5) / prnUnit
-                        Dim x As Single = listSubBeam(beamInfo(i, 4)).dati(4) / prnUnit
-                        g.FillRectangle(Brushes.Black, beamInfo(i, 0) - wname / 2, y - x, wname, x)
+                        Dim wallLen As Single = listSubBeam(beamInfo(i, 4)).dati(4) / prnUnit
+                        g.FillRectangle(Brushes.Black, beamInfo(i, 0) - subBeamWidth / 2, y - wallLen, subBeamWidth, wallLen)
                     End If
                 End If
             Next
@@ -841,7 +838,7 @@ Public Class TPrint
     '片持スラブを配置. dir : 片持ち方向 1 : -x, 2 : +x, 3 : -y, 4 : +y
     Private Sub prnCantiSlab(g As Drawing.Graphics, node(,,) As Single, fnt As System.Drawing.Font,
                              x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer, dir As Integer,
-                             idSlab As Integer, idBeam As Integer)
+                             idSlabSet As Integer, idBeam As Integer)
         Dim x, y, bx, by As Single
         ' Cantilever length in mm, scaled to page units.
         Dim l As Single = listBeam(idBeam).dati(20) / prnUnit
@@ -852,20 +849,20 @@ Public Class TPrint
             Case 4 : x = node(x1, y1, 0) : y = node(x1, y1, 1) - l : by = l : bx = node(x2, y1, 0) - node(x1, y1, 0)
         End Select
         'スラブ枚数は1とする
-        Dim nSlab As Integer = listSlabSet(idSlab).dati(4)
-        Dim pos As Point = prnPos(listSlab(nSlab).name, x + bx / 2, y + by / 2, 0)
-        g.DrawString(listSlab(nSlab).name, fnt, Brushes.Black, pos.X, pos.Y - chrx)   '位置番号の印刷
+        Dim idSlab As Integer = listSlabSet(idSlabSet).dati(4)
+        Dim pos As Point = prnPos(listSlab(idSlab).name, x + bx / 2, y + by / 2, 0)
+        g.DrawString(listSlab(idSlab).name, fnt, Brushes.Black, pos.X, pos.Y - chrx)   '位置番号の印刷
         '小梁は1本
-        Dim nBeam As Integer = listSlabSet(idSlab).dati(7)
+        Dim idSubBeam As Integer = listSlabSet(idSlabSet).dati(7)
         Dim xt As Single = 0.5 * chrx
         '先端小梁を描く
         Select Case dir
             ' The sub-beam is drawn along the free edge, on the side away from the supporting
             ' axis.
-            Case 1 : prnBeamPlan(g, fnt, x, y + by, x, y, 1, xt, listSubBeam(nBeam).name)
-            Case 2 : prnBeamPlan(g, fnt, x + bx, y + by, x + bx, y, 1, xt, listSubBeam(nBeam).name)
-            Case 3 : prnBeamPlan(g, fnt, x, y + by, x + bx, y + by, 0, xt, listSubBeam(nBeam).name)
-            Case 4 : prnBeamPlan(g, fnt, x, y, x + bx, y, 0, xt, listSubBeam(nBeam).name)
+            Case 1 : prnBeamPlan(g, fnt, x, y + by, x, y, 1, xt, listSubBeam(idSubBeam).name)
+            Case 2 : prnBeamPlan(g, fnt, x + bx, y + by, x + bx, y, 1, xt, listSubBeam(idSubBeam).name)
+            Case 3 : prnBeamPlan(g, fnt, x, y + by, x + bx, y + by, 0, xt, listSubBeam(idSubBeam).name)
+            Case 4 : prnBeamPlan(g, fnt, x, y, x + bx, y, 0, xt, listSubBeam(idSubBeam).name)
         End Select
     End Sub
 
@@ -899,19 +896,19 @@ Public Class TPrint
         If startIndex = 0 Then
             '1頁目のみ
             Select Case curContents
-                Case 14
+                Case itemFrame
                     putString1(g, fnt, 0, 2, "白抜き数字 : 壁梁・耐力壁の識別番号")
                     cur_y += line_h
-                Case 15
+                Case itemCmq
                     putString1(g, fnt, 0, 2, "梁端部 : 固定端モーメント kN･m.  梁中央 : 中央モーメント kN･m　( 左右端の大きい方のせん断力 kN )")
                     cur_y += line_h
-                Case 16
+                Case itemML
                     putString1(g, fnt, 0, 2, "梁端部 : 曲げ kN･m.  梁中央 : 曲げ kN･m ( 左右端の大きい方のせん断力 kN ). 耐力壁中央　: 軸力 kN")
                     cur_y += line_h
-                Case 17
+                Case itemMS
                     putString1(g, fnt, 0, 2, "梁端部 : 曲げ kN･m.  梁中央 : 曲げ kN･m ( 左右端の大きい方のせん断力 kN )")
                     cur_y += line_h
-                Case 18
+                Case itemME
                     putString1(g, fnt, 0, 2, "部材端部 : 曲げ kN･m.  梁中央 : せん断力 kN. 耐力壁 上 : せん断力 kN. 下 : 軸力 kN ( C 圧縮, T 引張 )")
                     cur_y += line_h
             End Select
@@ -1084,7 +1081,7 @@ Public Class TPrint
         For iz = shape.znum - 2 To 0 Step -1
             ' Storeys with no zones are skipped entirely.
             If zoneInfo(target, iz, 0) = 0 Then Continue For   '取り合い要素なし
-            If curContents = 14 Then
+            If curContents = itemFrame Then
                 '各区間の寸法を表示
                 y0 = ypos(iz + 1) + 0.7 * (ypos(iz) - ypos(iz + 1))
                 x1 = xpos(0)
@@ -1107,18 +1104,17 @@ Public Class TPrint
                 If info(2) = 1 Then         '梁を線で表示. 1階は下端の梁も表示
                     g.DrawLine(pa, x1, y10, x2, y10)
                     If iz = 0 Then g.DrawLine(pa, x1, y11, x2, y11)
-                    If curContents = 14 Then
+                    If curContents = itemFrame Then
                         prnReverse(g, CStr(info(5)), (x1 + x2) / 2, y10, 0)  '識別番号
                         If iz = 0 Then prnReverse(g, CStr(info(6)), (x1 + x2) / 2, y11, 0)  '1階のみ下端の識別番号
-                    ElseIf curContents = 15 Or curContents = 16 Then   'Cmq M
-                        Dim ii() As Integer = getOneZone(target, iz, i)
-                        Dim nn As Integer = If(curContents = 15, 0, 5)    '荷重項 resf(0..4), 常時 resf(5..9)
+                    ElseIf curContents = itemCmq Or curContents = itemML Then   'Cmq M
+                        Dim resfBase As Integer = If(curContents = itemCmq, 0, 5)    '荷重項 resf(0..4), 常時 resf(5..9)
                         For kk = 0 To 2
-                            s(kk) = listWallBeam(ii(5)).resf(nn + kk).ToString("0.0")
+                            s(kk) = listWallBeam(info(5)).resf(resfBase + kk).ToString("0.0")
                         Next
                         ' The value in parentheses is the larger of the two end shears.
-                        Dim cdouble As Double = Math.Max(listWallBeam(ii(5)).resf(nn + 3), listWallBeam(ii(5)).resf(nn + 4))
-                        s(2) &= " ( " & cdouble.ToString("0.0") & " )"
+                        Dim maxShear As Double = Math.Max(listWallBeam(info(5)).resf(resfBase + 3), listWallBeam(info(5)).resf(resfBase + 4))
+                        s(2) &= " ( " & maxShear.ToString("0.0") & " )"
                         Dim pos1 As Point = prnPos(s(0), x1, y10, 0, 1)
                         g.DrawString(s(0), fnt, Brushes.Black, pos1.X + r, pos1.Y - chry - r)
                         Dim pos2 As Point = prnPos(s(1), x2, y10, 0, 2)
@@ -1127,16 +1123,16 @@ Public Class TPrint
                         g.DrawString(s(2), fnt, Brushes.Black, pc.X, pc.Y + r)
                         If iz = 0 Then      '下端の梁
                             For k = 0 To 2
-                                s(k) = Math.Abs(listWallBeam(ii(6)).resf(nn + k)).ToString("0.0")
+                                s(k) = Math.Abs(listWallBeam(info(6)).resf(resfBase + k)).ToString("0.0")
                             Next
-                            cdouble = Math.Max(listWallBeam(ii(6)).resf(nn + 3), listWallBeam(ii(6)).resf(nn + 4))
-                            s(2) &= " ( " & Math.Abs(cdouble).ToString("0.0") & " )"
+                            maxShear = Math.Max(listWallBeam(info(6)).resf(resfBase + 3), listWallBeam(info(6)).resf(resfBase + 4))
+                            s(2) &= " ( " & Math.Abs(maxShear).ToString("0.0") & " )"
                             Dim pos1m As Point = prnPos(s(0), x1, y11, 0, 1)
                             Dim pos2m As Point = prnPos(s(1), x2, y11, 0, 2)
                             Dim posm As Point = prnPos(s(2), (x1 + x2) / 2, y11, 0)
                             ' Bottom-beam values print as magnitudes. The text goes above the beam
                             ' when the end value is at least -0.01, and below it otherwise.
-                            If cdouble > -0.01 Then
+                            If maxShear > -0.01 Then
                                 g.DrawString(s(0), fnt, Brushes.Black, pos1m.X + r, pos1m.Y - chry - r)
                                 g.DrawString(s(1), fnt, Brushes.Black, pos2m.X - r, pos2m.Y - chry - r)
                                 g.DrawString(s(2), fnt, Brushes.Black, posm.X, posm.Y + r)
@@ -1146,16 +1142,15 @@ Public Class TPrint
                                 g.DrawString(s(2), fnt, Brushes.Black, posm.X, posm.Y - chry - r)
                             End If
                         End If
-                    ElseIf curContents = 17 And iz > 0 Then    '積雪時
-                        Dim ii() As Integer = getOneZone(target, iz, i)
+                    ElseIf curContents = itemMS And iz > 0 Then    '積雪時
                         ' Snow results print only for beams with dati(13) > 0 above the lowest
                         ' storey, using resf(27) to resf(31).
-                        If listWallBeam(ii(5)).dati(13) > 0 Then
+                        If listWallBeam(info(5)).dati(13) > 0 Then
                             For k = 0 To 2
-                                s(k) = listWallBeam(ii(5)).resf(27 + k).ToString("0.0")
+                                s(k) = listWallBeam(info(5)).resf(27 + k).ToString("0.0")
                             Next
-                            Dim cdouble As Double = Math.Max(listWallBeam(ii(5)).resf(30), listWallBeam(ii(5)).resf(31))
-                            s(2) &= " ( " & cdouble.ToString("0.0") & " )"
+                            Dim maxShear As Double = Math.Max(listWallBeam(info(5)).resf(30), listWallBeam(info(5)).resf(31))
+                            s(2) &= " ( " & maxShear.ToString("0.0") & " )"
                             Dim pos1 As Point = prnPos(s(0), x1, y10, 0, 1)
                             g.DrawString(s(0), fnt, Brushes.Black, pos1.X + r, pos1.Y - chry - r)
                             Dim pos2 As Point = prnPos(s(1), x2, y10, 0, 2)
@@ -1163,14 +1158,13 @@ Public Class TPrint
                             Dim pc As Point = prnPos(s(2), (x1 + x2) / 2, y10, 0)
                             g.DrawString(s(2), fnt, Brushes.Black, pc.X, pc.Y + r)
                         End If
-                    ElseIf curContents = 18 Then   '地震時
-                        Dim ii() As Integer = getOneZone(target, iz, i)
+                    ElseIf curContents = itemME Then   '地震時
                         ' Seismic values are placed at the ends extended outward by dati(6) and
                         ' dati(7) mm. The moment diagram spans those extended ends.
-                        Dim d1 As Single = x1 - listWallBeam(ii(5)).dati(6) / prnUnit
-                        Dim d2 As Single = x2 + listWallBeam(ii(5)).dati(7) / prnUnit
+                        Dim d1 As Single = x1 - listWallBeam(info(5)).dati(6) / prnUnit
+                        Dim d2 As Single = x2 + listWallBeam(info(5)).dati(7) / prnUnit
                         For k = 0 To 2
-                            s(k) = listWallBeam(ii(5)).resf(10 + k).ToString("0.0")
+                            s(k) = listWallBeam(info(5)).resf(10 + k).ToString("0.0")
                         Next
                         Dim pos1 As Point = prnPos(s(0), d1, y10, 0, 1)
                         g.DrawString(s(0), fnt, Brushes.Black, pos1.X + r, pos1.Y + r)
@@ -1178,10 +1172,10 @@ Public Class TPrint
                         g.DrawString(s(1), fnt, Brushes.Black, pos2.X - r, pos2.Y - chry - r)
                         Dim pc As Point = prnPos(s(2), (d1 + d2) / 2, y10, 0)
                         g.DrawString(s(2), fnt, Brushes.Black, pc.X, pc.Y - chry - r)
-                        prnMomentCurve(g, d1, y10, d2, y10, 0, listWallBeam(ii(5)).resf(10), listWallBeam(ii(5)).resf(11))
+                        prnMomentCurve(g, d1, y10, d2, y10, 0, listWallBeam(info(5)).resf(10), listWallBeam(info(5)).resf(11))
                         If iz = 0 Then      '下端の梁
                             For k = 0 To 2
-                                s(k) = listWallBeam(ii(6)).resf(10 + k).ToString("0.0")
+                                s(k) = listWallBeam(info(6)).resf(10 + k).ToString("0.0")
                             Next
                             pos1 = prnPos(s(0), d1, y11, 0, 1)
                             g.DrawString(s(0), fnt, Brushes.Black, pos1.X + r, pos1.Y + r)
@@ -1189,7 +1183,7 @@ Public Class TPrint
                             g.DrawString(s(1), fnt, Brushes.Black, pos2.X - r, pos2.Y - chry - r)
                             pc = prnPos(s(2), (d1 + d2) / 2, y11, 0)
                             g.DrawString(s(2), fnt, Brushes.Black, pc.X, pc.Y - chry - r)
-                            prnMomentCurve(g, d1, y11, d2, y11, 0, listWallBeam(ii(6)).resf(10), listWallBeam(ii(6)).resf(11))
+                            prnMomentCurve(g, d1, y11, d2, y11, 0, listWallBeam(info(6)).resf(10), listWallBeam(info(6)).resf(11))
                         End If
                     End If
                 ElseIf info(2) = 2 Then '耐力壁を表示
@@ -1212,16 +1206,14 @@ Public Class TPrint
                             If iz = 0 Then g.FillRectangle(br, x0, y11 - xt, x2 - x0, 2 * xt)
                         End If
                     End If
-                    If curContents = 14 Then
+                    If curContents = itemFrame Then
                         prnReverse(g, CStr(info(4)), x0, y10 + 0.4 * (y11 - y10), 1)
-                    ElseIf curContents = 16 Then      '軸力
-                        Dim ii() As Integer = getOneZone(target, iz, i)
-                        s(0) = listWallCol(ii(4)).resf(0).ToString("0.0")
+                    ElseIf curContents = itemML Then      '軸力
+                        s(0) = listWallCol(info(4)).resf(0).ToString("0.0")
                         g.DrawString(s(0), fnt, Brushes.Black, x0 + r, (y10 + y11) / 2 - chrx)
-                    ElseIf curContents = 18 Then        'せん断力, 曲げモーメント, 軸力
-                        Dim ii() As Integer = getOneZone(target, iz, i)
+                    ElseIf curContents = itemME Then        'せん断力, 曲げモーメント, 軸力
                         For k = 0 To 2
-                            s(k) = listWallCol(ii(4)).resf(2 + k).ToString("0.0")
+                            s(k) = listWallCol(info(4)).resf(2 + k).ToString("0.0")
                         Next
                         Dim rr As Single = 0.8 * chrx
                         Dim pos As Point = prnPos(s(1), x0, y10, 1, 2)
@@ -1230,16 +1222,16 @@ Public Class TPrint
                         putRotate90(g, s(2), fnt, pos.X + chry + rr, pos.Y - rr)
 
                         g.DrawString(s(0), fnt, Brushes.Black, x0 + rr, (y10 + y11) / 2 - chry)
-                        If Math.Abs(listWallCol(ii(4)).resf(6)) > 0.1 Then
+                        If Math.Abs(listWallCol(info(4)).resf(6)) > 0.1 Then
                             ' Values within 0.1 of zero are omitted. A positive axial force is
                             ' labelled C and a negative one T. The unary minus turns the formatted
                             ' text back into a number, so -12.34 prints as 12.3T.
-                            If listWallCol(ii(4)).resf(6) > 0 Then _
-                                s(3) = listWallCol(ii(4)).resf(6).ToString("0.0") & "C" Else _
-                                s(3) = (-listWallCol(ii(4)).resf(6).ToString("0.0")) & "T"
+                            If listWallCol(info(4)).resf(6) > 0 Then _
+                                s(3) = listWallCol(info(4)).resf(6).ToString("0.0") & "C" Else _
+                                s(3) = (-listWallCol(info(4)).resf(6).ToString("0.0")) & "T"
                             g.DrawString(s(3), fnt, Brushes.Black, x0 + rr, (y10 + y11) / 2 + r)
                         End If
-                        prnMomentCurve(g, x0, y10, x0, y11, 1, listWallCol(ii(4)).resf(3), listWallCol(ii(4)).resf(4))
+                        prnMomentCurve(g, x0, y10, x0, y11, 1, listWallCol(info(4)).resf(3), listWallCol(info(4)).resf(4))
                     End If
                 End If
                 x1 = x2
@@ -1248,7 +1240,7 @@ Public Class TPrint
 
         ' Cantilever results print only on item 16. resf(0) is shown beside the tip and resf(1) in
         ' parentheses.
-        If curContents = 16 Then
+        If curContents = itemML Then
             '片持梁の結果を印刷
             For iz = 0 To shape.znum - 1
                 y10 = ypos(iz)
@@ -1276,19 +1268,18 @@ Public Class TPrint
     '大梁の印刷
     Private Sub prnBeamFrame(g As Drawing.Graphics, fnt As System.Drawing.Font,
                              x1 As Single, x2 As Single, y As Single,
-                             d As Integer, index As Integer, col1 As Color, col2 As Color)
+                             d As Integer, index As Integer, fillColor As Color, edgeColor As Color)
         ' The beam is drawn from the level line downward by its depth in page units.
         Dim b As Single = d / prnUnit
-        Dim br As New System.Drawing.SolidBrush(col1)
+        Dim br As New System.Drawing.SolidBrush(fillColor)
         g.FillRectangle(br, x1, y, x2 - x1, b)
-        Dim p As New System.Drawing.Pen(col2, pr_line_width)
+        Dim p As New System.Drawing.Pen(edgeColor, pr_line_width)
         g.DrawRectangle(p, x1, y, x2 - x1, b)
 
         If curContents = 2 Then     '軸組図の場合のみ名称表示
             Dim r As Double = 0.75 * chrx
             Dim cx As Single = (x1 + x2) / 2
-            Dim cy As Single = y
-            Dim pos As Point = prnPos(listBeam(index).name, cx, cy, 0)
+            Dim pos As Point = prnPos(listBeam(index).name, cx, y, 0)
             g.DrawString(listBeam(index).name, fnt, Brushes.Black, pos.X, pos.Y - chry - r)
         End If
     End Sub
@@ -1433,7 +1424,7 @@ Public Class TPrint
     End Function
 
     Private Sub printBeamList(g As Drawing.Graphics, index As Integer)
-        Dim fntGothic As System.Drawing.Font = New System.Drawing.Font("ＭＳ ゴシック", fontSize2)
+        Dim fntGothic As System.Drawing.Font = New System.Drawing.Font(fontGothic, fontSize2)
         Dim fntMincho As System.Drawing.Font = New System.Drawing.Font(fontMincho, fontSize2)
         Dim s(2) As String
         cur_y += line_h
@@ -1455,7 +1446,7 @@ Public Class TPrint
         For j As Integer = 0 To 1
             For i As Integer = 0 To 2   '左端 中央 右端
                 ' With dati(18) > 0 the centre and right columns repeat the left column.
-                If i > 0 And listBeam(index).dati(itemME) > 0 Then  '中央・右端は左端と同じ
+                If i > 0 And listBeam(index).dati(18) > 0 Then  '中央・右端は左端と同じ
                     s(i) = s(0)
                 Else
                     ' Bar counts sit at 3 + 4i + 2j, with an optional second layer one index
@@ -1476,14 +1467,14 @@ Public Class TPrint
             End If
             For i As Integer = 0 To 2   '左端 中央 右端
                 ' Columns 14, 26 and 38 line up with the left, centre and right headings.
-                putString1(g, fntMincho, 0, itemFrame + i * 12, s(i))
+                putString1(g, fntMincho, 0, 14 + i * 12, s(i))
             Next
         Next
 
         'ST.
-        s(0) = "ST.  " & listBeam(index).dati(itemML) & "-" & barName(listBeam(index).dati(itemCmq))
+        s(0) = "ST.  " & listBeam(index).dati(16) & "-" & barName(listBeam(index).dati(15))
         ' Stirrups read dati(16) for the count, dati(15) for the bar and dati(17) for the spacing.
-        s(0) &= "@" & listBeam(index).dati(itemMS)
+        s(0) &= "@" & listBeam(index).dati(17)
         cur_y += line_h
         putString1(g, fntMincho, 0, 2, s(0))
     End Sub
@@ -1561,24 +1552,23 @@ Public Class TPrint
         '壁筋
         s(0) = "壁筋 " & listWall(index).dati(10) + 1 & "-" & barName(listWall(index).dati(11))
         s(0) &= "@" & listWall(index).dati(12)
-        ' Bending bars read dati(14) through the constant itemFrame, offset by one into barName.
-        s(1) = "曲げ補強筋 " & listWall(index).dati(13) & "-" & barName(listWall(index).dati(itemFrame) + 1)
+        ' Bending bars read dati(14), offset by one into barName.
+        s(1) = "曲げ補強筋 " & listWall(index).dati(13) & "-" & barName(listWall(index).dati(14) + 1)
         cur_y += line_h
         putString1(g, fntMincho, 0, 2, s(0) & "  " & s(1))
     End Sub
 
     '壁開口寸法のイメージを示す
-    'shape = 0 : 1開口・2開口, 1 : その他
+    'pattern = 0 : 1開口・2開口, 1 : その他
     Private Sub shapeWallOpen(g As Drawing.Graphics, fnt As System.Drawing.Font,
-                              x1 As Single, y1 As Single, shape As Integer)
+                              x1 As Single, y1 As Single, pattern As Integer)
         Dim brW As New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(224, 224, 224))    '薄いベースカラー
         Const w = 40
         Const h = 25
         Dim x2 = x1 + w * chrx   '壁イメージの枠の右下隅座標
         Dim y2 = y1 + h * chrx
         g.FillRectangle(brW, x1, y1, x2 - x1, y2 - y1)
-        ' Inside this sub, shape is the parameter, not the building data.
-        If shape = 0 Then
+        If pattern = 0 Then
             '1つの壁に2つの開口
             '左上, 右下隅座標 tL : Top Left,...
             Dim tL() As Single = {x1 + 5 * chrx, y1 + 10 * chrx}
@@ -1822,26 +1812,26 @@ Public Class TPrint
         cur_y += line_h
         putString1(g, fntGothic, 0, 0, listUserLoad(index).name)
         'パラメータ A B C D P W の印刷
-        Dim c(6, 4) As String
+        Dim paramNames(6, 4) As String
         ' Row index is the load type. Row 0 is empty, so type 0 prints no parameters; types above
         ' 6 have no row.
-        c(0, 0) = ""
-        c(1, 0) = "A" : c(1, 1) = "B" : c(1, 2) = "P1" : c(1, 3) = "P2"
-        c(2, 0) = "A" : c(2, 1) = "W"
-        c(3, 0) = "A" : c(3, 1) = "B" : c(3, 2) = "W"
-        c(4, 0) = "A" : c(4, 1) = "W"
-        c(5, 0) = "A" : c(5, 1) = "B" : c(5, 2) = "W"
-        c(6, 0) = "A" : c(6, 1) = "B" : c(6, 2) = "C" : c(6, 3) = "D" : c(6, 4) = "W"
+        paramNames(0, 0) = ""
+        paramNames(1, 0) = "A" : paramNames(1, 1) = "B" : paramNames(1, 2) = "P1" : paramNames(1, 3) = "P2"
+        paramNames(2, 0) = "A" : paramNames(2, 1) = "W"
+        paramNames(3, 0) = "A" : paramNames(3, 1) = "B" : paramNames(3, 2) = "W"
+        paramNames(4, 0) = "A" : paramNames(4, 1) = "W"
+        paramNames(5, 0) = "A" : paramNames(5, 1) = "B" : paramNames(5, 2) = "W"
+        paramNames(6, 0) = "A" : paramNames(6, 1) = "B" : paramNames(6, 2) = "C" : paramNames(6, 3) = "D" : paramNames(6, 4) = "W"
         shapeUserLoad(g, listUserLoad(index).type)
         Dim kind As Integer = listUserLoad(index).type
-        Dim ppp As Single = 40          'パラメータの横方向位置
-        Dim pass As Integer = 0         'パラメータの行位置
+        Dim paramCol As Single = 40          'パラメータの横方向位置
+        Dim paramRow As Integer = 0         'パラメータの行位置
         For j = 0 To 4
             ' param(j) is read at the same position as its label in the row.
-            Dim s As String = c(kind, j)
+            Dim s As String = paramNames(kind, j)
             If s <> "" Then
                 s &= " = "
-                Select Case c(kind, j)
+                Select Case paramNames(kind, j)
                     Case "P1", "P2"
                         s &= listUserLoad(index).param(j).ToString("0.0") & " kN"
                     Case "W"
@@ -1849,9 +1839,9 @@ Public Class TPrint
                     Case Else   'A, B, C, D の寸法
                         s &= listUserLoad(index).param(j).ToString("0.00") & " m"
                 End Select
-                pass += 1
+                paramRow += 1
                 ' Each parameter takes its own row below the name, at column 40.
-                putString1(g, fntMincho, pass, ppp, s)
+                putString1(g, fntMincho, paramRow, paramCol, s)
             End If
         Next
     End Sub
@@ -1874,73 +1864,73 @@ Public Class TPrint
             Case 1  '集中荷重
                 g.DrawLine(pen, lx1, ly1, lx2, ly1)
                 '矢印
-                Dim lx21 As Single = lx1 + 8 * chrx
-                Dim lx22 As Single = lx21 + 6 * chrx
-                Dim ly2 As Single = ly1 - 0.25 * chrx
-                Dim ly3 As Single = ly1 - 4 * chrx
+                Dim arrowX1 As Single = lx1 + 8 * chrx
+                Dim arrowX2 As Single = arrowX1 + 6 * chrx
+                Dim arrowTipY As Single = ly1 - 0.25 * chrx
+                Dim arrowTopY As Single = ly1 - 4 * chrx
                 Dim d As Single = 0.25 * chrx    '矢印の幅
-                g.DrawLine(pen, lx21, ly3, lx21, ly1)
-                g.DrawLine(pen, lx21 - d, ly2 - d, lx21, ly2)
-                g.DrawLine(pen, lx21 + d, ly2 - d, lx21, ly2)
-                g.DrawLine(pen, lx22, ly3, lx22, ly1)
-                g.DrawLine(pen, lx22 - d, ly2 - d, lx22, ly2)
-                g.DrawLine(pen, lx22 + d, ly2 - d, lx22, ly2)
-                prnGuideLine2(g, fnt, lx1, ly1 + chry, lx21, ly1 + chry, 0, "A", 1)
-                prnGuideLine2(g, fnt, lx21, ly1 + chry, lx22, ly1 + chry, 0, "B", 1)
+                g.DrawLine(pen, arrowX1, arrowTopY, arrowX1, ly1)
+                g.DrawLine(pen, arrowX1 - d, arrowTipY - d, arrowX1, arrowTipY)
+                g.DrawLine(pen, arrowX1 + d, arrowTipY - d, arrowX1, arrowTipY)
+                g.DrawLine(pen, arrowX2, arrowTopY, arrowX2, ly1)
+                g.DrawLine(pen, arrowX2 - d, arrowTipY - d, arrowX2, arrowTipY)
+                g.DrawLine(pen, arrowX2 + d, arrowTipY - d, arrowX2, arrowTipY)
+                prnGuideLine2(g, fnt, lx1, ly1 + chry, arrowX1, ly1 + chry, 0, "A", 1)
+                prnGuideLine2(g, fnt, arrowX1, ly1 + chry, arrowX2, ly1 + chry, 0, "B", 1)
                 '荷重名
-                g.DrawString("P1", fnt, Brushes.Black, lx21 - 3.5 * chrx, ly3 - chrx)
-                g.DrawString("P2", fnt, Brushes.Black, lx22 - 3.5 * chrx, ly3 - chrx)
+                g.DrawString("P1", fnt, Brushes.Black, arrowX1 - 3.5 * chrx, arrowTopY - chrx)
+                g.DrawString("P2", fnt, Brushes.Black, arrowX2 - 3.5 * chrx, arrowTopY - chrx)
             Case 2
-                Dim xcts(3) As Point        '輪郭に使う座標点を定める
-                xcts(0) = New Point(lx1, ly1)
-                xcts(1) = New Point(lx2, ly1)
-                xcts(2) = New Point(lx2, ly1 - 4 * chrx)
-                xcts(3) = New Point(lx1, ly1 - 4 * chrx)
-                g.FillPolygon(br, xcts)
+                Dim outline(3) As Point        '輪郭に使う座標点を定める
+                outline(0) = New Point(lx1, ly1)
+                outline(1) = New Point(lx2, ly1)
+                outline(2) = New Point(lx2, ly1 - 4 * chrx)
+                outline(3) = New Point(lx1, ly1 - 4 * chrx)
+                g.FillPolygon(br, outline)
                 prnGuideLine2(g, fnt, lx1 - 2 * chrx, ly1, lx1 - 2 * chrx, ly1 - 4 * chrx, 1, "A", 1)
                 g.DrawString("W", fnt, Brushes.Black, lx1 + 9 * chrx, ly1 - 3 * chrx)
                 '底辺を実線で描く
                 g.DrawLine(pen, lx1, ly1, lx2, ly1)
             Case 3  '左右の高さが異なる台形
-                Dim xcts(3) As Point
-                xcts(0) = New Point(lx1, ly1)
-                xcts(1) = New Point(lx2, ly1)
-                xcts(2) = New Point(lx2, ly1 - 6 * chrx)
-                xcts(3) = New Point(lx1, ly1 - 4 * chrx)
-                g.FillPolygon(br, xcts)
+                Dim outline(3) As Point
+                outline(0) = New Point(lx1, ly1)
+                outline(1) = New Point(lx2, ly1)
+                outline(2) = New Point(lx2, ly1 - 6 * chrx)
+                outline(3) = New Point(lx1, ly1 - 4 * chrx)
+                g.FillPolygon(br, outline)
                 prnGuideLine2(g, fnt, lx1 - 2 * chrx, ly1, lx1 - 2 * chrx, ly1 - 4 * chrx, 1, "A", 1)
                 prnGuideLine2(g, fnt, lx2 + 2 * chrx, ly1, lx2 + 2 * chrx, ly1 - 6 * chrx, 1, "B", 0)
                 g.DrawString("W", fnt, Brushes.Black, lx1 + 9 * chrx, ly1 - 3.5 * chrx)
                 g.DrawLine(pen, lx1, ly1, lx2, ly1)
             Case 4
-                Dim xcts(3) As Point
-                xcts(0) = New Point(lx1, ly1)
-                xcts(1) = New Point(lx2, ly1)
-                xcts(2) = New Point(lx2 - 4 * chrx, ly1 - 4 * chrx)
-                xcts(3) = New Point(lx1 + 4 * chrx, ly1 - 4 * chrx)
-                g.FillPolygon(br, xcts)
+                Dim outline(3) As Point
+                outline(0) = New Point(lx1, ly1)
+                outline(1) = New Point(lx2, ly1)
+                outline(2) = New Point(lx2 - 4 * chrx, ly1 - 4 * chrx)
+                outline(3) = New Point(lx1 + 4 * chrx, ly1 - 4 * chrx)
+                g.FillPolygon(br, outline)
                 prnGuideLine2(g, fnt, lx1 - 2 * chrx, ly1, lx1 - 2 * chrx, ly1 - 4 * chrx, 1, "A", 1)
                 prnGuideLine2(g, fnt, lx1, ly1 + chry, lx1 + 4 * chrx, ly1 + chry, 0, "A", 1)
                 g.DrawString("W", fnt, Brushes.Black, lx1 + 9 * chrx, ly1 - 3 * chrx)
                 g.DrawLine(pen, lx1, ly1, lx2, ly1)
             Case 5
                 '三角形 パラメータ A : 頂点までの水平長さ, B : 高さ
-                Dim xcts(2) As Point
-                xcts(0) = New Point(lx1, ly1)
-                xcts(1) = New Point(lx2, ly1)
-                xcts(2) = New Point(lx1 + 14 * chrx, ly1 - 5 * chrx)
-                g.FillPolygon(br, xcts)
+                Dim outline(2) As Point
+                outline(0) = New Point(lx1, ly1)
+                outline(1) = New Point(lx2, ly1)
+                outline(2) = New Point(lx1 + 14 * chrx, ly1 - 5 * chrx)
+                g.FillPolygon(br, outline)
                 prnGuideLine2(g, fnt, lx1 - 2 * chrx, ly1, lx1 - 2 * chrx, ly1 - 5 * chrx, 1, "B", 1)
                 prnGuideLine2(g, fnt, lx1, ly1 + chry, lx1 + 14 * chrx, ly1 + chry, 0, "A", 1)
                 g.DrawString("W", fnt, Brushes.Black, lx1 + 12 * chrx, ly1 - 3 * chrx)
                 g.DrawLine(pen, lx1, ly1, lx2, ly1)
             Case 6  '部分台形. A, B : 水平位置, C, D : 高さ
-                Dim xcts(3) As Point
-                xcts(0) = New Point(lx1 + 8 * chrx, ly1)
-                xcts(1) = New Point(lx1 + 14 * chrx, ly1)
-                xcts(2) = New Point(lx1 + 14 * chrx, ly1 - 5 * chrx)
-                xcts(3) = New Point(lx1 + 8 * chrx, ly1 - 4 * chrx)
-                g.FillPolygon(br, xcts)
+                Dim outline(3) As Point
+                outline(0) = New Point(lx1 + 8 * chrx, ly1)
+                outline(1) = New Point(lx1 + 14 * chrx, ly1)
+                outline(2) = New Point(lx1 + 14 * chrx, ly1 - 5 * chrx)
+                outline(3) = New Point(lx1 + 8 * chrx, ly1 - 4 * chrx)
+                g.FillPolygon(br, outline)
                 prnGuideLine2(g, fnt, lx1, ly1 + chry, lx1 + 8 * chrx, ly1 + chry, 0, "A", 1)
                 prnGuideLine2(g, fnt, lx1 + 8 * chrx, ly1 + chry, lx1 + 14 * chrx, ly1 + chry, 0, "B", 1)
                 prnGuideLine2(g, fnt, lx1 - 2 * chrx, ly1, lx1 - 2 * chrx, ly1 - 4 * chrx, 1, "C", 1)
@@ -1966,18 +1956,18 @@ Public Class TPrint
                         ' layer 10 holds y-direction loads between iy and iy+1.
                         If ix < shape.xnum - 1 And listFloor(iz).dati(ix, iy, 9) > 0 Then
                             Dim s As String = shape.zname(iz)
-                            s &= "%" & shape.yname(iy)
-                            s &= "%" & shape.xname(ix)
-                            s &= "%" & listUserLoad(listFloor(iz).dati(ix, iy, 9)).name
+                            s &= separate & shape.yname(iy)
+                            s &= separate & shape.xname(ix)
+                            s &= separate & listUserLoad(listFloor(iz).dati(ix, iy, 9)).name
                             index += 1
                             ReDim Preserve strData(index)
                             strData(index) = s
                         End If
                         If iy < shape.ynum - 1 And listFloor(iz).dati(ix, iy, 10) > 0 Then
                             Dim s As String = shape.zname(iz)
-                            s &= "%" & shape.xname(ix)
-                            s &= "%" & shape.yname(iy)
-                            s &= "%" & listUserLoad(listFloor(iz).dati(ix, iy, 10)).name
+                            s &= separate & shape.xname(ix)
+                            s &= separate & shape.yname(iy)
+                            s &= separate & listUserLoad(listFloor(iz).dati(ix, iy, 10)).name
                             index += 1
                             ReDim Preserve strData(index)
                             strData(index) = s
@@ -2009,7 +1999,7 @@ Public Class TPrint
                 Return 0
             End If
 
-            Dim s() As String = strData(i).Split("%")
+            Dim s() As String = strData(i).Split(separate)
             cur_y += line_h
             putString1(g, fnt, 0, 3, s(0))
             putString1(g, fnt, 0, 15, s(1))
@@ -2040,10 +2030,10 @@ Public Class TPrint
                 Else
                     strData(index) = shape.zname(iz - 1) & " 階用"
                 End If
-                For icol = 0 To 8
+                For iw = 0 To 8
                     ' Weight components of 0.1 kN or less are left out.
-                    If listResult(iz).resf(icol + 1) > 0.1 Then
-                        s = label(icol) & "%" & listResult(iz).resf(icol + 1).ToString("0.0")
+                    If listResult(iz).resf(iw + 1) > 0.1 Then
+                        s = label(iw) & separate & listResult(iz).resf(iw + 1).ToString("0.0")
                         index += 1
                         ReDim Preserve strData(index)
                         strData(index) = s
@@ -2061,14 +2051,14 @@ Public Class TPrint
                 cur_y = origin_y
                 Return 0
             End If
-            If strData(i).IndexOf("%") = -1 Then
+            If strData(i).IndexOf(separate) = -1 Then
                 cur_y += line_h
                 putString1(g, fntGothic, 0, 0, strData(i))
                 cur_y += line_h
                 putString1(g, fntMincho, 0, 2, "荷重の種類")
                 putString1(g, fntMincho, 0, 26, "荷重 kN")
             Else
-                Dim s() As String = strData(i).Split("%")
+                Dim s() As String = strData(i).Split(separate)
                 cur_y += line_h
                 putString1(g, fntMincho, 0, 2, s(0))
                 putString1(g, fntMincho, 0, 20, addSpace(s(1), 10))
@@ -2103,11 +2093,11 @@ Public Class TPrint
         For i As Integer = shape.znum - 2 To 0 Step -1
             cur_y += line_h
             putString1(g, fnt, 0, 2, shape.zname(i))
-            putString1(g, fnt, 0, 10, addSpace(listResult(i).resf(itemML).ToString("0.0"), 10))
-            putString1(g, fnt, 0, 20, addSpace(listResult(i).resf(itemMS).ToString("0.0"), 10))
+            putString1(g, fnt, 0, 10, addSpace(listResult(i).resf(16).ToString("0.0"), 10))
+            putString1(g, fnt, 0, 20, addSpace(listResult(i).resf(17).ToString("0.0"), 10))
             ' The basement storey has no αi or Ai.
             If shape.basement = 0 Or i > 0 Then     'αi, Ai は地上階のみ
-                putString1(g, fnt, 0, 32, addSpace(listResult(i).resf(itemME).ToString("0.00"), 6))
+                putString1(g, fnt, 0, 32, addSpace(listResult(i).resf(18).ToString("0.00"), 6))
                 putString1(g, fnt, 0, 40, addSpace(listResult(i).resf(19).ToString("0.00"), 6))
             End If
             putString1(g, fnt, 0, 48, addSpace(listResult(i).resf(20).ToString("0.00"), 6))
@@ -2168,12 +2158,12 @@ Public Class TPrint
             putString1(g, fntMincho, 0, 10, shape.zname(i))
             putString1(g, fntMincho, 0, 14, addSpace(listResult(i + 1).resf(0).ToString("0.0"), 8))
             putString1(g, fntMincho, 0, 22, addSpace(Int(listResult(i).resf(13)), 8))
-            putString1(g, fntMincho, 0, 30, addSpace(Int(listResult(i).resf(itemFrame)), 8))
+            putString1(g, fntMincho, 0, 30, addSpace(Int(listResult(i).resf(14)), 8))
             putString1(g, fntMincho, 0, 38, addSpace(Int(listResult(i).resf(28)), 8))
             putString1(g, fntMincho, 0, 48, addSpace(listResult(i).resf(30).ToString("0.00"), 6))
             putString1(g, fntMincho, 0, 54, addSpace(listResult(i).resf(31).ToString("0.00"), 6))
             putString1(g, fntMincho, 0, 60, addSpace(Int(listResult(i).resf(33)), 8))
-            s = If(listResult(i).resf(itemFrame) > listResult(i).resf(33), "<  Lw", ">  Lw")
+            s = If(listResult(i).resf(14) > listResult(i).resf(33), "<  Lw", ">  Lw")
             putString1(g, fntMincho, 0, 70, s)
         Next
     End Sub
@@ -2203,7 +2193,7 @@ Public Class TPrint
             ' ΣAw is shown in units of 1000 mm2. For example, 1234567 mm2 prints as 1234.
             putString1(g, fntMincho, 0, 16, addSpace(Int(0.001 * listResult(i).resf(12)), 8))
             putString1(g, fntMincho, 0, 26, addSpace(Int(listResult(i).resf(35)), 8))
-            putString1(g, fntMincho, 0, 36, addSpace(listResult(i).resf(itemMS).ToString("0.0"), 8))
+            putString1(g, fntMincho, 0, 36, addSpace(listResult(i).resf(17).ToString("0.0"), 8))
             putString1(g, fntMincho, 0, 46, addSpace(listResult(i).resf(19).ToString("0.00"), 6))
             putString1(g, fntMincho, 0, 52, addSpace(listResult(i).resf(31).ToString("0.00"), 6))
             putString1(g, fntMincho, 0, 64, addSpace(listResult(i).resf(34).ToString("0.0"), 8))
@@ -2216,9 +2206,9 @@ Public Class TPrint
             If i = shape.znum - 2 Then putString1(g, fntMincho, 0, 2, "Y方向")
             If i = 0 And shape.basement > 0 Then Exit For
             putString1(g, fntMincho, 0, 10, shape.zname(i))
-            putString1(g, fntMincho, 0, 16, addSpace(Int(0.001 * listResult(i).resf(itemCmq)), 8))
+            putString1(g, fntMincho, 0, 16, addSpace(Int(0.001 * listResult(i).resf(15)), 8))
             putString1(g, fntMincho, 0, 26, addSpace(Int(listResult(i).resf(36)), 8))
-            putString1(g, fntMincho, 0, 36, addSpace(listResult(i).resf(itemMS).ToString("0.0"), 8))
+            putString1(g, fntMincho, 0, 36, addSpace(listResult(i).resf(17).ToString("0.0"), 8))
             putString1(g, fntMincho, 0, 46, addSpace(listResult(i).resf(19).ToString("0.00"), 6))
             putString1(g, fntMincho, 0, 52, addSpace(listResult(i).resf(31).ToString("0.00"), 6))
             putString1(g, fntMincho, 0, 64, addSpace(listResult(i).resf(34).ToString("0.0"), 8))
@@ -2249,9 +2239,9 @@ Public Class TPrint
             For iz = shape.znum - 2 To 0 Step -1
                 If shape.basement > 0 And iz = 0 Then Exit For
                 For iy = 0 To shape.ynum - 1
-                    s = shape.zname(iz) & "%" & shape.yname(iy)
-                    s &= "%" & listResult(iz).xratio(iy, 0).ToString("0.00")
-                    s &= "%" & listResult(iz).xratio(iy, 1).ToString("0.00")
+                    s = shape.zname(iz) & separate & shape.yname(iy)
+                    s &= separate & listResult(iz).xratio(iy, 0).ToString("0.00")
+                    s &= separate & listResult(iz).xratio(iy, 1).ToString("0.00")
                     index += 1
                     ReDim Preserve strData(index)
                     strData(index) = s
@@ -2263,9 +2253,9 @@ Public Class TPrint
             For iz = shape.znum - 2 To 0 Step -1
                 If shape.basement > 0 And iz = 0 Then Exit For
                 For ix = 0 To shape.xnum - 1
-                    s = shape.zname(iz) & "%" & shape.xname(ix)
-                    s &= "%" & listResult(iz).yratio(ix, 0).ToString("0.00")
-                    s &= "%" & listResult(iz).yratio(ix, 1).ToString("0.00")
+                    s = shape.zname(iz) & separate & shape.xname(ix)
+                    s &= separate & listResult(iz).yratio(ix, 0).ToString("0.00")
+                    s &= separate & listResult(iz).yratio(ix, 1).ToString("0.00")
                     index += 1
                     ReDim Preserve strData(index)
                     strData(index) = s
@@ -2286,7 +2276,7 @@ Public Class TPrint
                 Return 0
             End If
             ' A page that resumes mid-direction starts without column headings.
-            If strData(i).IndexOf("%") = -1 Then
+            If strData(i).IndexOf(separate) = -1 Then
                 cur_y += 2 * chry
                 putString1(g, fntMincho, 0, 2, strData(i))
                 putString1(g, fntMincho, 0, 10, "階")
@@ -2294,7 +2284,7 @@ Public Class TPrint
                 putString1(g, fntMincho, 0, 24, "αt")
                 putString1(g, fntMincho, 0, 34, "τav")
             Else
-                Dim s() As String = strData(i).Split("%")
+                Dim s() As String = strData(i).Split(separate)
                 cur_y += line_h
                 putString1(g, fntMincho, 0, 10, s(0))
                 putString1(g, fntMincho, 0, 16, s(1))
@@ -2334,7 +2324,7 @@ Public Class TPrint
             If i = shape.znum - 2 Then putString1(g, fntMincho, 0, 2, "Y方向")
             putString1(g, fntMincho, 0, 10, shape.zname(i))
             putString1(g, fntMincho, 0, 14, addSpace(listResult(i).resf(21).ToString("0.0"), 8))
-            putString1(g, fntMincho, 0, 24, addSpace(Int(0.001 * listResult(i).resf(itemCmq)), 8))
+            putString1(g, fntMincho, 0, 24, addSpace(Int(0.001 * listResult(i).resf(15)), 8))
             putString1(g, fntMincho, 0, 36, addSpace(listResult(i).resf(23).ToString("0.00"), 6))
         Next
     End Sub
@@ -2474,34 +2464,34 @@ Public Class TPrint
                 If info(2) = 1 Then '梁の場合
                     g.FillRectangle(brL, x1, y1 - r / 2, x2 - x1, r)
                     Dim s As String = "( " & listWallBeam(info(6)).resf(21).ToString("0.0") & " )"
-                    Dim mt As Point = prnPos(s, (x1 + x2) / 2, y1, 0)
-                    g.DrawString(s, fnt, brK, mt.X, mt.Y - chry - tail)
+                    Dim pos As Point = prnPos(s, (x1 + x2) / 2, y1, 0)
+                    g.DrawString(s, fnt, brK, pos.X, pos.Y - chry - tail)
                 ElseIf info(2) = 2 Then '耐力壁
                     g.FillRectangle(brK, x1, y1 - r / 2, x2 - x1, r)
                     Dim s As String = listWallCol(info(4)).resf(1).ToString("0.0")
-                    Dim c2 As Point = prnPos(s, (x1 + x2) / 2, y1, 0)
-                    g.DrawString(s, fnt, brK, c2.X, c2.Y + tail)
+                    Dim pos As Point = prnPos(s, (x1 + x2) / 2, y1, 0)
+                    g.DrawString(s, fnt, brK, pos.X, pos.Y + tail)
                 End If
                 x1 = x2
             Next
         Next
         'X通り
-        For icol = shape.ynum To shape.xnum + shape.ynum - 1
-            Dim x1 As Single = xpos(icol - shape.ynum)
+        For iline = shape.ynum To shape.xnum + shape.ynum - 1
+            Dim x1 As Single = xpos(iline - shape.ynum)
             Dim y1 As Single = ypos(0)
-            For i = 1 To zoneInfo(icol, 0, 0)
-                Dim info() As Integer = getOneZone(icol, 0, i)
+            For i = 1 To zoneInfo(iline, 0, 0)
+                Dim info() As Integer = getOneZone(iline, 0, i)
                 Dim y2 As Single = y1 - info(1) / prnUnit
                 If info(2) = 1 Then     '梁の場合
                     g.FillRectangle(brL, x1 - r / 2, y2, r, y1 - y2)
                     Dim s As String = "( " & listWallBeam(info(6)).resf(21).ToString("0.0") & " )"
-                    Dim mt As Point = prnPos(s, x1, (y1 + y2) / 2, 1)
-                    putRotate90(g, s, fnt, mt.X + chry + 3 * tail, mt.Y)
+                    Dim pos As Point = prnPos(s, x1, (y1 + y2) / 2, 1)
+                    putRotate90(g, s, fnt, pos.X + chry + 3 * tail, pos.Y)
                 ElseIf info(2) = 2 Then '耐力壁
                     g.FillRectangle(brK, x1 - r / 2, y2, r, y1 - y2)
                     Dim s As String = listWallCol(info(4)).resf(1).ToString("0.0")
-                    Dim c2 As Point = prnPos(s, x1, (y1 + y2) / 2, 1)
-                    putRotate90(g, s, fnt, c2.X, c2.Y)
+                    Dim pos As Point = prnPos(s, x1, (y1 + y2) / 2, 1)
+                    putRotate90(g, s, fnt, pos.X, pos.Y)
                 End If
                 y1 = y2
             Next
@@ -2548,8 +2538,8 @@ Public Class TPrint
     Private Sub putRotate90(g As Drawing.Graphics, s As String, fnt As System.Drawing.Font, x1 As Single, y1 As Single)
         ' The anchor is moved left by one row plus half a column, so the rotated text sits beside
         ' x1.
-        Dim x0 As Single = x1 - chrx / 2 - chry : Dim y0 = y1
-        g.TranslateTransform(x0, y0) '座標系の原点を移動
+        Dim x0 As Single = x1 - chrx / 2 - chry
+        g.TranslateTransform(x0, y1) '座標系の原点を移動
         g.RotateTransform(-90)        '90°回転指定
         g.DrawString(s, fnt, Brushes.Black, 0, 0)    '文字列表示
         ' ResetTransform clears every transform, including any that was set before this call.
@@ -2648,25 +2638,25 @@ Public Class TPrint
         'sを反転印刷. pos 0 : 印刷点は文字列中央の下  1 : 印刷点の右側
         Dim L As Single = chrx * (s.Length + 1.5)
         Dim H As Single = 1.5 * chry
-        Dim d1, d2 As Single    '図形の左上隅
+        Dim boxX, boxY As Single    '図形の左上隅
         ' pos 0 draws a dark box centred above the point; pos 1 draws a lighter box to its right.
         ' The text is white in both cases.
         If pos = 0 Then
-            d1 = x - 0.5 * L
-            d2 = y - 0.6 * chrx - H
+            boxX = x - 0.5 * L
+            boxY = y - 0.6 * chrx - H
             'ブラシの色を濃い灰色にセット
             Dim br1 As New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(24, 24, 24))
-            g.FillRectangle(br1, d1, d2, L, H)
+            g.FillRectangle(br1, boxX, boxY, L, H)
         Else
-            d1 = x + chrx
-            d2 = y - 0.5 * H
+            boxX = x + chrx
+            boxY = y - 0.5 * H
             'ブラシの色を一段薄い灰色にセット
             Dim br1 As New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(96, 96, 96))
-            g.FillRectangle(br1, d1, d2, L, H)
+            g.FillRectangle(br1, boxX, boxY, L, H)
         End If
         Dim fnt As System.Drawing.Font = New System.Drawing.Font(fontGothic, fontSize2)
         Dim br2 As New System.Drawing.SolidBrush(System.Drawing.Color.White)
-        g.DrawString(s, fnt, br2, d1 + 0.5 * chrx, d2 + 0.5 * chrx)
+        g.DrawString(s, fnt, br2, boxX + 0.5 * chrx, boxY + 0.5 * chrx)
     End Sub
 
     'タイトルの印刷
@@ -2687,10 +2677,10 @@ Public Class TPrint
         '印刷文字列
         Dim s As String = "- " & print.pageNum + prnPageCount - 1 & " -"
         '文字位置 文字列の中央が用紙の左から1/2となるよう文字列の位置を決める
-        Dim y As Single = origin_height - margin_y * mmToInch - chry
+        Dim y As Single = paper_height - margin_y * mmToInch - chry
         ' The number is centred by assuming a width of about six columns; it is placed 10 mm
         ' (39.37 units) above the page bottom.
-        Dim x As Single = 0.5 * origin_width - 3 * chrx
+        Dim x As Single = 0.5 * paper_width - 3 * chrx
         Dim fnt As System.Drawing.Font = New System.Drawing.Font(fontMincho, fontSize2)
         g.DrawString(s, fnt, Brushes.Black, x, y)
     End Sub
