@@ -15,7 +15,7 @@ Public Class TCalc
     ''' not mean that all checks passed.
     ''' </summary>
     Public Function doCalc() As Integer
-        Dim i As Integer, id As Integer
+        Dim i As Integer, snowMode As Integer
 
         ' Warning numbering restarts with each run; every initInfoList call first increments
         ' numInfo.
@@ -26,12 +26,12 @@ Public Class TCalc
         For i = 0 To shape.ynum + shape.xnum - 1
             initInfoFrame(i)
         Next
-        id = 0
-        ' id becomes the snow mode, passed as snow to the loading routines. It is set only when
+        snowMode = 0
+        ' snowMode is the snow mode, passed as snow to the loading routines. It is set only when
         ' dati(13) is also positive, because dati(13) × dati(14) is the snow load per area. Mode 1
         ' keeps snow in separate slots; mode 2 also folds 0.7 of it into the long-term values.
         If shape.dati(12) > 0 And shape.dati(13) > 0 Then
-            id = shape.dati(12)
+            snowMode = shape.dati(12)
         End If
 
         ' The order below matters. makeStructure numbers the wall beams and wall columns that
@@ -42,13 +42,13 @@ Public Class TCalc
         setInfoFrame()
         setCantiBeam()
         calcSlabSet(0)
-        If id > 0 Then
-            calcSlabSet(id)
+        If snowMode > 0 Then
+            calcSlabSet(snowMode)
             ' In mode 2, loadProvide has already given wall columns 0.7 of the snow. Beams and
             ' cantilevers kept their snow apart (resf 22 to 26, and resf 4 to 5), so their share
             ' is added here. This must run before calcStress1(0) reads resf(0) to resf(4). Index 0
             ' of both lists is a placeholder, so the loops start at 1.
-            If id = 2 Then
+            If snowMode = 2 Then
                 For i = 1 To listWallBeam.Count - 1
                     ' dati(13) counts snow loads received; only whether it is above 0 matters.
                     If listWallBeam(i).dati(13) > 0 Then
@@ -71,8 +71,8 @@ Public Class TCalc
         calcWeightBeam()
         calcUserLoad()
         calcStress1(0)                  'long term
-        If id > 0 Then
-            calcStress1(id)             'short term
+        If snowMode > 0 Then
+            calcStress1(snowMode)       'short term
         End If
         ' calcBaseStress needs the base axial forces in resf(1), which calcStress1 has just
         ' completed.
@@ -106,25 +106,25 @@ Public Class TCalc
         Dim nb = 0
         Dim numFr As Integer
         Dim num As Integer
-        Dim id As Integer, idwall As Integer, idbeam1 As Integer, idbeam2 As Integer
+        Dim idWallEnd As Integer, idwall As Integer, idbeam1 As Integer, idbeam2 As Integer
 
         ' Filled by makeFrameData for one frame: up to 12 positions, 5 levels and 8 items. Items
         ' read here: 0 beam id, 1 number of bays spanned, 2 wall id, 3 the depth that is
         ' subtracted from the storey height.
-        Dim dataFrame(11, 4, 7) As Integer
+        Dim dataFrame(maxAxis, maxFloor, numFrameData) As Integer
 
 
         ' For each frame and storey, slot 0 holds the zone count. Zone k (from 1) uses slots
         ' 6(k-1)+1 to 6(k-1)+6: length, kind (1 beam, 2 wall column, 0 neither), thickness,
         ' wall-column index, wall-beam index and foundation beam.
-        ReDim zoneInfo(shape.ynum + shape.xnum - 1, shape.znum - 2, maxZone * 6)
+        ReDim zoneInfo(shape.ynum + shape.xnum - 1, shape.znum - 2, maxZone * numZoneData)
 
         initWallBeamList(0)
         initWallColList(0)
 
         For xy = 0 To shape.ynum + shape.xnum - 1
 
-            Dim posFrm(11) As Integer
+            Dim posFrm(maxAxis) As Integer
             numFr = makeFrameData(xy, dataFrame)
             For n = 0 To numFr
                 posFrm(n) = posFrame(xy, n)
@@ -238,9 +238,8 @@ Public Class TCalc
                             Case Else
                                 Continue For
                         End Select
-                        Dim nx = 6 * num
-                        For n = 1 To 6
-                            zoneInfo(xy, iz, num * 6 + n) = idata(n)
+                        For n = 1 To numZoneData
+                            zoneInfo(xy, iz, num * numZoneData + n) = idata(n)
                         Next
                         num += 1
                     End If
@@ -256,7 +255,7 @@ Public Class TCalc
                         If tdata(6) > 0 Then
                             nb = nb + 1
                             newWallBeam(nb, tdata(6), 0, xy, getAxisNum(xy, tdata(0)))
-                            zoneInfo(xy, iz, (ix - 1) * 6 + 6) = nb
+                            zoneInfo(xy, iz, (ix - 1) * numZoneData + 6) = nb
                         End If
                     Next
                 End If
@@ -334,12 +333,12 @@ Public Class TCalc
                         Dim tdata() As Integer = getOneZone(xy, iz, ix)
                         pos += tdata(1)
                         If tdata(2) = 2 Then
-                            Dim id_axis = pos - tdata(1) \ 2
+                            Dim posCenter = pos - tdata(1) \ 2
                             Dim zn = 0
                             For iw = 1 To zoneInfo(xy, iz - 1, 0)
                                 Dim tdata2() As Integer = getOneZone(xy, iz - 1, iw)
                                 Dim znx = zn + tdata2(1)
-                                If tdata2(2) = 2 And zn < id_axis And id_axis < znx Then
+                                If tdata2(2) = 2 And zn < posCenter And posCenter < znx Then
                                     listWallCol(tdata(4)).dati(8) = tdata2(4)
                                     Exit For
                                 Else
@@ -350,7 +349,7 @@ Public Class TCalc
                             ' unsupported column gets a warning but is kept.
                             If listWallCol(tdata(4)).dati(8) = 0 Then
                                 numInfo += 1
-                                Call initInfoList(numInfo, "耐力壁の下部に接続する耐力壁がありません", 2, iz, xy, getAxisNum(xy, id_axis))
+                                Call initInfoList(numInfo, "耐力壁の下部に接続する耐力壁がありません", 2, iz, xy, getAxisNum(xy, posCenter))
                             End If
                         End If
                     Next
@@ -360,8 +359,8 @@ Public Class TCalc
 
         Dim zone(,) As Integer = Nothing
 
-        Dim kb As Integer
-        Dim kt As Integer
+        Dim idWallBeam As Integer
+        Dim idWallStart As Integer
 
         ' A beam end with no column in its own frame looks for a wall column in the crossing frame
         ' at the same point. The result goes to dati(8) for the start and dati(9) for the end; 0
@@ -372,23 +371,23 @@ Public Class TCalc
                 num = getAllZone(ix, iz, zone)
                 If num > 0 Then
                     For i = 1 To num
-                        kb = zone(i, 5)
-                        If kb > 0 Then
-                            If listWallBeam(kb).dati(4) = 0 Then
-                                kt = findWallId(0, ix, iz, zone(i, 0))
-                                If kt = 0 Then
+                        idWallBeam = zone(i, 5)
+                        If idWallBeam > 0 Then
+                            If listWallBeam(idWallBeam).dati(4) = 0 Then
+                                idWallStart = findWallId(0, ix, iz, zone(i, 0))
+                                If idWallStart = 0 Then
                                     numInfo += 1
                                     Call initInfoList(numInfo, "梁の下部に接続する耐力壁がありません", 2, iz + 1, ix, getAxisNum(ix, zone(i, 0)))
                                 End If
-                                listWallBeam(kb).dati(8) = kt
+                                listWallBeam(idWallBeam).dati(8) = idWallStart
                             End If
-                            If listWallBeam(kb).dati(5) = 0 Then
-                                id = findWallId(0, ix, iz, zone(i, 0) + zone(i, 1))
-                                If id = 0 Then
+                            If listWallBeam(idWallBeam).dati(5) = 0 Then
+                                idWallEnd = findWallId(0, ix, iz, zone(i, 0) + zone(i, 1))
+                                If idWallEnd = 0 Then
                                     numInfo += 1
                                     Call initInfoList(numInfo, "梁の下部に接続する耐力壁がありません", 2, iz + 1, ix, getAxisNum(ix, zone(i, 0) + zone(i, 1)))
                                 End If
-                                listWallBeam(kb).dati(9) = id
+                                listWallBeam(idWallBeam).dati(9) = idWallEnd
                             End If
                         End If
                     Next
@@ -399,23 +398,23 @@ Public Class TCalc
                 num = getAllZone(shape.ynum + ix, iz, zone)
                 If num > 0 Then
                     For i = 1 To num
-                        kb = zone(i, 5)
-                        If kb > 0 Then
-                            If listWallBeam(kb).dati(4) = 0 Then
-                                kt = findWallId(1, ix, iz, zone(i, 0))
-                                If kt = 0 Then
+                        idWallBeam = zone(i, 5)
+                        If idWallBeam > 0 Then
+                            If listWallBeam(idWallBeam).dati(4) = 0 Then
+                                idWallStart = findWallId(1, ix, iz, zone(i, 0))
+                                If idWallStart = 0 Then
                                     numInfo += 1
                                     Call initInfoList(numInfo, "梁の下部に接続する耐力壁がありません", 2, iz + 1, shape.ynum + ix, getAxisNum(shape.ynum + ix, zone(i, 0)))
                                 End If
-                                listWallBeam(kb).dati(8) = kt
+                                listWallBeam(idWallBeam).dati(8) = idWallStart
                             End If
-                            If listWallBeam(kb).dati(5) = 0 Then
-                                id = findWallId(1, ix, iz, zone(i, 0) + zone(i, 1))
-                                If id = 0 Then
+                            If listWallBeam(idWallBeam).dati(5) = 0 Then
+                                idWallEnd = findWallId(1, ix, iz, zone(i, 0) + zone(i, 1))
+                                If idWallEnd = 0 Then
                                     numInfo += 1
                                     Call initInfoList(numInfo, "梁の下部に接続する耐力壁がありません", 2, iz + 1, shape.ynum + ix, getAxisNum(shape.ynum + ix, zone(i, 0) + zone(i, 1)))
                                 End If
-                                listWallBeam(kb).dati(9) = id
+                                listWallBeam(idWallBeam).dati(9) = idWallEnd
                             End If
                         End If
                     Next
@@ -434,21 +433,21 @@ Public Class TCalc
         Dim rad As Double
 
         If target < shape.ynum Then
-            Dim ys = posPlan(ns, target, 0)
-            Dim zs = posPlan(ns, target, 1)
-            Dim ye = posPlan(ne, target, 0)
-            Dim ze = posPlan(ne, target, 1)
-            If zs <> ze Then
-                rad = Math.Abs((ze - zs) / (ye - ys))
+            Dim xs = posPlan(ns, target, 0)
+            Dim ys = posPlan(ns, target, 1)
+            Dim xe = posPlan(ne, target, 0)
+            Dim ye = posPlan(ne, target, 1)
+            If ys <> ye Then
+                rad = Math.Abs((ye - ys) / (xe - xs))
             End If
         Else
             target -= shape.ynum
-            Dim ys = posPlan(target, ns, 0)
-            Dim zs = posPlan(target, ns, 1)
-            Dim ye = posPlan(target, ne, 0)
-            Dim ze = posPlan(target, ne, 1)
-            If ys <> ye Then
-                rad = Math.Abs((ye - ys) / (ze - zs))
+            Dim xs = posPlan(target, ns, 0)
+            Dim ys = posPlan(target, ns, 1)
+            Dim xe = posPlan(target, ne, 0)
+            Dim ye = posPlan(target, ne, 1)
+            If xs <> xe Then
+                rad = Math.Abs((xe - xs) / (ye - ys))
             End If
         End If
 
@@ -461,7 +460,7 @@ Public Class TCalc
     ''' </summary>
     Private Sub setInfoFrame()
         Dim n As Integer, ix As Integer, xn As Integer
-        Dim dataFrame(11, 4, 7) As Integer
+        Dim dataFrame(maxAxis, maxFloor, numFrameData) As Integer
 
         For i = 0 To shape.ynum + shape.xnum - 1
             ' With shape.dati(1) = 1 every frame uses the shape's depths. Otherwise each level
@@ -473,7 +472,7 @@ Public Class TCalc
                     infoFrame(i).stdBeam(n) = shape.stdBeam(n)
                 Next
             Else
-                Dim posX(11) As Integer
+                Dim posX(maxAxis) As Integer
                 xn = makeFrameData(i, dataFrame)
                 For n = 0 To xn
                     posX(n) = posFrame(i, n)
@@ -573,10 +572,10 @@ Public Class TCalc
     End Function
 
     ''' <summary>
-    ''' Appends a zone to zoning or extends the last one. zone is the row count, passed ByRef;
+    ''' Appends a zone to zoning or extends the last one. numZone is the row count, passed ByRef;
     ''' radZone keeps each row's slope.
     ''' </summary>
-    Private Sub setZoneData(ByVal ns As Integer, ByVal ne As Integer, ByVal tp As Integer, ByVal h1 As Integer, ByVal h2 As Integer, ByVal tw As Integer, ByVal h0 As Integer, ByVal wall As Integer, ByVal beam1 As Integer, ByVal beam2 As Integer, ByVal rad As Double, ByRef zone As Integer, ByRef zoning(,) As Integer, ByRef radZone() As Double)
+    Private Sub setZoneData(ByVal ns As Integer, ByVal ne As Integer, ByVal tp As Integer, ByVal h1 As Integer, ByVal h2 As Integer, ByVal tw As Integer, ByVal h0 As Integer, ByVal wall As Integer, ByVal beam1 As Integer, ByVal beam2 As Integer, ByVal rad As Double, ByRef numZone As Integer, ByRef zoning(,) As Integer, ByRef radZone() As Double)
         Dim tdata(9) As Integer
         Dim flag As Integer = 0
 
@@ -604,23 +603,22 @@ Public Class TCalc
         ' Rows merge only when slope, type and both heights match and the type is not 0. Thickness
         ' and wall id are not compared; the merged row keeps its own values and only takes the new
         ' end.
-        If zone > 0 And Math.Abs(radZone(zone) - rad) < 0.001 Then
-            If zoning(zone, 2) = tdata(2) And zoning(zone, 4) = tdata(4) And zoning(zone, 5) = tdata(5) Then
+        If numZone > 0 And Math.Abs(radZone(numZone) - rad) < 0.001 Then
+            If zoning(numZone, 2) = tdata(2) And zoning(numZone, 4) = tdata(4) And zoning(numZone, 5) = tdata(5) Then
                 If tdata(2) > 0 Then
                     flag = 1
                 End If
             End If
         End If
         If flag = 1 Then
-            zoning(zone, 1) = tdata(1)
+            zoning(numZone, 1) = tdata(1)
         Else
-            zone += 1
+            numZone += 1
             For n = 0 To tdata.Count - 1
-                zoning(zone, n) = tdata(n)
+                zoning(numZone, n) = tdata(n)
             Next
-            radZone(zone) = rad
+            radZone(numZone) = rad
         End If
-        Return
 
     End Sub
 
@@ -630,9 +628,9 @@ Public Class TCalc
     ''' the lowest h0 - h2 of its neighbours. With h1 900 and a top of 2000 the limit is 0.3 × 1100
     ''' = 330, so a 500 piece counts. If that lowest top is not below h0, the piece never counts.
     ''' </summary>
-    Private Sub validWall(ByVal h0 As Integer, ByVal zone As Integer, ByVal zoning(,) As Integer)
+    Private Sub validWall(ByVal h0 As Integer, ByVal numZone As Integer, ByVal zoning(,) As Integer)
         Dim num = 0
-        For i = 1 To zone
+        For i = 1 To numZone
             If zoning(i, 2) = 1 Then
                 Dim valid = 0
                 If zoning(i, 1) - zoning(i, 0) >= 450 Then
@@ -647,7 +645,7 @@ Public Class TCalc
                     End If
                     Dim hb3 = 0
                     Dim hb4 = h0
-                    If i < zone Then
+                    If i < numZone Then
                         If zoning(i + 1, 2) = 2 Then
                             hb3 = zoning(i + 1, 4)
                             hb4 = zoning(i + 1, 6)
@@ -678,9 +676,9 @@ Public Class TCalc
         ' Runs of adjacent type 2 rows are joined into the first row of the run; the others are
         ' marked -1 and skipped later.
         If num > 0 Then
-            For i = 1 To zone - 1
+            For i = 1 To numZone - 1
                 If zoning(i, 2) = 2 And zoning(i + 1, 2) = 2 Then
-                    For iw = i + 1 To zone
+                    For iw = i + 1 To numZone
                         If zoning(iw, 2) = 2 Then
                             zoning(iw, 2) = -1
                             zoning(i, 1) = zoning(iw, 1)
@@ -856,16 +854,16 @@ Public Class TCalc
             ' the largest area. Areas of 0.1 or less are ignored, and the first type wins a tie.
             ' If no type qualifies, stdSlab keeps its old value.
             If shape.dati(2) = 0 Then
-                Dim amsav As Double = 0.1
-                Dim iamsav As Integer = 0
+                Dim maxArea As Double = 0.1
+                Dim idMaxArea As Integer = 0
                 For id = 1 To listLoad.Count - 1
-                    If areaLoad(id) > amsav Then
-                        amsav = areaLoad(id)
-                        iamsav = id
+                    If areaLoad(id) > maxArea Then
+                        maxArea = areaLoad(id)
+                        idMaxArea = id
                     End If
                 Next
-                If iamsav > 0 Then
-                    listResult(iz).stdSlab = listLoad(iamsav).dati(8)
+                If idMaxArea > 0 Then
+                    listResult(iz).stdSlab = listLoad(idMaxArea).dati(8)
                 End If
             Else
                 listResult(iz).stdSlab = shape.stdSlab(iz)
@@ -978,7 +976,7 @@ Public Class TCalc
     ''' </summary>
     Private Sub loadProvide(ByVal target As Integer, ByVal floor As Integer, ByVal nStart As Integer, ByVal nEnd As Integer, ByVal load(,) As Double, ByVal numLoad As Integer, ByVal snow As Integer, Optional ByVal resIndex As Integer = 0)
         'for snow :=0 -> original, =1 -> for snow, ==2 -> for both
-        'resIndex :=0 -> loadCol, =1 -> loadCols
+        'resIndex: 0 -> column slot resf(0), 1 -> base slot resf(1)
 
         If numLoad < 0 Or load Is Nothing Or floor < 0 Then
             Exit Sub
@@ -986,11 +984,10 @@ Public Class TCalc
 
         Dim ar(,) As Integer = Nothing
         Dim nx As Integer
-        ' pos0 is in plan units, while positions in load are already scaled by 0.001; priodBeam
+        ' pos0 is in plan units, while positions in load are already scaled by 0.001; startPos
         ' bridges the two.
         Dim pos0 As Integer = posFrame(target, nStart)
-        Dim pos1 As Integer = posFrame(target, nEnd)
-        Dim priodBeam As Double
+        Dim startPos As Double
         nx = getAllZone(target, floor, ar)
 
         Dim mar(nx, 2) As Integer
@@ -1003,17 +1000,17 @@ Public Class TCalc
             mar(i, 2) = ar(i, 0) - pos0
         Next
 
-        priodBeam = 0.001 * pos0
+        startPos = 0.001 * pos0
         For i = 0 To numLoad
-            Dim pos = priodBeam + load(i, 0)
+            Dim pos = startPos + load(i, 0)
 
             For j = 1 To nx
-                Dim pos2 = 0.001 * ar(j, 0)
-                Dim pos3 = pos2 + 0.001 * ar(j, 1)
+                Dim zoneStart = 0.001 * ar(j, 0)
+                Dim zoneEnd = zoneStart + 0.001 * ar(j, 1)
                 ' The test is strict at both ends, so a load exactly on a zone boundary reaches no
                 ' zone. Each zone takes every load between its first and last hit, so positions
                 ' must ascend, as loadOnBeam and the slab routines produce them.
-                If pos2 < pos And pos < pos3 Then
+                If zoneStart < pos And pos < zoneEnd Then
                     If mar(j, 0) < 0 Then
                         mar(j, 0) = i
                     End If
@@ -1340,7 +1337,7 @@ Public Class TCalc
     ''' </summary>
     Private Sub loadCantiSlab(ByVal numz As Integer, ByVal x As Integer, ByVal y As Integer, ByVal dir As Integer, ByVal idSlab As Integer, ByVal snow As Integer)
         Dim la As Integer, lb As Integer
-        Dim id_slab As Integer, id_beam As Integer
+        Dim idCantiNear As Integer, idCantiFar As Integer
         ' dati(4) is the slab (listSlab); its floor load is the slab's loadIndex.
         Dim idLoad As Integer = listSlab(listSlabSet(idSlab).dati(4)).loadIndex
         If snow > 0 Then
@@ -1362,8 +1359,8 @@ Public Class TCalc
             End If
             la = listBeam(listFloor(numz).dati(x, y, id1)).dati(20)
             lb = posPlan(x, y + listFloor(numz).dati(x, y, 3), 1) - posPlan(x, y, 1)
-            id_slab = listFloor(numz).dati(x, y, id2)
-            id_beam = listFloor(numz).dati(x, y + listFloor(numz).dati(x, y, 3), id2)
+            idCantiNear = listFloor(numz).dati(x, y, id2)
+            idCantiFar = listFloor(numz).dati(x, y + listFloor(numz).dati(x, y, 3), id2)
         Else
             Dim id1 As Integer, id2 As Integer
             If dir = 3 Then
@@ -1375,8 +1372,8 @@ Public Class TCalc
             End If
             la = posPlan(x + listFloor(numz).dati(x, y, 1), y, 0) - posPlan(x, y, 0)
             lb = listBeam(listFloor(numz).dati(x, y, id1)).dati(20)
-            id_slab = listFloor(numz).dati(x, y, id2)
-            id_beam = listFloor(numz).dati(x + listFloor(numz).dati(x, y, 1), y, id2)
+            idCantiNear = listFloor(numz).dati(x, y, id2)
+            idCantiFar = listFloor(numz).dati(x + listFloor(numz).dati(x, y, 1), y, id2)
         End If
 
         Dim loadx(,) As Double = Nothing
@@ -1394,7 +1391,7 @@ Public Class TCalc
                 sumc += loadyc(i, 1)
             Next
             Dim loadbyc() As Double
-            Dim sax As Double, sav As Double
+            Dim moment As Double, shear As Double
             Dim fl As Integer
             If numz > 0 Then
                 fl = numz - 1
@@ -1410,29 +1407,29 @@ Public Class TCalc
                 ' plus half the tip edge and half the tip beam at the tip. With la 1500, side 4,
                 ' tip edge 6 and tip-beam half 1, the moment is 0.5 × 4 × 1.5 + (3 + 1) × 1.5 = 9
                 ' and the shear is 4 + 3 + 1 = 8. The tip beam's own weight is not snow.
-                sax = 0.5 * sum * pitch + (0.5 * sumc + loadbyc(0)) * pitch
-                sav = sum + 0.5 * sumc + loadbyc(0)
+                moment = 0.5 * sum * pitch + (0.5 * sumc + loadbyc(0)) * pitch
+                shear = sum + 0.5 * sumc + loadbyc(0)
             Else
                 loadProvide(y, fl, x, x + listFloor(numz).dati(x, y, 1), loadx, num_loadx, snow)
                 loadbyc = If(snow = 0, loadSubBeam(numz, listSlabSet(idSlab).dati(7), la, 0), {0.0, 0.0})
                 Dim pitch As Double = 0.001 * lb
-                sax = 0.5 * sumc * pitch + (0.5 * sum + loadbyc(0)) * pitch
-                sav = sumc + 0.5 * sum + loadbyc(0)
+                moment = 0.5 * sumc * pitch + (0.5 * sum + loadbyc(0)) * pitch
+                shear = sumc + 0.5 * sum + loadbyc(0)
             End If
             If snow = 0 Then
-                listCantiBeam(id_slab).resf(0) += sax
-                listCantiBeam(id_slab).resf(1) += sav
-                listCantiBeam(id_beam).resf(0) += sax
-                listCantiBeam(id_beam).resf(1) += sav
+                listCantiBeam(idCantiNear).resf(0) += moment
+                listCantiBeam(idCantiNear).resf(1) += shear
+                listCantiBeam(idCantiFar).resf(0) += moment
+                listCantiBeam(idCantiFar).resf(1) += shear
             Else
                 ' Snow goes to resf(4) and resf(5) and is counted in dati(8); doCalc combines it
                 ' later.
-                listCantiBeam(id_slab).resf(4) += sax
-                listCantiBeam(id_slab).resf(5) += sav
-                listCantiBeam(id_beam).resf(4) += sax
-                listCantiBeam(id_beam).resf(5) += sav
-                listCantiBeam(id_slab).dati(8) += 1
-                listCantiBeam(id_beam).dati(8) += 1
+                listCantiBeam(idCantiNear).resf(4) += moment
+                listCantiBeam(idCantiNear).resf(5) += shear
+                listCantiBeam(idCantiFar).resf(4) += moment
+                listCantiBeam(idCantiFar).resf(5) += shear
+                listCantiBeam(idCantiNear).dati(8) += 1
+                listCantiBeam(idCantiFar).dati(8) += 1
             End If
         End If
     End Sub
@@ -1549,14 +1546,14 @@ Public Class TCalc
         Dim AreaSlab As Double = 0.5 * lenSide * (lb1 + lb2)
 
         Dim nl = listSlab(listSlabSet(index).dati(4)).loadIndex
-        Dim dSnowLoad As Double
+        Dim dload As Double
         If snow = 0 Then
-            dSnowLoad = 0.001 * listLoad(nl).total(1)
+            dload = 0.001 * listLoad(nl).total(1)
         Else
             If listLoad(nl).dati(7) = 0 Then
                 Exit Sub
             End If
-            dSnowLoad = 0.001 * shape.dati(13) * shape.dati(14)
+            dload = 0.001 * shape.dati(13) * shape.dati(14)
         End If
 
         If snow = 0 Then
@@ -1564,7 +1561,7 @@ Public Class TCalc
             listResult(numz).resf(1) += 0.001 * listLoad(nl).total(0) * AreaSlab
             listResult(numz).resf(2) += 0.001 * listLoad(nl).dati(6) * AreaSlab
         ElseIf snow = 2 Then
-            listResult(numz).resf(3) += 0.35 * dSnowLoad * AreaSlab
+            listResult(numz).resf(3) += 0.35 * dload * AreaSlab
         End If
 
         areaLoad(nl) += AreaSlab
@@ -1606,7 +1603,6 @@ Public Class TCalc
         ' from each end of the long mid-line. The long edges then get trapezoids (type 7) and the
         ' short edges triangles.
         If lxb / lyb > 0.95 And lxb / lyb < 1.05 Then
-            'three sides load from corners
             Dim loadus() As Double = lineCross(posA(0, 0), posA(0, 1), posA(3, 0), posA(3, 1), posA(1, 0), posA(1, 1), posA(2, 0), posA(2, 1))
             lcY = 5
             ' pointToLine returns the perpendicular distance first, which lands in b2 (the
@@ -1614,21 +1610,21 @@ Public Class TCalc
             pointToLine(loadus(0), loadus(1), posA(0, 0), posA(0, 1), posA(1, 0), posA(1, 1), lenBeam(0), b2, b1, err)
             paramY(0) = b1
             paramY(1) = b2
-            paramY(2) = dSnowLoad
+            paramY(2) = dload
             pointToLine(loadus(0), loadus(1), posA(2, 0), posA(2, 1), posA(3, 0), posA(3, 1), lenBeam(1), b2, b1, err)
             paramY1(0) = b1
             paramY1(1) = b2
-            paramY1(2) = dSnowLoad
+            paramY1(2) = dload
             lcX = 5
             pointToLine(loadus(0), loadus(1), posA(0, 0), posA(0, 1), posA(2, 0), posA(2, 1), lenBeam(2), b2, b1, err)
             paramX(0) = b1
             paramX(1) = b2
-            paramX(2) = dSnowLoad
+            paramX(2) = dload
             lcX1 = 5
             pointToLine(loadus(0), loadus(1), posA(1, 0), posA(1, 1), posA(3, 0), posA(3, 1), lenBeam(3), b2, b1, err)
             paramX1(0) = b1
             paramX1(1) = b2
-            paramX1(2) = dSnowLoad
+            paramX1(2) = dload
         ElseIf lxb > lyb Then
             Dim b1u As Double, b2u As Double, b1d As Double, b2d As Double
 
@@ -1642,24 +1638,24 @@ Public Class TCalc
             ' The right ramp is measured back from the far end of the edge.
             paramY(1) = lenBeam(0) - b1
             paramY(3) = b2
-            paramY(4) = dSnowLoad
+            paramY(4) = dload
             pointToLine(b1u, b2u, posA(2, 0), posA(2, 1), posA(3, 0), posA(3, 1), lenBeam(1), b2, b1, err)
             paramY1(0) = b1
             paramY1(2) = b2
             pointToLine(b1d, b2d, posA(2, 0), posA(2, 1), posA(3, 0), posA(3, 1), lenBeam(1), b2, b1, err)
             paramY1(1) = lenBeam(1) - b1
             paramY1(3) = b2
-            paramY1(4) = dSnowLoad
+            paramY1(4) = dload
             lcX = 5
             pointToLine(b1u, b2u, posA(0, 0), posA(0, 1), posA(2, 0), posA(2, 1), lenBeam(2), b2, b1, err)
             paramX(0) = b1
             paramX(1) = b2
-            paramX(2) = dSnowLoad
+            paramX(2) = dload
             lcX1 = 5
             pointToLine(b1d, b2d, posA(1, 0), posA(1, 1), posA(3, 0), posA(3, 1), lenBeam(3), b2, b1, err)
             paramX1(0) = b1
             paramX1(1) = b2
-            paramX1(2) = dSnowLoad
+            paramX1(2) = dload
         Else
             Dim b1l As Double, b2l As Double, b1r As Double, b2r As Double
 
@@ -1672,7 +1668,7 @@ Public Class TCalc
             pointToLine(b1r, b2r, posA(0, 0), posA(0, 1), posA(2, 0), posA(2, 1), lenBeam(2), b2, b1, err)
             paramX(1) = lenBeam(2) - b1
             paramX(3) = b2
-            paramX(4) = dSnowLoad
+            paramX(4) = dload
             lcX1 = 7
             pointToLine(b1l, b2l, posA(1, 0), posA(1, 1), posA(3, 0), posA(3, 1), lenBeam(3), b2, b1, err)
             paramX1(0) = b1
@@ -1680,16 +1676,16 @@ Public Class TCalc
             pointToLine(b1r, b2r, posA(1, 0), posA(1, 1), posA(3, 0), posA(3, 1), lenBeam(3), b2, b1, err)
             paramX1(1) = lenBeam(3) - b1
             paramX1(3) = b2
-            paramX1(4) = dSnowLoad
+            paramX1(4) = dload
             lcY = 5
             pointToLine(b1l, b2l, posA(0, 0), posA(0, 1), posA(1, 0), posA(1, 1), lenBeam(0), b2, b1, err)
             paramY(0) = b1
             paramY(1) = b2
-            paramY(2) = dSnowLoad
+            paramY(2) = dload
             pointToLine(b1r, b2r, posA(2, 0), posA(2, 1), posA(3, 0), posA(3, 1), lenBeam(1), b2, b1, err)
             paramY1(0) = b1
             paramY1(1) = b2
-            paramY1(2) = dSnowLoad
+            paramY1(2) = dload
         End If
 
         Dim fl As Integer
@@ -1854,8 +1850,6 @@ Public Class TCalc
             End If
         End If
 
-        Return
-
     End Sub
 
     ''' <summary>
@@ -1864,11 +1858,11 @@ Public Class TCalc
     ''' of 0.0875, loads at 0.04375, 0.13125 and so on, and returns 3. An unknown type returns 0 and
     ''' leaves pload as it was.
     ''' </summary>
-    Private Function loadOnBeam(ByVal span As Double, ByVal load As Integer, ByVal param() As Double, ByRef pload(,) As Double) As Integer
+    Private Function loadOnBeam(ByVal span As Double, ByVal loadType As Integer, ByVal param() As Double, ByRef pload(,) As Double) As Integer
         Dim num As Integer = 0
         Dim pitch As Double = 0.1
 
-        Select Case load
+        Select Case loadType
             ' Type 1: one point load (param 0 position, param 2 value), plus a second (param 1,
             ' param 3) only when param 3 is not near 0.
             Case 1
@@ -1891,14 +1885,12 @@ Public Class TCalc
                 num = Math.Floor(span / pitch)
                 ReDim pload(num, 1)
                 Dim p As Double = span / (num + 1)
-                Dim sump As Double = 0
                 Dim sumx As Double = p / 2
 
                 For i = 0 To num
                     pload(i, 0) = sumx
                     pload(i, 1) = p * param(0) * param(1)
                     sumx += p
-                    sump += pload(i, 1)
                 Next i
 
             ' Type 3: ordinate varies linearly from param 0 to param 1, times param 2.
@@ -1906,7 +1898,6 @@ Public Class TCalc
                 num = Math.Floor(span / pitch)
                 ReDim pload(num, 1)
                 Dim p As Double = span / (num + 1)
-                Dim sump As Double = 0
                 Dim sumx As Double = p / 2
                 Dim sinc As Double = (param(1) - param(0)) / span
 
@@ -1914,7 +1905,6 @@ Public Class TCalc
                     pload(i, 0) = sumx
                     pload(i, 1) = (sinc * sumx + param(0)) * p * param(2)
                     sumx += p
-                    sump += pload(i, 1)
                 Next i
 
             ' Type 4: symmetric trapezoid whose ramps of length param 0 have an ordinate equal to
@@ -1925,13 +1915,11 @@ Public Class TCalc
                 num = 2 * numLeft1 + numCenter + 2
                 ReDim pload(num, 1)
                 Dim p1 As Double = param(0) / (numLeft1 + 1)
-                Dim sump As Double = 0
                 Dim sumx As Double = p1 / 2
                 For i = 0 To numLeft1
                     pload(i, 0) = sumx
                     pload(i, 1) = sumx * p1 * param(1)
                     sumx += p1
-                    sump += pload(i, 1)
                 Next i
 
                 Dim pc As Double = (span - 2 * param(0)) / (numCenter + 1)
@@ -1940,7 +1928,6 @@ Public Class TCalc
                     pload(i, 0) = param(0) + sumx
                     pload(i, 1) = pc * param(0) * param(1)
                     sumx += pc
-                    sump += pload(i, 1)
                 Next i
 
                 sumx = p1 / 2
@@ -1948,7 +1935,6 @@ Public Class TCalc
                     pload(i, 0) = span - param(0) + sumx
                     pload(i, 1) = (param(0) - sumx) * p1 * param(1)
                     sumx += p1
-                    sump += pload(i, 1)
                 Next i
 
             ' Type 5: triangle with peak ordinate param 1 at position param 0, intensity param 2.
@@ -1958,14 +1944,12 @@ Public Class TCalc
                 num = numLeft1 + numRight1 + 1
                 ReDim pload(num, 1)
                 Dim p1 As Double = param(0) / (numLeft1 + 1)
-                Dim sump As Double = 0
                 Dim sumx As Double = p1 / 2
                 Dim sinc As Double = param(1) / param(0)
                 For i = 0 To numLeft1
                     pload(i, 0) = sumx
                     pload(i, 1) = sinc * sumx * p1 * param(2)
                     sumx += p1
-                    sump += pload(i, 1)
                 Next i
 
                 p1 = (span - param(0)) / (numRight1 + 1)
@@ -1975,7 +1959,6 @@ Public Class TCalc
                     pload(i, 0) = param(0) + sumx
                     pload(i, 1) = (sinc * sumx + param(1)) * p1 * param(2)
                     sumx += p1
-                    sump += pload(i, 1)
                 Next i
 
             ' Type 6: linear load starting at param 0 over length param 1, ordinates param 2 to
@@ -1984,7 +1967,6 @@ Public Class TCalc
                 num = Math.Floor(param(1) / pitch)
                 ReDim pload(num, 1)
                 Dim p As Double = param(1) / (num + 1)
-                Dim sump As Double = 0
                 Dim sumx As Double = p / 2
                 Dim sinc As Double = (param(3) - param(2)) / param(1)
 
@@ -1992,7 +1974,6 @@ Public Class TCalc
                     pload(i, 0) = param(0) + sumx
                     pload(i, 1) = (sinc * sumx + param(2)) * p * param(4)
                     sumx += p
-                    sump += pload(i, 1)
                 Next i
 
             ' Type 7: trapezoid with left ramp param 0, right ramp param 1, ordinates param 2 and
@@ -2003,7 +1984,6 @@ Public Class TCalc
                 Dim numRight As Integer = Math.Floor(param(1) / pitch)
                 num = numLeft + numCenter + numRight + 2
                 ReDim pload(num, 1)
-                Dim sump As Double = 0
                 Dim pitches As Double = param(0) / (numLeft + 1)
                 Dim sumx As Double = pitches / 2
                 Dim sinc As Double = param(2) / param(0)
@@ -2011,7 +1991,6 @@ Public Class TCalc
                     pload(i, 0) = sumx
                     pload(i, 1) = sinc * sumx * pitches * param(4)
                     sumx += pitches
-                    sump += pload(i, 1)
                 Next i
 
                 Dim pitchc As Double = (span - param(0) - param(1)) / (numCenter + 1)
@@ -2021,7 +2000,6 @@ Public Class TCalc
                     pload(i, 0) = param(0) + sumx
                     pload(i, 1) = (param(2) + sinc * sumx) * pitchc * param(4)
                     sumx += pitchc
-                    sump += pload(i, 1)
                 Next i
 
                 Dim pitchr As Double = param(1) / (numRight + 1)
@@ -2031,7 +2009,6 @@ Public Class TCalc
                     pload(i, 0) = span - param(1) + sumx
                     pload(i, 1) = (sinc * sumx + param(3)) * pitchr * param(4)
                     sumx += pitchr
-                    sump += pload(i, 1)
                 Next i
 
         End Select
@@ -2093,30 +2070,30 @@ Public Class TCalc
     Private Function loadSubBeam(ByVal numz As Integer, ByVal index As Integer, ByVal len As Integer, Optional wall As Integer = 1) As Double()
         'wall = 0 : on wall = 1 center line
         Dim ld(1) As Double
-        Dim w2, w3, wall1 As Double
-        Dim i2, iw2 As Double
-        w2 = weightBeam(numz, listSubBeam(index).dati(0), listSubBeam(index).dati(1))
-        w3 = 0.001 * len
+        Dim wBeam, span, wWall As Double
+        Dim i2, wallWeight As Double
+        wBeam = weightBeam(numz, listSubBeam(index).dati(0), listSubBeam(index).dati(1))
+        span = 0.001 * len
 
-        ld(0) = w2 * w3 / 2
+        ld(0) = wBeam * span / 2
         ld(1) = ld(0)
 
-        listResult(numz).resf(4) += w2 * w3
+        listResult(numz).resf(4) += wBeam * span
 
         If listSubBeam(index).dati(2) = 1 And numz < shape.znum - 1 And wall > 0 Then
-            wall1 = weightWall(listSubBeam(index).dati(3))
+            wWall = weightWall(listSubBeam(index).dati(3))
             i2 = 0.001 * listSubBeam(index).dati(4)
-            iw2 = wall1 * i2 * 0.001 * shape.zlen(numz)
+            wallWeight = wWall * i2 * 0.001 * shape.zlen(numz)
             Dim i3 = 0.001 * listSubBeam(index).dati(5)
-            Dim i1 = w3 - i2 - i3
+            Dim i1 = span - i2 - i3
 
             ' Simple-beam reactions of a wall of length i2 with gaps i3 and i1. Span 4, i2 2, i3
             ' 0.5, i1 1.5 and wall weight 10 give 6.25 and 3.75. Half the wall weight counts on
             ' this level and half on the next.
-            ld(0) += 0.5 * iw2 * (i2 + 2 * i1) / w3
-            ld(1) += 0.5 * iw2 * (i2 + 2 * i3) / w3
-            listResult(numz).resf(6) += 0.5 * iw2
-            listResult(numz + 1).resf(7) += 0.5 * iw2
+            ld(0) += 0.5 * wallWeight * (i2 + 2 * i1) / span
+            ld(1) += 0.5 * wallWeight * (i2 + 2 * i3) / span
+            listResult(numz).resf(6) += 0.5 * wallWeight
+            listResult(numz + 1).resf(7) += 0.5 * wallWeight
         End If
 
         Return ld
@@ -2130,8 +2107,8 @@ Public Class TCalc
     ''' </summary>
     Private Sub calcWeightWall()
         Dim pitch As Integer = 10
-        Dim sumw() As Double = Nothing
-        Dim lenOnaxis(11) As Integer, axisId(11) As Integer
+        Dim posSamples() As Double = Nothing
+        Dim lenOnaxis(maxAxis) As Integer, axisId(maxAxis) As Integer
         Dim vpitch(11) As Double
         Dim len As Integer, pos As Integer
         Dim pos1() As Double
@@ -2152,10 +2129,10 @@ Public Class TCalc
                 ' about 9.99.
                 Dim n As Integer = l / pitch
                 Dim d = l / (n + 1)
-                ReDim Preserve sumw(len + n)
+                ReDim Preserve posSamples(len + n)
                 pos += 0.5 * d
                 For n1 = 0 To n
-                    sumw(len + n1) = pos
+                    posSamples(len + n1) = pos
                     pos += d
                 Next
                 len += n
@@ -2166,11 +2143,11 @@ Public Class TCalc
 
             axisId(shape.xnum - 1) = len + 1
             For ix = 0 To len
-                sumw(ix) *= 0.001
+                posSamples(ix) *= 0.001
             Next
 
             For iz = 0 To shape.znum - 2
-                weightWallZone(iy, iz, sumw, len, axisId, vpitch, lenOnaxis)
+                weightWallZone(iy, iz, posSamples, len, axisId, vpitch, lenOnaxis)
             Next
         Next
 
@@ -2222,7 +2199,7 @@ Public Class TCalc
     Private Sub weightWallZone(ByVal target As Integer, ByVal floor As Integer, ByVal pos() As Double, ByVal numPos As Integer,
                                ByVal axisId() As Integer, ByVal pitch() As Double, ByVal sumLen() As Integer)
 
-        Dim dfl(11, 4, 7) As Integer
+        Dim dfl(maxAxis, maxFloor, numFrameData) As Integer
         Dim ar(numPos, 1) As Double
         Dim ar1(numPos, 1) As Double
         Dim t(8) As Double
@@ -2329,14 +2306,14 @@ Public Class TCalc
     End Sub
 
     Private Sub calcWeightBeam()
-        Dim ar() As Double
+        Dim weightPerLen() As Double
         Dim nb As Integer
         Dim len As Double
         Dim dfl(,,) As Integer = Nothing
         If listBeam.Count > 0 Then
-            ReDim ar(listBeam.Count)
+            ReDim weightPerLen(listBeam.Count)
         Else
-            ReDim ar(0)
+            ReDim weightPerLen(0)
         End If
 
         For iz = 0 To shape.znum - 1
@@ -2351,11 +2328,11 @@ Public Class TCalc
                         ' Weight per length is cached per beam definition from the first level
                         ' where it appears, although weightBeam depends on the level. A weight
                         ' below 0.001 is recomputed each time.
-                        If ar(nb) < 0.001 Then
-                            ar(nb) = weightBeam(iz, listBeam(nb).dati(0), listBeam(nb).dati(1))
+                        If weightPerLen(nb) < 0.001 Then
+                            weightPerLen(nb) = weightBeam(iz, listBeam(nb).dati(0), listBeam(nb).dati(1))
                         End If
                         len = 0.001 * (posFrame(iy, ix + dfl(ix, iy, 1)) - posFrame(iy, ix))
-                        sum += ar(nb) * len
+                        sum += weightPerLen(nb) * len
                     End If
                 Next
             Next
@@ -2364,11 +2341,11 @@ Public Class TCalc
                 For iy = 0 To shape.ynum - 2
                     If dfl(ix, iy, 2) > 0 And dfl(ix, iy, 3) > 0 Then
                         nb = dfl(ix, iy, 2)
-                        If ar(nb) < 0.001 Then
-                            ar(nb) = weightBeam(iz, listBeam(nb).dati(0), listBeam(nb).dati(1))
+                        If weightPerLen(nb) < 0.001 Then
+                            weightPerLen(nb) = weightBeam(iz, listBeam(nb).dati(0), listBeam(nb).dati(1))
                         End If
                         len = 0.001 * (posFrame(ix + shape.ynum, iy + dfl(ix, iy, 3)) - posFrame(ix + shape.ynum, iy))
-                        sum += ar(nb) * len
+                        sum += weightPerLen(nb) * len
                     End If
                 Next
             Next
@@ -2378,14 +2355,14 @@ Public Class TCalc
                     For icnt = 0 To 3
                         If dfl(ix, iy, 11 + icnt) > 0 Then
                             nb = dfl(ix, iy, 11 + icnt)
-                            If ar(nb) < 0.001 Then
-                                ar(nb) = weightBeam(iz, listBeam(nb).dati(0), listBeam(nb).dati(1))
+                            If weightPerLen(nb) < 0.001 Then
+                                weightPerLen(nb) = weightBeam(iz, listBeam(nb).dati(0), listBeam(nb).dati(1))
                             End If
                             len = 0.001 * listBeam(nb).dati(20)
                             ' Cantilever self-weight gives M = wL²/2 and V = wL; w 3 and L 1.5
                             ' give 3.375 and 4.5.
-                            Dim m As Double = 0.5 * ar(nb) * len * len
-                            Dim v As Double = ar(nb) * len
+                            Dim m As Double = 0.5 * weightPerLen(nb) * len * len
+                            Dim v As Double = weightPerLen(nb) * len
                             nb = dfl(ix, iy, 19 + icnt)
                             listCantiBeam(nb).resf(0) += m
                             listCantiBeam(nb).resf(1) += v
@@ -2409,13 +2386,13 @@ Public Class TCalc
                         nb = ar1(idb, 5)
                         ' This uses the cache built above, so those loops must run first. A
                         ' definition never met in the plan weighs 0.
-                        Dim r() As Double = cmqWload(0.001 * ar1(idb, 1), ar(listWallBeam(nb).dati(3)))
+                        Dim r() As Double = cmqWload(0.001 * ar1(idb, 1), weightPerLen(listWallBeam(nb).dati(3)))
                         For n = 0 To 4
                             listWallBeam(nb).resf(n) += r(n)
                         Next
                         If j = 0 And ar1(idb, 6) > 0 Then
                             nb = ar1(idb, 6)
-                            r = cmqWload(0.001 * ar1(idb, 1), ar(listWallBeam(nb).dati(3)))
+                            r = cmqWload(0.001 * ar1(idb, 1), weightPerLen(listWallBeam(nb).dati(3)))
                             For n = 0 To 4
                                 listWallBeam(nb).resf(n) += r(n)
                             Next
@@ -2425,9 +2402,9 @@ Public Class TCalc
                         Dim pit = 0.001 * ar1(idb, 1)
                         ' A column carries the beam above along its own length. On storey 0 it
                         ' also carries the foundation beam, into resf(1).
-                        listWallCol(nb).resf(0) += pit * ar(listWallCol(nb).dati(9))
+                        listWallCol(nb).resf(0) += pit * weightPerLen(listWallCol(nb).dati(9))
                         If j = 0 Then
-                            listWallCol(nb).resf(1) += pit * ar(listWallCol(nb).dati(10))
+                            listWallCol(nb).resf(1) += pit * weightPerLen(listWallCol(nb).dati(10))
                         End If
                     End If
                 Next
@@ -2441,8 +2418,8 @@ Public Class TCalc
     ''' </summary>
     Private Sub calcUserLoad()
         Dim dload(,) As Double = Nothing
-        Dim numLoad As Integer
-        Dim pitch As Double
+        Dim idUserLoad As Integer
+        Dim span As Double
         For iz = 0 To shape.znum - 1
             Dim dfl(,,) As Integer = getPlanData(iz)
             Dim sumWeight As Double = 0
@@ -2457,9 +2434,9 @@ Public Class TCalc
             For iy = 0 To shape.ynum - 1
                 For ix = 0 To shape.xnum - 2
                     If dfl(ix, iy, 0) > 0 And dfl(ix, iy, 1) > 0 And dfl(ix, iy, 9) > 0 Then
-                        numLoad = dfl(ix, iy, 9)
-                        pitch = 0.001 * (posFrame(iy, ix + dfl(ix, iy, 1)) - posFrame(iy, ix))
-                        Dim num As Integer = loadOnBeam(pitch, listUserLoad(numLoad).type, listUserLoad(numLoad).param, dload)
+                        idUserLoad = dfl(ix, iy, 9)
+                        span = 0.001 * (posFrame(iy, ix + dfl(ix, iy, 1)) - posFrame(iy, ix))
+                        Dim num As Integer = loadOnBeam(span, listUserLoad(idUserLoad).type, listUserLoad(idUserLoad).param, dload)
                         loadProvide(iy, iz1, ix, ix + dfl(ix, iy, 1), dload, num, 0)
                         For k = 0 To num
                             sumWeight += dload(k, 1)
@@ -2471,9 +2448,9 @@ Public Class TCalc
             For ix = 0 To shape.xnum - 1
                 For iy = 0 To shape.ynum - 2
                     If dfl(ix, iy, 2) > 0 And dfl(ix, iy, 3) > 0 And dfl(ix, iy, 10) > 0 Then
-                        numLoad = dfl(ix, iy, 10)
-                        pitch = 0.001 * (posFrame(ix + shape.ynum, iy + dfl(ix, iy, 3)) - posFrame(ix + shape.ynum, iy))
-                        Dim num As Integer = loadOnBeam(pitch, listUserLoad(numLoad).type, listUserLoad(numLoad).param, dload)
+                        idUserLoad = dfl(ix, iy, 10)
+                        span = 0.001 * (posFrame(ix + shape.ynum, iy + dfl(ix, iy, 3)) - posFrame(ix + shape.ynum, iy))
+                        Dim num As Integer = loadOnBeam(span, listUserLoad(idUserLoad).type, listUserLoad(idUserLoad).param, dload)
                         loadProvide(shape.ynum + ix, iz1, iy, iy + dfl(ix, iy, 3), dload, num, 0)
                         For k = 0 To num
                             sumWeight += dload(k, 1)
@@ -2747,11 +2724,10 @@ Public Class TCalc
     ''' Weight per wall area: dati(4) × thickness plus twice dati(5).
     ''' </summary>
     Private Function weightWall(ByVal t As Integer) As Double
-        Dim w1 As Double, w2 As Double, w As Double
+        Dim w1 As Double, w2 As Double
         w1 = shape.dati(4) * 0.001 * t
         w2 = 0.001 * shape.dati(5) * 2
-        w = w1 + w2
-        Return w
+        Return w1 + w2
 
     End Function
 
@@ -2762,7 +2738,6 @@ Public Class TCalc
     Private Function calcSumWall() As Boolean
         Dim area() As Double
         Dim minTw() As Integer
-        Dim resp As Boolean
         Dim kariwl As Double
         ReDim area(shape.znum - 1)
         For i = 1 To shape.znum - 1
@@ -2775,8 +2750,7 @@ Public Class TCalc
             If area(i) < 0.1 Then
                 numInfo += 1
                 Call initInfoList(numInfo, "床面積が 0 になります", 3, i, -1, -1)
-                resp = False
-                Exit Function
+                Return False
             End If
         Next
         'check wall length and thickness
@@ -2833,12 +2807,12 @@ Public Class TCalc
                         Else
                             ' Slanted walls count by the cosine of their angle in length, and by
                             ' its square in length × thickness.
-                            Dim rad As Double = 1
+                            Dim cosFactor As Double = 1
                             If listWallCol(zone(ic, 4)).rad > 0.001 Then
-                                rad = Math.Cos(Math.Atan(listWallCol(zone(ic, 4)).rad))
+                                cosFactor = Math.Cos(Math.Atan(listWallCol(zone(ic, 4)).rad))
                             End If
-                            totalWall(iz, mc) += rad * zone(ic, 1)
-                            totalWall1(iz, mc) += rad * rad * zone(ic, 1) * zone(ic, 3)
+                            totalWall(iz, mc) += cosFactor * zone(ic, 1)
+                            totalWall1(iz, mc) += cosFactor * cosFactor * zone(ic, 1) * zone(ic, 3)
                         End If
                     End If
                 Next ic
@@ -2847,9 +2821,9 @@ Public Class TCalc
 
         'check each wall zone
         'level
-        Dim len() As Double = {120, 120, 120}
+        Dim baseLen() As Double = {120, 120, 120}
         If shape.basement > 0 Then
-            len(0) = 200
+            baseLen(0) = 200
         End If
         'density
         kariwl = 0.01 * shape.dati(3)
@@ -2865,7 +2839,7 @@ Public Class TCalc
                 listResult(iz).resf(31) = 0.7071
             End If
             ' Base wall length per area: 120, or 200 on a basement storey 0.
-            listResult(iz).resf(28) = len(iz)
+            listResult(iz).resf(28) = baseLen(iz)
             For im = 0 To 1
                 listResult(iz).resf(10 + 3 * im) = totalWall(iz, im)
                 ' Wall length divided by the floor area resf(0) of the level above the storey: the
@@ -2884,7 +2858,6 @@ Public Class TCalc
                     Call initInfoList(numInfo, msx + "の壁量 ( 壁長による ) が規定値を下回ります", 2, iz, -1, -1)
                 End If
             Next
-            listResult(iz).resf(28) = len(iz)
         Next
 
         ' Section check: 2.5 × Σ(length × thickness) / 1000 against resf(17) × resf(19) × resf(31)
@@ -2904,8 +2877,7 @@ Public Class TCalc
             Next im
         Next
 
-        resp = True
-        Return resp
+        Return True
 
     End Function
 
@@ -3017,7 +2989,7 @@ Public Class TCalc
         Next
 
         ' Each frame line's position is the mean of its grid point coordinates.
-        Dim zp1(11), zp2(11) As Double
+        Dim zp1(maxAxis), zp2(maxAxis) As Double
         For iy = 0 To shape.ynum - 1
             tp = 0
             For ix = 0 To shape.xnum - 1
@@ -3034,8 +3006,8 @@ Public Class TCalc
         Next
 
         For iz = 0 To shape.znum - 2
-            Dim tpx As Double, tpy As Double
-            Dim PX As Double, PY As Double
+            Dim gy As Double, ly As Double
+            Dim lx As Double, gx As Double
             Dim num As Integer = 0
             Dim zone(,) As Integer = Nothing
             Dim sumx1 As Double = 0
@@ -3054,11 +3026,11 @@ Public Class TCalc
                         ' The gravity centre is weighted by each column's long-term axial force
                         ' resf(0). The rigidity centre is weighted by length × thickness × cos².
                         ts += listWallCol(icol).resf(0)
-                        Dim rad As Double = 1
+                        Dim cosFactor As Double = 1
                         If listWallCol(icol).rad > 0.001 Then
-                            rad = Math.Cos(Math.Atan(listWallCol(icol).rad))
+                            cosFactor = Math.Cos(Math.Atan(listWallCol(icol).rad))
                         End If
-                        ys += rad * rad * zone(i, 1) * zone(i, 3)
+                        ys += cosFactor * cosFactor * zone(i, 1) * zone(i, 3)
                     End If
                 Next i
                 sumx1 += ts
@@ -3068,8 +3040,8 @@ Public Class TCalc
                 wys(iy) = ys
             Next iy
 
-            tpx = 0.001 * sumx2 / sumx1
-            tpy = 0.001 * sumy2 / sumy1
+            gy = 0.001 * sumx2 / sumx1
+            ly = 0.001 * sumy2 / sumy1
 
             Dim wyt As Double = sumy1
             sumx1 = 0
@@ -3085,11 +3057,11 @@ Public Class TCalc
                     If zone(i, 2) = 2 Then
                         Dim icol As Integer = zone(i, 4)
                         tx += listWallCol(icol).resf(0)
-                        Dim rad As Double = 1
+                        Dim cosFactor As Double = 1
                         If listWallCol(icol).rad > 0.001 Then
-                            rad = Math.Cos(Math.Atan(listWallCol(icol).rad))
+                            cosFactor = Math.Cos(Math.Atan(listWallCol(icol).rad))
                         End If
-                        txl += rad * rad * zone(i, 1) * zone(i, 3)
+                        txl += cosFactor * cosFactor * zone(i, 1) * zone(i, 3)
                     End If
                 Next i
                 sumx1 += tx
@@ -3098,50 +3070,50 @@ Public Class TCalc
                 sumy2 += txl * zp2(ix)
                 wxs(ix) = txl
             Next ix
-            PY = 0.001 * sumx2 / sumx1
-            PX = 0.001 * sumy2 / sumy1
+            gx = 0.001 * sumx2 / sumx1
+            lx = 0.001 * sumy2 / sumy1
             Dim wxt As Double = sumy1
-            listResult(iz).resf(24) = PY
-            listResult(iz).resf(25) = tpx
-            listResult(iz).resf(26) = PX
-            listResult(iz).resf(27) = tpy
-            ' ix1 is the torsional stiffness about the rigidity centre, from both directions.
-            Dim ix1 As Double = 0
+            listResult(iz).resf(24) = gx
+            listResult(iz).resf(25) = gy
+            listResult(iz).resf(26) = lx
+            listResult(iz).resf(27) = ly
+            ' kr is the torsional stiffness about the rigidity centre, from both directions.
+            Dim kr As Double = 0
             For iy = 0 To shape.ynum - 1
-                Dim t As Double = 0.001 * zp1(iy) - tpy
-                ix1 += wys(iy) * t * t
+                Dim t As Double = 0.001 * zp1(iy) - ly
+                kr += wys(iy) * t * t
             Next
             For ix = 0 To shape.xnum - 1
-                Dim t As Double = 0.001 * zp2(ix) - PX
-                ix1 += wxs(ix) * t * t
+                Dim t As Double = 0.001 * zp2(ix) - lx
+                kr += wxs(ix) * t * t
             Next
 
-            ' With shape.dati(9) = 1, each frame's stress is scaled by 1 + (K / ix1) ×
+            ' With shape.dati(9) = 1, each frame's stress is scaled by 1 + (K / kr) ×
             ' eccentricity × the frame's distance from the rigidity centre.
             If shape.dati(9) = 1 Then
                 For iy = 0 To shape.ynum - 1
-                    Dim alp As Double = 1 + wyt / ix1 * (tpy - tpx) * (tpy - 0.001 * zp1(iy))
+                    Dim alp As Double = 1 + wyt / kr * (ly - gy) * (ly - 0.001 * zp1(iy))
                     listResult(iz).xratio(iy, 0) = alp
                     listResult(iz).xratio(iy, 1) = alp * listResult(iz).resf(22)
                 Next
                 For ix = 0 To shape.xnum - 1
-                    Dim alp As Double = 1 + wxt / ix1 * (PX - PY) * (PX - 0.001 * zp2(ix))
+                    Dim alp As Double = 1 + wxt / kr * (lx - gx) * (lx - 0.001 * zp2(ix))
                     listResult(iz).yratio(ix, 0) = alp
                     listResult(iz).yratio(ix, 1) = alp * listResult(iz).resf(23)
                 Next
             End If
             'resf(37)--resf(43)
-            Dim l1 = Math.Sqrt(ix1 / wyt)
-            Dim l2 = Math.Sqrt(ix1 / wxt)
-            Dim di = Math.Abs(PX - PY)
-            Dim qi = Math.Abs(tpy - tpx)
-            listResult(iz).resf(37) = di
-            listResult(iz).resf(38) = qi
-            listResult(iz).resf(39) = ix1
-            listResult(iz).resf(40) = l1
-            listResult(iz).resf(41) = l2
-            listResult(iz).resf(42) = qi / l1
-            listResult(iz).resf(43) = di / l2
+            Dim rex = Math.Sqrt(kr / wyt)
+            Dim rey = Math.Sqrt(kr / wxt)
+            Dim ex = Math.Abs(lx - gx)
+            Dim ey = Math.Abs(ly - gy)
+            listResult(iz).resf(37) = ex
+            listResult(iz).resf(38) = ey
+            listResult(iz).resf(39) = kr
+            listResult(iz).resf(40) = rex
+            listResult(iz).resf(41) = rey
+            listResult(iz).resf(42) = ey / rex
+            listResult(iz).resf(43) = ex / rey
         Next
 
     End Sub
@@ -3152,7 +3124,7 @@ Public Class TCalc
     ''' </summary>
     Private Sub calcStress2()
         Dim zone(,) As Integer = Nothing
-        Dim ix As Integer
+        Dim num As Integer
         Dim idw As Integer
         Dim ratio As Double
         Dim mx As Double = 0
@@ -3166,8 +3138,8 @@ Public Class TCalc
                     ratio = listResult(iz).yratio(ifr - shape.ynum, 1)
                 End If
 
-                ix = getAllZone(ifr, iz, zone)
-                For n = 1 To ix
+                num = getAllZone(ifr, iz, zone)
+                For n = 1 To num
                     If zone(n, 2) = 2 Then
                         idw = zone(n, 4)
                         ' Shear = 0.001 × length × thickness × frame stress, and moment = shear ×
@@ -3194,8 +3166,8 @@ Public Class TCalc
 
         For iz = shape.znum - 2 To 0 Step -1
             For ifr = 0 To shape.xnum + shape.ynum - 1
-                ix = getAllZone(ifr, iz, zone)
-                For n = 1 To ix
+                num = getAllZone(ifr, iz, zone)
+                For n = 1 To num
                     If zone(n, 2) = 2 Then
                         idw = zone(n, 4)
                         ' The joint moment (this column's top moment plus the bottom moment of the
@@ -3211,8 +3183,8 @@ Public Class TCalc
         Next iz
         For iz = shape.znum - 2 To 0 Step -1
             For ifr = 0 To shape.xnum + shape.ynum - 1
-                ix = getAllZone(ifr, iz, zone)
-                For n = 1 To ix
+                num = getAllZone(ifr, iz, zone)
+                For n = 1 To num
                     If zone(n, 2) = 1 Then
                         idw = zone(n, 5)
                         Dim tlen As Double = 0.001 * listWallBeam(idw).dati(2)
@@ -3229,8 +3201,8 @@ Public Class TCalc
         Next iz
         For iz = shape.znum - 2 To 0 Step -1
             For ifr = 0 To shape.xnum + shape.ynum - 1
-                ix = getAllZone(ifr, iz, zone)
-                For n = 1 To ix
+                num = getAllZone(ifr, iz, zone)
+                For n = 1 To num
                     If zone(n, 2) = 2 Then
                         idw = zone(n, 4)
                         Dim idb1 As Integer = listWallCol(idw).dati(4)
@@ -3282,8 +3254,7 @@ Public Class TCalc
         Dim b As Double = 0.1 * listWallBeam(id).dati(0)
         Dim d As Double = 0.1 * listWallBeam(id).dati(1)
         Dim l As Double = 0.1 * listWallBeam(id).dati(2)
-        Dim i1 As Double = b * d * d * d / 12 / l
-        Return i1
+        Return b * d * d * d / 12 / l
     End Function
 
 End Class

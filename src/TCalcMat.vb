@@ -72,12 +72,12 @@ Public Class TCalcMat
         Dim dati(18) As Integer
         Dim resf(54) As Double
         Dim info(6) As Integer
-        Dim i, jk, m As Integer
+        Dim i, sizeSD345, m As Integer
         Dim nostb As Integer
         Dim err0 As String
 
         'すべての壁梁について曲げやせん断に対する検討を行いデータファイルへ保存
-        jk = shape.dati(8) + 1
+        sizeSD345 = shape.dati(8) + 1   'smallest listBeam size index taking SD345
         m = 0
         For i = 1 To listWallBeam.Count - 1
             ' The buffers are reused for every member. Clearing them keeps optional fields such as
@@ -95,9 +95,9 @@ Public Class TCalcMat
             datf(4) = 2
             datf(5) = listWallBeam(i).dati(2)
             nostb = listWallBeam(i).dati(3)
-            ' Beams whose listBeam dati(2) is below jk take the 195/295 pair and the rest take
-            ' 215/345. calcCantiBeam applies the same split.
-            If listBeam(nostb).dati(2) < jk Then
+            ' Beams whose listBeam dati(2) is below sizeSD345 take the 195/295 pair and the rest
+            ' take 215/345. calcCantiBeam applies the same split.
+            If listBeam(nostb).dati(2) < sizeSD345 Then
                 datf(6) = 195
                 datf(7) = 295
             Else
@@ -200,10 +200,9 @@ Public Class TCalcMat
 
         ' no and fel are set only for znum 2 to 4. Other storey counts leave them at 0, so the
         ' minimum-ratio check never fires and dati(6) and dati(7) stay 0.
-        Dim no(shape.znum, 1) As Integer    'no((index of elevation) , (equal index, idx))
-        Dim fel(shape.znum) As Double       'index of member, its depth
+        Dim no(shape.znum, 1) As Integer    'minimum end bars per storey: (count, bar size index)
+        Dim fel(shape.znum) As Double       'minimum bar ratio (%) per storey
 
-        'index of member
         Select Case shape.znum
             Case 2
                 no(0, 0) = 1
@@ -234,7 +233,7 @@ Public Class TCalcMat
         Dim resf(25) As Double
         Dim info(6) As Integer
         Dim fac(shape.znum) As Double
-        Dim i, jk, m As Integer
+        Dim i, sizeSD345, m As Integer
         ' fac(znum) is never set and stays 0, so fac(jkm + 1) reduces nothing when jkm is znum -
         ' 1.
         For i = 0 To shape.znum - 1
@@ -245,7 +244,7 @@ Public Class TCalcMat
         Dim mti0, mci0 As Double
 
         'すべての壁柱についてパーツを計算してデータファイルへ保存
-        jk = shape.dati(8) + 1
+        sizeSD345 = shape.dati(8) + 1   'smallest listWall size index taking SD345
         m = 0
         For i = 1 To listWallCol.Count - 1
             For j = 0 To datf.Count - 1
@@ -258,19 +257,19 @@ Public Class TCalcMat
             nowl = listWallCol(i).dati(3)
             datf(0) = listWallCol(i).dati(0)
             datf(2) = shape.dati(7)
-            datf(1) = listWallCol(i).dati(1)   'b0  壁厚さ
-            datf(3) = listWallCol(i).resf(0)   'pt  柱短辺方向の引張側鉄筋比
-            datf(4) = listWallCol(i).resf(6)   'br  柱長辺方向の引張側鉄筋量
-            datf(5) = listWallCol(i).resf(2)   't   壁厚
-            datf(6) = listWallCol(i).resf(3)   'L   ピン間の距離
-            datf(7) = listWallCol(i).resf(4)   'Ns  壁柱の長期軸力
+            datf(1) = listWallCol(i).dati(1)   'l   壁の長さ
+            datf(3) = listWallCol(i).resf(0)   'N   軸力
+            datf(4) = listWallCol(i).resf(6)   'Ne  変動軸力
+            datf(5) = listWallCol(i).resf(2)   'Q   せん断力
+            datf(6) = listWallCol(i).resf(3)   'M   上端の曲げモーメント
+            datf(7) = listWallCol(i).resf(4)   'M   下端の曲げモーメント
             ' For example, stdBeam 600 gives fac 0.3; with datf(5) = 50 the value drops by 15.
             If shape.dati(10) > 0 Then
                 datf(6) = datf(6) - datf(5) * fac(jkm + 1)
                 datf(7) = datf(7) - datf(5) * fac(jkm)
             End If
             datf(8) = 2
-            datf(9) = If(listWall(nowl).dati(14) < jk, 295, 345)
+            datf(9) = If(listWall(nowl).dati(14) < sizeSD345, 295, 345)
             ' fel(jkm) is the lower limit that matOneWall compares with the percentage in resf(0).
             datf(10) = fel(jkm)
             dati(0) = listWall(nowl).dati(11)
@@ -438,30 +437,30 @@ Public Class TCalcMat
         Dim listBar() As OneWallBar = Nothing
 
         'すべての壁柱の壁柱筋、横筋の組み合わせのリストアップ
-        Dim nomem(listWall.Count - 1) As Object
+        Dim idBarSet(listWall.Count - 1) As Object
         initWallBar(0, listBar)
         Dim barCount As Integer = 0
         For i As Integer = 1 To listWall.Count - 1
 
-            Dim ntr As Integer = -1
+            Dim idFound As Integer = -1
             For j As Integer = 1 To barCount
-                Dim ic As Integer = 0
+                Dim numSame As Integer = 0
                 For k As Integer = 0 To 5
-                    If listBar(j).dati(k) = listWall(i).dati(9 + k) Then ic += 1
+                    If listBar(j).dati(k) = listWall(i).dati(9 + k) Then numSame += 1
                 Next
-                If ic = 6 Then
-                    ntr = j
+                If numSame = 6 Then
+                    idFound = j
                     Exit For
                 End If
             Next
-            If ntr < 0 Then
+            If idFound < 0 Then
                 barCount += 1 : initWallBar(barCount, listBar)
                 For k As Integer = 0 To 5
                     listBar(barCount).dati(k) = listWall(i).dati(9 + k)
                 Next
-                nomem(i) = barCount
+                idBarSet(i) = barCount
             Else
-                nomem(i) = ntr
+                idBarSet(i) = idFound
             End If
         Next
 
@@ -474,7 +473,7 @@ Public Class TCalcMat
         For i = 0 To listWallMat.Count - 1
             Dim ii As Integer = -1
             For j = 0 To nump
-                If listGroup(j).id = nomem(listWallMat(i).dati(8)) And _
+                If listGroup(j).id = idBarSet(listWallMat(i).dati(8)) And _
                                        listGroup(j).nz = listWallMat(i).dati(9) And _
                                        listGroup(j).xy = listWallMat(i).dati(10) Then
                     ii = j
@@ -495,7 +494,7 @@ Public Class TCalcMat
             If ii < 0 Then
                 ii = nump + 1
                 initMembGroup(ii, listGroup)
-                listGroup(ii).id = nomem(listWallMat(i).dati(8))
+                listGroup(ii).id = idBarSet(listWallMat(i).dati(8))
                 listGroup(ii).nz = listWallMat(i).dati(9)
                 listGroup(ii).xy = listWallMat(i).dati(10)
                 For j = 0 To 4
@@ -613,7 +612,7 @@ Public Class TCalcMat
 
     Private Sub matOneBeam(datf() As Double, dati() As Integer, ByRef resf() As Double, ByRef info() As Integer)
 
-        Dim jko(2) As Integer
+        Dim ud(2) As Integer
         Dim dtSide, barSum As Double
         Dim pwt, iGlv, eGlv, delta_w, delta_p As Double
 
@@ -626,13 +625,13 @@ Public Class TCalcMat
         Next
 
         '長期曲げ、短期曲げ、長期せん断
-        beamDesign(datf, resf, jko)
+        beamDesign(datf, resf, ud)
 
         '曲げ補強筋量の検討と必要補強筋量の算定
         For i = 0 To 2
 
             '曲げ補強筋の総断面積barのdt(距離)の計算
-            If jko(i) = 0 Then '上端筋か下端筋の選定
+            If ud(i) = 0 Then '上端筋か下端筋の選定
                 dtSide = barDt(dati(0), dati(1), dati(4 + 4 * i), dati(5 + 4 * i), datf(3))
                 barSum = barAt(dati(0)) * (dati(4 + 4 * i) + dati(5 + 4 * i))
             Else
@@ -677,7 +676,7 @@ Public Class TCalcMat
                 resf(14 + j + 16 * i) = 1.0       'α(素数はアーチ機構の寄与)
                 ' Section 1 has no short-term shear check, so its slots 27 and 29 stay 0.
                 If i = 1 And j = 1 Then
-                    '長期検討はスキップ
+                    '短期検討はスキップ
                 Else
                     resf(10 + j + 16 * i) = beamQa(datf(0), datf(1), resf(16 * i), alp(j), datf(8 + j), 1, pw)
                     resf(12 + j + 16 * i) = resf(8 + j + 16 * i) / resf(10 + j + 16 * i)  'せん断検定比
@@ -781,11 +780,10 @@ Public Class TCalcMat
     ''' = 124.5, and with 3 and 2 bars the result is (3 × 66.5 + 2 × 124.5) / 5 = 89.7.
     ''' </summary>
     Private Function barDt(kei1 As Integer, kei2 As Integer, n1 As Integer, n2 As Integer, dt_s As Double) As Double
-        Dim dt3, dt4, nd As Double
+        Dim dt4, nd As Double
         Dim barD1() As Integer = {11, 14, 18, 21, 25, 28, 33, 36, 40, 43, 47}
         Dim barD2() As Integer = {10, 13, 16, 19, 22, 25, 29, 32, 35, 38, 41}
-        dt3 = barD1(kei2)
-        dt4 = dt_s + dt3 + 0.5 * barD1(kei1)
+        dt4 = dt_s + barD1(kei2) + 0.5 * barD1(kei1)
         If n2 > 0 Then
             nd = 1.5 * barD2(kei1)
             If nd < 31.25 Then nd = 31.25
@@ -843,7 +841,7 @@ Public Class TCalcMat
 
         resf(24) = resf(1) / (datf(0) * datf(1))                     '柱引張側鉄筋比
 
-        resf(8) = datf(3) + datf(4)                                  'M+(kN・mm)
+        resf(8) = datf(3) + datf(4)                                  'N+Ne (kN)
         dat2 = wallMa(datf(0), datf(1), datf(2), datf(9), resf(24), 1000 * resf(8))
         resf(9) = dat2(0)
         resf(10) = dat2(1)
@@ -856,7 +854,7 @@ Public Class TCalcMat
         resf(15) = resf(8) / resf(25)        '曲げ検定
         If resf(13) > 1 Or resf(14) > 1 Then info(1) += 1
 
-        resf(16) = datf(3) - datf(4)                                 'M-(kN・mm)
+        resf(16) = datf(3) - datf(4)                                 'N-Ne (kN)
         dat2 = wallMa(datf(0), datf(1), datf(2), datf(9), resf(24), 1000 * resf(16))
         resf(17) = dat2(0)
         resf(18) = dat2(1)
@@ -897,8 +895,8 @@ Public Class TCalcMat
 
     Private Sub matOneCantiBeam(datf() As Double, dati() As Integer, ByRef resf() As Double, ByRef info() As Integer)
 
-        Dim dt4, barSum, pw, alp As Double
-        Dim dat1, dat2, dat3 As Double
+        Dim dtSide, barSum, pw, alp As Double
+        Dim pwt, eGlv, delta_w As Double
 
         'info()   1:梁曲げ  2:梁せん断  3:せん断筋比  4:スパン
 
@@ -914,18 +912,18 @@ Public Class TCalcMat
         If datf(10) > 0.1 Then
             ' A positive datf(10) uses dati(4) and dati(5); otherwise dati(6) and dati(7) are
             ' used.
-            dt4 = barDt(dati(0), dati(1), dati(4), dati(5), datf(3))
+            dtSide = barDt(dati(0), dati(1), dati(4), dati(5), datf(3))
             barSum = barAt(dati(0)) * (dati(4) + dati(5))
         Else
-            dt4 = barDt(dati(0), dati(1), dati(6), dati(7), datf(3))
+            dtSide = barDt(dati(0), dati(1), dati(6), dati(7), datf(3))
             barSum = barAt(dati(0)) * (dati(6) + dati(7))
         End If
-        resf(0) = dt4
+        resf(0) = dtSide
         resf(1) = Math.Abs(datf(10))
         resf(4) = Math.Abs(datf(11))
 
         '曲げ
-        resf(2) = 0.875 * barSum * datf(5) * (datf(1) - dt4)
+        resf(2) = 0.875 * barSum * datf(5) * (datf(1) - dtSide)
         resf(2) *= 0.000001    'mm3(N・mm)→k(N・mｍ)変換
         resf(3) = resf(1) / resf(2)
         If resf(3) > 1 Then info(1) += 1
@@ -936,21 +934,21 @@ Public Class TCalcMat
         If pw < 0.002 Then info(3) += 1
         resf(7) = 100 * pw  'せん断補強筋比
 
-        resf(5) = beamQa(datf(0), datf(1), dt4, alp, datf(6), 1, pw)
+        resf(5) = beamQa(datf(0), datf(1), dtSide, alp, datf(6), 1, pw)
         resf(6) = resf(4) / resf(5)
         If resf(6) > 1.0 Then info(2) += 1
 
         ' dati(8) adds a second check that uses datf(12) for bending, and 1.5 × alp with datf(13) for
         ' shear. Its failures add to the same info(1) and info(2) counts.
         If dati(8) > 0 Then
-            resf(10) = 0.875 * barSum * datf(12) * (datf(1) - dt4)
+            resf(10) = 0.875 * barSum * datf(12) * (datf(1) - dtSide)
             resf(10) *= 0.000001    'mm3(N・mm)→k(N・mｍ)変換
             resf(11) = datf(14) / resf(10)
             If resf(11) > 1 Then
                 info(1) += 1
             End If
 
-            resf(12) = beamQa(datf(0), datf(1), dt4, 1.5 * alp, datf(13), 1, pw)
+            resf(12) = beamQa(datf(0), datf(1), dtSide, 1.5 * alp, datf(13), 1, pw)
             resf(13) = datf(15) / resf(12)
             If resf(13) > 1 Then
                 info(2) += 1
@@ -961,13 +959,13 @@ Public Class TCalcMat
 
         resf(9) = 999
         If datf(11) > 0.1 Then
-            dat1 = 1000 * datf(11) / datf(4) 'N/m
-            dat2 = datf(0) * datf(1) * datf(1) * datf(1) / 12  'mm4
-            dat2 = 2100 * dat2     'N・mm2
+            pwt = 1000 * datf(11) / datf(4) 'N/m
+            eGlv = datf(0) * datf(1) * datf(1) * datf(1) / 12  'mm4
+            eGlv = 2100 * eGlv     'N・mm2
             ' Cantilever form w × L⁴ / (8 × 2100 × I), multiplied by 8, with the same 999 and span
             ' / 250 rules as the wall beams.
-            dat3 = dat1 * datf(4) * datf(4) * datf(4) * datf(4) / (8 * dat2)
-            resf(8) = 8 * dat3 'mm
+            delta_w = pwt * datf(4) * datf(4) * datf(4) * datf(4) / (8 * eGlv)
+            resf(8) = 8 * delta_w 'mm
             If resf(8) > 0.001 * datf(4) Then
                 resf(9) = datf(4) / resf(8)
                 If resf(9) < 250 Then info(4) += 1
@@ -983,7 +981,7 @@ Public Class TCalcMat
         Dim dati(10) As Integer
         Dim resf(13) As Double
         Dim info(4) As Integer
-        Dim jk As Integer = shape.dati(8) + 1
+        Dim sizeSD345 As Integer = shape.dati(8) + 1   'smallest listBeam size index taking SD345
         Dim m As Integer = 0
 
         'すべての片持梁について曲げやせん断に対する検討を行いデータファイルへ保存
@@ -1001,7 +999,7 @@ Public Class TCalcMat
             datf(3) = If(listCantiBeam(i).dati(4) > 0, 40, 50)
             datf(4) = listCantiBeam(i).dati(2)
             Dim nostb As Integer = listCantiBeam(i).dati(3)
-            If listBeam(nostb).dati(2) < jk Then
+            If listBeam(nostb).dati(2) < sizeSD345 Then
                 datf(5) = 195
                 datf(12) = 295
             Else
@@ -1071,11 +1069,11 @@ Public Class TCalcMat
     ''' reader must take them in that order. An exception closes the file and is reported.
     ''' </summary>
     Private Sub writeBeamMat()
-        Dim ucls As Integer = 1901
+        Dim kind As Integer = 1901
         Dim nump As Integer = listBeamMat.Count
         Try
             FileOpen(1, pathBeam, OpenMode.Binary, OpenAccess.Write)
-            FilePut(1, ucls)
+            FilePut(1, kind)
             FilePut(1, nump)
             ' Called only when m > 0; with no records, listBeamMat would still be Nothing.
             FilePut(1, listBeamMat)
@@ -1087,11 +1085,11 @@ Public Class TCalcMat
     End Sub
 
     Private Sub writeWallMat()
-        Dim ucls As Integer = 1902
+        Dim kind As Integer = 1902
         Dim nump As Integer = listWallMat.Count
         Try
             FileOpen(1, pathWall, OpenMode.Binary, OpenAccess.Write)
-            FilePut(1, ucls)
+            FilePut(1, kind)
             FilePut(1, nump)
             FilePut(1, listWallMat)
             FileClose(1)
@@ -1102,11 +1100,11 @@ Public Class TCalcMat
     End Sub
 
     Private Sub writeCantiBeamMat()
-        Dim ucls As Integer = 1903
+        Dim kind As Integer = 1903
         Dim nump As Integer = listCantiBeamMat.Count
         Try
             FileOpen(1, pathCantiBeam, OpenMode.Binary, OpenAccess.Write)
-            FilePut(1, ucls)
+            FilePut(1, kind)
             FilePut(1, nump)
             FilePut(1, listCantiBeamMat)
             FileClose(1)

@@ -7,9 +7,6 @@ Partial Public Class frmMain
     'Windows フォーム デザイナで必要です。
     Private components As System.ComponentModel.IContainer
 
-    ' メモ: 以下のプロシージャは Windows フォーム デザイナで必要です。
-    ' Windows フォーム デザイナを使用して変更できます。  
-    ' コード エディタを使って変更しないでください。
     Friend WithEvents mnuDraw As ToolStripMenuItem
     Friend WithEvents mnuHelp As ToolStripMenuItem
     Friend WithEvents btnHelp As ToolStripButton

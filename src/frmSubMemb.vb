@@ -39,8 +39,8 @@ Public Class frmSubMemb
     ''' </summary>
     Private Structure OneInfoSlab
         Dim maxLx As Integer
-        Dim maxLy As Double
-        Dim maxRt As Double
+        Dim maxRatio As Double
+        Dim maxDmp As Double
         Dim pos(,) As Integer
         Dim t As Integer
         Dim w As Double
@@ -195,7 +195,7 @@ Public Class frmSubMemb
     ''' </summary>
     Private Sub calcSlab()
         Dim lx, ly As Integer
-        Dim idSlab, num, idKind As Integer
+        Dim idSlab, numCantiSet, idKind As Integer
 
         ' initInfoSlab grows the array from index 0 with ReDim Preserve, so entries above 0 from
         ' an earlier run are replaced by fresh ones. Thickness and load are filled only for slabs
@@ -210,10 +210,10 @@ Public Class frmSubMemb
 
         ' Counts slab sets of kind 5; the cantilever pass below runs only when at least one
         ' exists.
-        num = 0
+        numCantiSet = 0
         For idSlab = 1 To listSlabSet.Count - 1
             If listSlabSet(idSlab).dati(0) = 5 Then
-                num = num + 1
+                numCantiSet = numCantiSet + 1
             End If
         Next
 
@@ -264,7 +264,7 @@ Public Class frmSubMemb
             Next
         Next
 
-        If num > 0 Then
+        If numCantiSet > 0 Then
             For nz = shape.znum - 1 To 0 Step -1
                 For nj = 0 To shape.ynum - 1
                     For ni = 0 To shape.xnum - 2
@@ -351,10 +351,10 @@ Public Class frmSubMemb
     Private Sub slabDivideX(ByVal index As Integer, ByVal xlen As Integer, ByVal ylen As Integer, ByVal nz As Integer, ByVal nx1 As Integer, ByVal nx2 As Integer, ByVal ny1 As Integer, ByVal ny2 As Integer)
         Dim num As Integer
         Dim idSlab(2) As Integer
-        Dim lx(2, 1) As Integer
+        Dim panelLen(2, 1) As Integer
         Dim x1, x2, y1, y2 As Integer
 
-        ' x1 and x2 stay 0 when dati(1) is 0, and the type 3 branch does not read them.
+        ' x1 and x2 stay 0 when dati(1) is 0, and the two-strip branch does not read them.
         If listSlabSet(index).dati(1) > 0 Then
             x1 = listSlabSet(index).dati(3)
             x2 = xlen - x1
@@ -367,41 +367,41 @@ Public Class frmSubMemb
             y2 = y1
         End If
         If listSlabSet(index).dati(1) = 0 Then
-            'type 3
+            ' no crossing beam: two strips
             num = 2
             idSlab(0) = listSlabSet(index).dati(4)
-            lx(0, 0) = xlen
-            lx(0, 1) = y1
+            panelLen(0, 0) = xlen
+            panelLen(0, 1) = y1
             idSlab(1) = listSlabSet(index).dati(5)
-            lx(1, 0) = xlen
-            lx(1, 1) = y2
+            panelLen(1, 0) = xlen
+            panelLen(1, 1) = y2
         ElseIf listSlabSet(index).dati(1) = 1 Then
-            'type 4
+            ' crossing beam in the first strip
             num = 3
             idSlab(0) = listSlabSet(index).dati(4)
-            lx(0, 0) = x1
-            lx(0, 1) = y1
+            panelLen(0, 0) = x1
+            panelLen(0, 1) = y1
             idSlab(1) = listSlabSet(index).dati(5)
-            lx(1, 0) = x2
-            lx(1, 1) = y1
+            panelLen(1, 0) = x2
+            panelLen(1, 1) = y1
             idSlab(2) = listSlabSet(index).dati(6)
-            lx(2, 0) = xlen
-            lx(2, 1) = y2
+            panelLen(2, 0) = xlen
+            panelLen(2, 1) = y2
         Else
-            'type 4
+            ' crossing beam in the second strip
             num = 3
             idSlab(0) = listSlabSet(index).dati(4)
-            lx(0, 0) = xlen
-            lx(0, 1) = y1
+            panelLen(0, 0) = xlen
+            panelLen(0, 1) = y1
             idSlab(1) = listSlabSet(index).dati(5)
-            lx(1, 0) = x1
-            lx(1, 1) = y2
+            panelLen(1, 0) = x1
+            panelLen(1, 1) = y2
             idSlab(2) = listSlabSet(index).dati(6)
-            lx(2, 0) = x2
-            lx(2, 1) = y2
+            panelLen(2, 0) = x2
+            panelLen(2, 1) = y2
         End If
         For i = 0 To num - 1
-            setInfoSlab(idSlab(i), lx(i, 0), lx(i, 1), nz, nx1, nx2, ny1, ny2)
+            setInfoSlab(idSlab(i), panelLen(i, 0), panelLen(i, 1), nz, nx1, nx2, ny1, ny2)
         Next
     End Sub
 
@@ -412,7 +412,7 @@ Public Class frmSubMemb
     Private Sub slabDivideY(ByVal index As Integer, ByVal xlen As Integer, ByVal ylen As Integer, ByVal nz As Integer, ByVal nx1 As Integer, ByVal nx2 As Integer, ByVal ny1 As Integer, ByVal ny2 As Integer)
         Dim num As Integer
         Dim idSlab(2) As Integer
-        Dim ly(2, 1) As Integer
+        Dim panelLen(2, 1) As Integer
         Dim x1, x2, y1, y2 As Integer
 
         If listSlabSet(index).dati(0) = 4 Then
@@ -427,41 +427,41 @@ Public Class frmSubMemb
             y2 = ylen - y1
         End If
         If listSlabSet(index).dati(1) = 0 Then
-            'type 3
+            ' no crossing beam: two strips
             num = 2
             idSlab(0) = listSlabSet(index).dati(4)
-            ly(0, 0) = x1
-            ly(0, 1) = ylen
+            panelLen(0, 0) = x1
+            panelLen(0, 1) = ylen
             idSlab(1) = listSlabSet(index).dati(5)
-            ly(1, 0) = x2
-            ly(1, 1) = ylen
+            panelLen(1, 0) = x2
+            panelLen(1, 1) = ylen
         ElseIf listSlabSet(index).dati(1) = 1 Then
-            'type 4
+            ' crossing beam in the first strip
             num = 3
             idSlab(0) = listSlabSet(index).dati(4)
-            ly(0, 0) = x1
-            ly(0, 1) = y1
+            panelLen(0, 0) = x1
+            panelLen(0, 1) = y1
             idSlab(1) = listSlabSet(index).dati(5)
-            ly(1, 0) = x1
-            ly(1, 1) = y2
+            panelLen(1, 0) = x1
+            panelLen(1, 1) = y2
             idSlab(2) = listSlabSet(index).dati(6)
-            ly(2, 0) = x2
-            ly(2, 1) = ylen
+            panelLen(2, 0) = x2
+            panelLen(2, 1) = ylen
         Else
-            'type 4
+            ' crossing beam in the second strip
             num = 3
             idSlab(0) = listSlabSet(index).dati(4)
-            ly(0, 0) = x1
-            ly(0, 1) = ylen
+            panelLen(0, 0) = x1
+            panelLen(0, 1) = ylen
             idSlab(1) = listSlabSet(index).dati(5)
-            ly(1, 0) = x2
-            ly(1, 1) = y1
+            panelLen(1, 0) = x2
+            panelLen(1, 1) = y1
             idSlab(2) = listSlabSet(index).dati(6)
-            ly(2, 0) = x2
-            ly(2, 1) = y2
+            panelLen(2, 0) = x2
+            panelLen(2, 1) = y2
         End If
         For i = 0 To num - 1
-            setInfoSlab(idSlab(i), ly(i, 0), ly(i, 1), nz, nx1, nx2, ny1, ny2)
+            setInfoSlab(idSlab(i), panelLen(i, 0), panelLen(i, 1), nz, nx1, nx2, ny1, ny2)
         Next
     End Sub
 
@@ -512,8 +512,8 @@ Public Class frmSubMemb
 
         ' Ratio and dmp must beat the kept value by more than 0.01, so a later panel that is
         ' nearly equal does not displace an earlier one.
-        If ratio > infoSlab(idSlab).maxLy + 0.01 Then
-            infoSlab(idSlab).maxLy = ratio
+        If ratio > infoSlab(idSlab).maxRatio + 0.01 Then
+            infoSlab(idSlab).maxRatio = ratio
             infoSlab(idSlab).pos(1, 0) = lx
             infoSlab(idSlab).pos(1, 1) = ly
             infoSlab(idSlab).pos(1, 2) = nz
@@ -524,8 +524,8 @@ Public Class frmSubMemb
             infoSlab(idSlab).pos(1, 7) = canti
         End If
 
-        If dmp > infoSlab(idSlab).maxRt + 0.01 Then
-            infoSlab(idSlab).maxRt = dmp
+        If dmp > infoSlab(idSlab).maxDmp + 0.01 Then
+            infoSlab(idSlab).maxDmp = dmp
             infoSlab(idSlab).pos(2, 0) = lx
             infoSlab(idSlab).pos(2, 1) = ly
             infoSlab(idSlab).pos(2, 2) = nz
@@ -596,28 +596,28 @@ Public Class frmSubMemb
     Private Function oneSlabRecord(ByVal idSlab As Integer, ByVal idPos As Integer) As String
         Dim pos(7) As Integer
         Dim instruction, data As String
-        Dim loadName As String
+        Dim recordName As String
 
         For i = 0 To 7
             pos(i) = infoSlab(idSlab).pos(idPos, i)
         Next
 
-        loadName = listSlab(idSlab).name & " : " & shape.zname(pos(2)) & "階/"
+        recordName = listSlab(idSlab).name & " : " & shape.zname(pos(2)) & "階/"
         If pos(4) = 0 Then
-            loadName = loadName & shape.xname(pos(3)) & "軸/"
+            recordName = recordName & shape.xname(pos(3)) & "軸/"
         Else
-            loadName = loadName & shape.xname(pos(3)) & "-" & shape.xname(pos(4)) & "軸/"
+            recordName = recordName & shape.xname(pos(3)) & "-" & shape.xname(pos(4)) & "軸/"
         End If
         If pos(6) = 0 Then
-            loadName = loadName & shape.yname(pos(5)) & "軸"
+            recordName = recordName & shape.yname(pos(5)) & "軸"
         Else
-            loadName = loadName & shape.yname(pos(5)) & "-" & shape.yname(pos(6)) & "軸"
+            recordName = recordName & shape.yname(pos(5)) & "-" & shape.yname(pos(6)) & "軸"
         End If
         If pos(7) > 0 Then
-            loadName = loadName & " ( 片持梁付き )"
+            recordName = recordName & " ( 片持梁付き )"
         End If
 
-        data = xmlElement("Name", loadName, "")
+        data = xmlElement("Name", recordName, "")
         data = data & xmlElement("lx", (0.001 * pos(0)).ToString("0.00"), "")
         data = data & xmlElement("ly", (0.001 * pos(1)).ToString("0.00"), "")
         data = data & xmlElement("t", infoSlab(idSlab).t, "")
@@ -636,13 +636,13 @@ Public Class frmSubMemb
     ''' pass only slab kinds 1 to 4 create beams.
     ''' </summary>
     Private Sub calcSubBeam()
-        Dim num, idKind As Integer
+        Dim numCantiSet, idKind As Integer
         Dim ly, lx As Integer
 
-        num = 0
+        numCantiSet = 0
         For idSlab = 1 To listSlabSet.Count - 1
             If listSlabSet(idSlab).dati(0) = 5 Then
-                num = num + 1
+                numCantiSet = numCantiSet + 1
             End If
         Next
 
@@ -668,7 +668,7 @@ Public Class frmSubMemb
             Next
 
             ' cantilever beams
-            If num > 0 Then
+            If numCantiSet > 0 Then
                 For nj = 0 To shape.ynum - 1
                     For ni = 0 To shape.xnum - 2
                         If listFloor(nz).dati(ni, nj, 0) > 0 And listFloor(nz).dati(ni, nj, 1) > 0 Then
@@ -720,7 +720,7 @@ Public Class frmSubMemb
         Dim posX2(1) As Integer
         Dim idBeam As Integer
         Dim y1, y2 As Integer
-        Dim jud As Integer
+        Dim splitPos As Integer
 
         ' The beam along the long span ( x direction )
         posX1(0) = posPlan(nx1, ny1, 0)
@@ -741,22 +741,21 @@ Public Class frmSubMemb
 
         Dim posY1() As Integer
         Dim posY2() As Integer
-        Dim num1 As Integer
+        Dim idCross As Integer
         Dim load1(,) As Double
         Dim load2(,) As Double
-        Dim loadSum1, loadSum2, load1Y() As Integer
-        Dim load2Y() As Integer
-        Dim x, x1, x2 As Integer
+        Dim loadSum1, loadSum2, loadType1() As Integer
+        Dim loadType2() As Integer
+        Dim idSlab1, x1 As Integer
         Dim sub2 As Integer
 
         ReDim posY1(1)
         ReDim posY2(1)
 
-        num1 = 0
+        idCross = 0
         If listSlabSet(index).dati(1) > 0 Then
             ' setup for the condition type 3 and 4
             x1 = listSlabSet(index).dati(3)
-            x2 = xlen - x1
 
             ' create the beams in the conditon type 3 and 4
             posY1(0) = posPlan(nx1, ny1, 0) + x1
@@ -768,61 +767,61 @@ Public Class frmSubMemb
                 posY1(1) = posPlan(nx1, ny1, 1) + y1
                 posY2(1) = posPlan(nx1, ny1, 1) + ylen
             End If
-            num1 = newInfoBeam(listSlabSet(index).dati(8), 1, nz, nx1, nx2, ny1, ny2, posY1, posY2)
+            idCross = newInfoBeam(listSlabSet(index).dati(8), 1, nz, nx1, nx2, ny1, ny2, posY1, posY2)
         End If
 
         ' Each side holds at most three load entries, the most calcOneSlab2 produces.
-        ReDim load1Y(2)
-        ReDim load2Y(2)
+        ReDim loadType1(2)
+        ReDim loadType2(2)
         ReDim load1(2, 4)
         ReDim load2(2, 4)
 
-        x = listSlabSet(index).dati(4)
+        idSlab1 = listSlabSet(index).dati(4)
         x1 = 0
         sub2 = 0
-        jud = 0
+        splitPos = 0
         If listSlabSet(index).dati(1) = 1 Then
             x1 = listSlabSet(index).dati(5)
             sub2 = 2
-            jud = listSlabSet(index).dati(3)
+            splitPos = listSlabSet(index).dati(3)
         End If
         ' calcOneSlab2 returns x loads in loadSum1 and y loads in loadSum2; in this method the x
         ' loads feed the main beam.
-        calcOneSlab2(xlen, y1, sub2, jud, x, x1, loadSum1, loadSum2, load1Y, load2Y, load1, load2)
-        loadInfoBeam2(idBeam, loadSum1, load1Y, load1)
+        calcOneSlab2(xlen, y1, sub2, splitPos, idSlab1, x1, loadSum1, loadSum2, loadType1, loadType2, load1, load2)
+        loadInfoBeam2(idBeam, loadSum1, loadType1, load1)
         If sub2 > 0 Then
-            loadInfoBeam2(num1, loadSum2, load2Y, load2)
+            loadInfoBeam2(idCross, loadSum2, loadType2, load2)
             If listSubBeam(listSlabSet(index).dati(8)).dati(2) > 0 Then
-                ' wallWeight clears loadSum2, load2Y and load2, so the slab loads must reach the
+                ' wallWeight clears loadSum2, loadType2 and load2, so the slab loads must reach the
                 ' beam before this call.
-                wallWeight(listSlabSet(index).dati(8), nz, y1, loadSum2, load2Y, load2)
+                wallWeight(listSlabSet(index).dati(8), nz, y1, loadSum2, loadType2, load2)
                 If loadSum2 > 0 Then
-                    loadInfoBeam2(num1, loadSum2, load2Y, load2, 1)
+                    loadInfoBeam2(idCross, loadSum2, loadType2, load2, 1)
                 End If
             End If
         End If
 
         If listSlabSet(index).dati(1) = 1 Then
-            x = listSlabSet(index).dati(6)
+            idSlab1 = listSlabSet(index).dati(6)
         Else
-            x = listSlabSet(index).dati(5)
+            idSlab1 = listSlabSet(index).dati(5)
         End If
         x1 = 0
         sub2 = 0
-        jud = 0
+        splitPos = 0
         If listSlabSet(index).dati(1) = 2 Then
             x1 = listSlabSet(index).dati(6)
             sub2 = 2
-            jud = listSlabSet(index).dati(3)
+            splitPos = listSlabSet(index).dati(3)
         End If
-        calcOneSlab2(xlen, y2, sub2, jud, x, x1, loadSum1, loadSum2, load1Y, load2Y, load1, load2)
-        loadInfoBeam2(idBeam, loadSum1, load1Y, load1)
+        calcOneSlab2(xlen, y2, sub2, splitPos, idSlab1, x1, loadSum1, loadSum2, loadType1, loadType2, load1, load2)
+        loadInfoBeam2(idBeam, loadSum1, loadType1, load1)
         If sub2 > 0 Then
-            loadInfoBeam2(num1, loadSum2, load2Y, load2)
+            loadInfoBeam2(idCross, loadSum2, loadType2, load2)
             If listSubBeam(listSlabSet(index).dati(8)).dati(2) > 0 Then
-                wallWeight(listSlabSet(index).dati(8), nz, y2, loadSum2, load2Y, load2)
+                wallWeight(listSlabSet(index).dati(8), nz, y2, loadSum2, loadType2, load2)
                 If loadSum2 > 0 Then
-                    loadInfoBeam2(num1, loadSum2, load2Y, load2, 1)
+                    loadInfoBeam2(idCross, loadSum2, loadType2, load2, 1)
                 End If
             End If
         End If
@@ -831,9 +830,9 @@ Public Class frmSubMemb
         If listSubBeam(listSlabSet(index).dati(7)).dati(2) > 0 Then
             ' loadSum1 can be reused here only because both strips have already been added to
             ' idBeam.
-            wallWeight(listSlabSet(index).dati(7), nz, xlen, loadSum1, load1Y, load1)
+            wallWeight(listSlabSet(index).dati(7), nz, xlen, loadSum1, loadType1, load1)
             If loadSum1 > 0 Then
-                loadInfoBeam2(idBeam, loadSum1, load1Y, load1, 1)
+                loadInfoBeam2(idBeam, loadSum1, loadType1, load1, 1)
             End If
         End If
     End Sub
@@ -843,14 +842,14 @@ Public Class frmSubMemb
     ''' beam and the x loads to the crossing beam.
     ''' </summary>
     Private Sub beamDivideY(ByVal index As Integer, ByVal xlen As Integer, ByVal ylen As Integer, ByVal nz As Integer, ByVal nx1 As Integer, ByVal nx2 As Integer, ByVal ny1 As Integer, ByVal ny2 As Integer)
-        Dim posX1(1) As Integer
-        Dim posX2(1) As Integer
+        Dim posY1(1) As Integer
+        Dim posY2(1) As Integer
         Dim idBeam As Integer
         Dim x1, x2 As Integer
 
         ' The beam along the long span ( y direction )
-        posX1(1) = posPlan(nx1, ny1, 1)
-        posX2(1) = posX1(1) + ylen
+        posY1(1) = posPlan(nx1, ny1, 1)
+        posY2(1) = posY1(1) + ylen
         If listSlabSet(index).dati(0) = 3 Then
             x1 = xlen \ 2
             x2 = x1
@@ -858,102 +857,101 @@ Public Class frmSubMemb
             x1 = listSlabSet(index).dati(2)
             x2 = xlen - x1
         End If
-        posX1(0) = posPlan(nx1, ny1, 0) + x1
-        posX2(0) = posX1(0)
-        idBeam = newInfoBeam(listSlabSet(index).dati(7), 1, nz, nx1, nx2, ny1, ny2, posX1, posX2)
+        posY1(0) = posPlan(nx1, ny1, 0) + x1
+        posY2(0) = posY1(0)
+        idBeam = newInfoBeam(listSlabSet(index).dati(7), 1, nz, nx1, nx2, ny1, ny2, posY1, posY2)
 
         'number of beams which is perpendicular to the long span
         If idBeam = 0 Then Exit Sub
 
-        Dim posY1() As Integer
-        Dim posY2() As Integer
-        Dim num1 As Integer
+        Dim posX1() As Integer
+        Dim posX2() As Integer
+        Dim idCross As Integer
         Dim load1(,) As Double
         Dim load2(,) As Double
-        Dim loadSum1, loadSum2, load1Y() As Integer
-        Dim load2Y() As Integer
-        Dim x, y, y1, y2 As Integer
-        Dim sub2, jud As Integer
+        Dim loadSum1, loadSum2, loadType1() As Integer
+        Dim loadType2() As Integer
+        Dim idSlab1, idSlab2, y1 As Integer
+        Dim sub2, splitPos As Integer
 
-        ReDim posY1(1)
-        ReDim posY2(1)
+        ReDim posX1(1)
+        ReDim posX2(1)
 
-        num1 = 0
+        idCross = 0
         If listSlabSet(index).dati(1) > 0 Then
-            ' setup for the condition type 3 and 4
+            ' setup when a crossing beam is set (dati(1) > 0)
             y1 = listSlabSet(index).dati(3)
-            y2 = ylen - y1
 
-            ' create the beams in the conditon type 3 and 4
-            posY1(1) = posPlan(nx1, ny1, 1) + y1
-            posY2(1) = posY1(1)
+            ' create the beam when a crossing beam is set (dati(1) > 0)
+            posX1(1) = posPlan(nx1, ny1, 1) + y1
+            posX2(1) = posX1(1)
             If listSlabSet(index).dati(1) = 1 Then
-                posY1(0) = posPlan(nx1, ny1, 0)
-                posY2(0) = posY1(0) + x1
+                posX1(0) = posPlan(nx1, ny1, 0)
+                posX2(0) = posX1(0) + x1
             Else
-                posY1(0) = posPlan(nx1, ny1, 0) + x1
-                posY2(0) = posPlan(nx1, ny1, 0) + xlen
+                posX1(0) = posPlan(nx1, ny1, 0) + x1
+                posX2(0) = posPlan(nx1, ny1, 0) + xlen
             End If
-            num1 = newInfoBeam(listSlabSet(index).dati(8), 0, nz, nx1, nx2, ny1, ny2, posY1, posY2)
+            idCross = newInfoBeam(listSlabSet(index).dati(8), 0, nz, nx1, nx2, ny1, ny2, posX1, posX2)
         End If
 
-        ReDim load1Y(2)
-        ReDim load2Y(2)
+        ReDim loadType1(2)
+        ReDim loadType2(2)
         ReDim load1(2, 4)
         ReDim load2(2, 4)
 
-        x = listSlabSet(index).dati(4)
-        y = 0
+        idSlab1 = listSlabSet(index).dati(4)
+        idSlab2 = 0
         sub2 = 0
-        jud = 0
+        splitPos = 0
         If listSlabSet(index).dati(1) = 1 Then
-            y = listSlabSet(index).dati(5)
+            idSlab2 = listSlabSet(index).dati(5)
             sub2 = 1
-            jud = listSlabSet(index).dati(3)
+            splitPos = listSlabSet(index).dati(3)
         End If
         ' This strip is x1 wide and ylen long; with sub2 1 it is split in y at y1.
-        calcOneSlab2(x1, ylen, sub2, jud, x, y, loadSum1, loadSum2, load1Y, load2Y, load1, load2)
-        loadInfoBeam2(idBeam, loadSum2, load2Y, load2)
+        calcOneSlab2(x1, ylen, sub2, splitPos, idSlab1, idSlab2, loadSum1, loadSum2, loadType1, loadType2, load1, load2)
+        loadInfoBeam2(idBeam, loadSum2, loadType2, load2)
         If sub2 > 0 Then
-            loadInfoBeam2(num1, loadSum1, load1Y, load1)
+            loadInfoBeam2(idCross, loadSum1, loadType1, load1)
             If listSubBeam(listSlabSet(index).dati(8)).dati(2) > 0 Then
-                wallWeight(listSlabSet(index).dati(8), nz, x1, loadSum1, load1Y, load1)
+                wallWeight(listSlabSet(index).dati(8), nz, x1, loadSum1, loadType1, load1)
                 If loadSum1 > 0 Then
-                    loadInfoBeam2(num1, loadSum1, load1Y, load1, 1)
+                    loadInfoBeam2(idCross, loadSum1, loadType1, load1, 1)
                 End If
             End If
         End If
 
         If listSlabSet(index).dati(1) = 1 Then
-            x = listSlabSet(index).dati(6)
+            idSlab1 = listSlabSet(index).dati(6)
         Else
-            x = listSlabSet(index).dati(5)
+            idSlab1 = listSlabSet(index).dati(5)
         End If
-        y = 0
+        idSlab2 = 0
         sub2 = 0
-        jud = 0
+        splitPos = 0
         If listSlabSet(index).dati(1) = 2 Then
-            y = listSlabSet(index).dati(6)
+            idSlab2 = listSlabSet(index).dati(6)
             sub2 = 1
-            jud = listSlabSet(index).dati(3)
+            splitPos = listSlabSet(index).dati(3)
         End If
-        calcOneSlab2(x2, ylen, sub2, jud, x, y, loadSum1, loadSum2, load1Y, load2Y, load1, load2)
-        loadInfoBeam2(idBeam, loadSum2, load2Y, load2)
+        calcOneSlab2(x2, ylen, sub2, splitPos, idSlab1, idSlab2, loadSum1, loadSum2, loadType1, loadType2, load1, load2)
+        loadInfoBeam2(idBeam, loadSum2, loadType2, load2)
         If sub2 > 0 Then
-            loadInfoBeam2(num1, loadSum1, load1Y, load1)
+            loadInfoBeam2(idCross, loadSum1, loadType1, load1)
             If listSubBeam(listSlabSet(index).dati(8)).dati(2) > 0 Then
-                wallWeight(listSlabSet(index).dati(8), nz, x2, loadSum1, load1Y, load1)
+                wallWeight(listSlabSet(index).dati(8), nz, x2, loadSum1, loadType1, load1)
                 If loadSum1 > 0 Then
-                    loadInfoBeam2(num1, loadSum1, load1Y, load1, 1)
+                    loadInfoBeam2(idCross, loadSum1, loadType1, load1, 1)
                 End If
             End If
         End If
 
         ' wall and other EXT. load
         If listSubBeam(listSlabSet(index).dati(7)).dati(2) > 0 Then
-            wallWeight(listSlabSet(index).dati(7), nz, ylen, loadSum2, load2Y, load2)
+            wallWeight(listSlabSet(index).dati(7), nz, ylen, loadSum2, loadType2, load2)
             If loadSum2 > 0 Then
-                loadInfoBeam2(idBeam, loadSum2, load2Y, load2, 1)
+                loadInfoBeam2(idBeam, loadSum2, loadType2, load2, 1)
             End If
         End If
     End Sub
@@ -981,12 +979,12 @@ Public Class frmSubMemb
         ' adding the load
         If idBeam = 0 Then Exit Sub
 
-        Dim load1Y(2), load2Y(2) As Integer
+        Dim loadType1(2), loadType2(2) As Integer
         Dim load1(2, 4), load2(2, 4) As Double
         Dim loadSum1, loadSum2 As Integer
 
-        calcOneSlab2((posX2(0) - posX1(0)), clen, 0, 0, listSlabSet(index).dati(4), 0, loadSum1, loadSum2, load1Y, load2Y, load1, load2)
-        loadInfoBeam2(idBeam, loadSum1, load1Y, load1)
+        calcOneSlab2((posX2(0) - posX1(0)), clen, 0, 0, listSlabSet(index).dati(4), 0, loadSum1, loadSum2, loadType1, loadType2, load1, load2)
+        loadInfoBeam2(idBeam, loadSum1, loadType1, load1)
     End Sub
 
     ''' <summary>
@@ -994,29 +992,29 @@ Public Class frmSubMemb
     ''' applied.
     ''' </summary>
     Private Sub beamCantiY(ByVal index As Integer, ByVal clen As Integer, ByVal nz As Integer, ByVal nx As Integer, ByVal ny1 As Integer, ByVal ny2 As Integer, ByVal dir As Integer)
-        Dim posX1(1) As Integer
-        Dim posX2(1) As Integer
+        Dim posY1(1) As Integer
+        Dim posY2(1) As Integer
         Dim idBeam As Integer
 
-        posX1(1) = posPlan(nx, ny1, 1)
-        posX2(1) = posPlan(nx, ny2, 1)
+        posY1(1) = posPlan(nx, ny1, 1)
+        posY2(1) = posPlan(nx, ny2, 1)
         If dir = 0 Then
-            posX1(0) = posPlan(nx, ny1, 0) - clen
+            posY1(0) = posPlan(nx, ny1, 0) - clen
         Else
-            posX1(0) = posPlan(nx, ny1, 0) + clen
+            posY1(0) = posPlan(nx, ny1, 0) + clen
         End If
-        posX2(0) = posX1(0)
-        idBeam = newInfoBeam(listSlabSet(index).dati(7), 1, nz, nx, -1, ny1, ny2, posX1, posX2, 1)
+        posY2(0) = posY1(0)
+        idBeam = newInfoBeam(listSlabSet(index).dati(7), 1, nz, nx, -1, ny1, ny2, posY1, posY2, 1)
 
         ' adding the load
         If idBeam = 0 Then Exit Sub
 
-        Dim load1Y(2), load2Y(2) As Integer
+        Dim loadType1(2), loadType2(2) As Integer
         Dim load1(2, 4), load2(2, 4) As Double
         Dim loadSum1, loadSum2 As Integer
 
-        calcOneSlab2(clen, (posX2(1) - posX1(1)), 0, 0, listSlabSet(index).dati(4), 0, loadSum1, loadSum2, load1Y, load2Y, load1, load2)
-        loadInfoBeam2(idBeam, loadSum2, load2Y, load2)
+        calcOneSlab2(clen, (posY2(1) - posY1(1)), 0, 0, listSlabSet(index).dati(4), 0, loadSum1, loadSum2, loadType1, loadType2, load1, load2)
+        loadInfoBeam2(idBeam, loadSum2, loadType2, load2)
     End Sub
 
     'create the load factor like tables
@@ -1103,17 +1101,17 @@ Public Class frmSubMemb
 
         ' sub2 = 1, slab is devided into two units, which have different EXT. load
         ' sub2 = 2, slab is devided into two units, need to check
-        Dim tlen As Double
+        Dim pointLoad As Double
         If sub2 = 1 Then
             ' for unit 1
             calcOneSlab(lx, pos, getWload(idLoad1), numLoadx1, numLoady1, lodx1, lody1)
-            tlen = 0.5 * lodx1(5)
+            pointLoad = 0.5 * lodx1(5)
             If numLoadx1 > 0 Then sumLoadx = setLoadParam(sumLoadx, 0, 0, numLoadx1, numLoadx, lodx1, paramx)
             If numLoady1 > 0 Then sumLoady = setLoadParam(sumLoady, 0, pos, numLoady1, numLoady, lody1, paramy)
 
             ' for unit 2
             calcOneSlab(lx, ly - pos, getWload(idLoad2), numLoadx1, numLoady1, lodx1, lody1)
-            tlen = tlen + 0.5 * lodx1(5)
+            pointLoad = pointLoad + 0.5 * lodx1(5)
             If numLoadx1 > 0 Then
                 sumLoadx = setLoadParam(sumLoadx, 0, 0, numLoadx1, numLoadx, lodx1, paramx)
             End If
@@ -1123,16 +1121,16 @@ Public Class frmSubMemb
 
             ' Stored in the A and P1 slots of type 4. For example, pos 3000 and edge totals 40 and
             ' 30 give A 3.0 and P1 35.
-            If tlen > 0.01 Then
+            If pointLoad > 0.01 Then
                 numLoady(sumLoady) = 4
                 paramy(sumLoady, 0) = 0.001 * pos
-                paramy(sumLoady, 2) = tlen
+                paramy(sumLoady, 2) = pointLoad
                 sumLoady = sumLoady + 1
             End If
         Else
             ' for unit 1
             calcOneSlab(pos, ly, getWload(idLoad1), numLoadx1, numLoady1, lodx1, lody1)
-            tlen = 0.5 * lody1(5)
+            pointLoad = 0.5 * lody1(5)
             If numLoadx1 > 0 Then
                 sumLoadx = setLoadParam(sumLoadx, 0, pos, numLoadx1, numLoadx, lodx1, paramx)
             End If
@@ -1143,7 +1141,7 @@ Public Class frmSubMemb
 
             ' for unit 2
             calcOneSlab(lx - pos, ly, getWload(idLoad2), numLoadx1, numLoady1, lodx1, lody1)
-            tlen = tlen + 0.5 * lody1(5)
+            pointLoad = pointLoad + 0.5 * lody1(5)
             If numLoadx1 > 0 Then
                 sumLoadx = setLoadParam(sumLoadx, pos, lx - pos, numLoadx1, numLoadx, lodx1, paramx)
             End If
@@ -1152,10 +1150,10 @@ Public Class frmSubMemb
                 sumLoady = setLoadParam(sumLoady, 0, 0, numLoady1, numLoady, lody1, paramy)
             End If
 
-            If tlen > 0.01 Then
+            If pointLoad > 0.01 Then
                 numLoadx(sumLoadx) = 4
                 paramx(sumLoadx, 0) = 0.001 * pos
-                paramx(sumLoadx, 2) = tlen
+                paramx(sumLoadx, 2) = pointLoad
                 sumLoadx = sumLoadx + 1
             End If
         End If
@@ -1167,7 +1165,7 @@ Public Class frmSubMemb
     ''' where it ends. A beam already pulled in extends its group instead of starting a new one.
     ''' </summary>
     Private Sub setInfoGroup()
-        Dim idGroup, idx, idy As Integer
+        Dim idGroup, idx, idNext As Integer
 
         sumGroup = 0
         initInfoGroup(0)
@@ -1188,16 +1186,16 @@ Public Class frmSubMemb
                 idGroup = infoBeam(idx).group
             End If
             ' lets extend the group
-            idy = findBeamId(infoBeam(idx).pos0(0), infoBeam(idx).dir, infoBeam(idx).pos0(5), infoBeam(idx).pos2(0), infoBeam(idx).pos2(1))
-            If idy > 0 Then
-                infoGroup(idGroup).idBeam(infoGroup(idGroup).numBeam) = idy
+            idNext = findBeamId(infoBeam(idx).pos0(0), infoBeam(idx).dir, infoBeam(idx).pos0(5), infoBeam(idx).pos2(0), infoBeam(idx).pos2(1))
+            If idNext > 0 Then
+                infoGroup(idGroup).idBeam(infoGroup(idGroup).numBeam) = idNext
                 infoGroup(idGroup).numBeam += 1
                 If infoGroup(idGroup).dir = 0 Then
-                    infoGroup(idGroup).pos(2) = infoBeam(idy).pos0(2)
+                    infoGroup(idGroup).pos(2) = infoBeam(idNext).pos0(2)
                 Else
-                    infoGroup(idGroup).pos(4) = infoBeam(idy).pos0(4)
+                    infoGroup(idGroup).pos(4) = infoBeam(idNext).pos0(4)
                 End If
-                infoBeam(idy).group = idGroup
+                infoBeam(idNext).group = idGroup
             End If
         Next
     End Sub
@@ -1363,7 +1361,7 @@ Public Class frmSubMemb
     ''' wall starting at or past the span adds nothing.
     ''' </summary>
     Private Sub wallWeight(ByVal index As Integer, ByVal nz As Integer, ByVal span As Integer, ByRef sumLoad As Integer, ByRef numLoad() As Integer, ByRef param(,) As Double)
-        Dim w1, w2 As Double
+        Dim w1 As Double
         Dim bw, dw, d As Double
 
         sumLoad = 0
@@ -1385,19 +1383,18 @@ Public Class frmSubMemb
             If done > 0 Then
                 d = d - 0.001 * listResult(nz).stdSlab
             End If
-            w2 = d
             If listSubBeam(index).dati(5) = 0 And listSubBeam(index).dati(4) >= span Then
                 sumLoad = 1
                 numLoad(0) = 5
-                param(0, 0) = w2
+                param(0, 0) = d
                 param(0, 1) = w1
             ElseIf listSubBeam(index).dati(5) < span Then
                 sumLoad = 1
                 numLoad(0) = 7
                 param(0, 0) = 0.001 * listSubBeam(index).dati(5)
                 param(0, 1) = 0.001 * listSubBeam(index).dati(4)
-                param(0, 2) = w2
-                param(0, 3) = w2
+                param(0, 2) = d
+                param(0, 3) = d
                 param(0, 4) = w1
             End If
         End If
@@ -1425,7 +1422,7 @@ Public Class frmSubMemb
     ''' 4.32. Above floor 0 it adds shape.dati(6)/1000 × (0.3 + 1.2).
     ''' </summary>
     Private Function beamWeight(ByVal numz As Integer, ByVal b As Integer, ByVal d As Integer) As Double
-        Dim bm, dm, ds, wB, wS As Double
+        Dim bm, dm, ds, wB As Double
 
         bm = 0.001 * b
         If done = 0 Then
@@ -1442,9 +1439,8 @@ Public Class frmSubMemb
                 ds = 0.001 * shape.dati(6)
                 ds = ds * (bm + 2 * dm)
             End If
-            wS = ds
 
-            beamWeight = wB + wS
+            beamWeight = wB + ds
         End If
     End Function
 
@@ -1473,21 +1469,21 @@ Public Class frmSubMemb
 
         For idx = 1 To sumGroup
             ' Filled from index 1 to numBeam, so the eleven spans of twelve axes fit.
-            Dim tagAxisName(11, 1) As String
+            Dim axisName(maxAxis, 1) As String
 
             ' nz,startX,endX,startY,endY,canti
             For idy = 1 To infoGroup(idx).numBeam
                 id = infoGroup(idx).idBeam(idy - 1)
                 If infoGroup(idx).dir = 0 Then
-                    tagAxisName(idy, 0) = shape.xname(infoBeam(id).pos0(1))
-                    tagAxisName(idy, 1) = shape.xname(infoBeam(id).pos0(2))
+                    axisName(idy, 0) = shape.xname(infoBeam(id).pos0(1))
+                    axisName(idy, 1) = shape.xname(infoBeam(id).pos0(2))
                 Else
-                    tagAxisName(idy, 0) = shape.yname(infoBeam(id).pos0(3))
-                    tagAxisName(idy, 1) = shape.yname(infoBeam(id).pos0(4))
+                    axisName(idy, 0) = shape.yname(infoBeam(id).pos0(3))
+                    axisName(idy, 1) = shape.yname(infoBeam(id).pos0(4))
                 End If
             Next
             writer.WriteLine(xmlOpenTag(tagRecord))
-            writer.WriteLine(oneBeamRecord(idx, tagSubName, tagAxisName, Es))
+            writer.WriteLine(oneBeamRecord(idx, tagSubName, axisName, Es))
             writer.WriteLine(xmlCloseTag(tagRecord))
             num = num + 1
         Next
@@ -1515,27 +1511,27 @@ Public Class frmSubMemb
         Dim data, instruction As String
         Dim idBeam As String
         Dim tagBeam As String = "Span"
-        Dim loadName As String
+        Dim recordName As String
         Dim idx, idy As Integer
 
         ' nz,startX,endX,startY,endY,canti
-        loadName = shape.zname(infoGroup(index).pos(0)) & "階/"
+        recordName = shape.zname(infoGroup(index).pos(0)) & "階/"
         ' End axis -1, set on cantilever tip beams, means a single axis.
         If infoGroup(index).pos(2) < 0 Then
-            loadName = loadName & shape.xname(infoGroup(index).pos(1)) & "軸/"
+            recordName = recordName & shape.xname(infoGroup(index).pos(1)) & "軸/"
         Else
-            loadName = loadName & shape.xname(infoGroup(index).pos(1)) & "-" & shape.xname(infoGroup(index).pos(2)) & "軸/"
+            recordName = recordName & shape.xname(infoGroup(index).pos(1)) & "-" & shape.xname(infoGroup(index).pos(2)) & "軸/"
         End If
         If infoGroup(index).pos(4) < 0 Then
-            loadName = loadName & shape.yname(infoGroup(index).pos(3)) & "軸"
+            recordName = recordName & shape.yname(infoGroup(index).pos(3)) & "軸"
         Else
-            loadName = loadName & shape.yname(infoGroup(index).pos(3)) & "-" & shape.yname(infoGroup(index).pos(4)) & "軸"
+            recordName = recordName & shape.yname(infoGroup(index).pos(3)) & "-" & shape.yname(infoGroup(index).pos(4)) & "軸"
         End If
         If infoGroup(index).pos(5) > 0 Then
-            loadName = loadName & " ( 片持梁先端 )"
+            recordName = recordName & " ( 片持梁先端 )"
         End If
 
-        data = xmlElement("Name", loadName, "")
+        data = xmlElement("Name", recordName, "")
         data = data & xmlOpenTag(tagName(0))
         For idy = 1 To infoGroup(index).numBeam
             idBeam = infoGroup(index).idBeam(idy - 1)
@@ -1578,10 +1574,10 @@ Public Class frmSubMemb
         instruction = "SD345"
         data = data & xmlElement("主筋材料", instruction, "")
         ' Cover is 50 on floor index 0 and 40 elsewhere.
-        Dim d1 As Integer = If(infoGroup(index).pos(0) > 0, 40, 50)
+        Dim cover As Integer = If(infoGroup(index).pos(0) > 0, 40, 50)
         instruction = "SD295"
         data = data & xmlElement("スタラップ筋材料", instruction,
-                xmlProp("かぶり厚", d1))
+                xmlProp("かぶり厚", cover))
         data = data & xmlElement("fit", "1", "")
         For idy = 1 To infoGroup(index).numBeam
             idBeam = infoGroup(index).idBeam(idy - 1)
@@ -1605,11 +1601,7 @@ Public Class frmSubMemb
     End Function
 
     Private Function xmlCloseTag(ByVal strTag As String) As String
-        Dim data As String
-
-        data = "</" & strTag & ">"
-
-        Return data
+        Return "</" & strTag & ">"
     End Function
 
     ''' <summary>
@@ -1642,28 +1634,25 @@ Public Class frmSubMemb
     End Function
 
     Private Function xmlProp(ByVal strPropName As String, ByVal strPropVal As String) As String
-        Dim data As String
-
-        data = " " & strPropName & "='" & Security.SecurityElement.Escape(Trim(strPropVal)) & "'"
-        Return data
+        Return " " & strPropName & "='" & Security.SecurityElement.Escape(Trim(strPropVal)) & "'"
     End Function
 
     ''' <summary>
     ''' Writes cmqParam(loadNum, 0) Parameter entries, taking param in order. Names 1 to 5 get two
     ''' decimals, 6, 7 and 9 get one, and 10 (n) is written as an integer.
     ''' </summary>
-    Private Function xmlCmqData(ByVal order As Integer, ByVal loadNum As Integer, ByVal both As Integer, ByVal param() As Double, Optional ByVal loadName As Integer = 0) As String
-        Dim data, tag1, tag2, tag3, strProp, strVal As String
+    Private Function xmlCmqData(ByVal order As Integer, ByVal loadNum As Integer, ByVal both As Integer, ByVal param() As Double, Optional ByVal nameId As Integer = 0) As String
+        Dim data, tagLoad, tagParam, tagVal, strProp, strVal As String
 
-        tag1 = "Load"
-        tag2 = "Parameter"
-        tag3 = "Val"
-        data = xmlOpenTag(tag1, xmlProp("Num", order))
+        tagLoad = "Load"
+        tagParam = "Parameter"
+        tagVal = "Val"
+        data = xmlOpenTag(tagLoad, xmlProp("Num", order))
         strProp = xmlProp("ID", loadNum) & xmlProp("Status", both)
-        strVal = If(loadName = 0, "床荷重", "壁の重量")
+        strVal = If(nameId = 0, "床荷重", "壁の重量")
         data = data & xmlElement("LoadName", strVal, strProp)
         For i = 1 To cmqParam(loadNum, 0)
-            data = data & xmlOpenTag(tag2)
+            data = data & xmlOpenTag(tagParam)
             strProp = xmlProp("Name", paramName(cmqParam(loadNum, i)))
             Select Case cmqParam(loadNum, i)
                 Case 1 To 5
@@ -1673,10 +1662,10 @@ Public Class frmSubMemb
                 Case Else
                     strVal = CInt(param(i - 1))
             End Select
-            data = data & xmlElement(tag3, strVal, strProp)
-            data = data & xmlCloseTag(tag2)
+            data = data & xmlElement(tagVal, strVal, strProp)
+            data = data & xmlCloseTag(tagParam)
         Next
-        data = data & xmlCloseTag(tag1)
+        data = data & xmlCloseTag(tagLoad)
 
         Return data
     End Function
