@@ -933,16 +933,16 @@ Module MainModule
             Next i
 
             ' Slots 4 and 6 are set only on the first span and slots 5 and 7 only on the last
-            ' span. Their values come from plan slots past the span data: maxAxis and 19 for the
-            ' first span, maxAxis + 1 and 20 for the last.
+            ' span. Their values come from plan slots past the span data: 11 and 19 for the
+            ' first span, 12 and 20 for the last.
             For k = 0 To shape.znum - 1
-                If listFloor(k).dati(0, ix, maxAxis) > 0 Then
-                    frame(0, k, 4) = listFloor(k).dati(0, ix, maxAxis)
+                If listFloor(k).dati(0, ix, 11) > 0 Then
+                    frame(0, k, 4) = listFloor(k).dati(0, ix, 11)
                     frame(0, k, 6) = listFloor(k).dati(0, ix, 19)
                 End If
 
-                If listFloor(k).dati(shape.xnum - 1, ix, maxAxis + 1) > 0 Then
-                    frame(shape.xnum - 1, k, 5) = listFloor(k).dati(shape.xnum - 1, ix, maxAxis + 1)
+                If listFloor(k).dati(shape.xnum - 1, ix, 12) > 0 Then
+                    frame(shape.xnum - 1, k, 5) = listFloor(k).dati(shape.xnum - 1, ix, 12)
                     frame(shape.xnum - 1, k, 7) = listFloor(k).dati(shape.xnum - 1, ix, 20)
                 End If
             Next k
@@ -951,7 +951,7 @@ Module MainModule
         Else
 
             ' X lines read the plan with the two axis indices swapped. They use slots 2, 3 and 5
-            ' instead of 0, 1 and 4, and maxAxis + 2, maxAxis + 3, 21 and 22 at the ends.
+            ' instead of 0, 1 and 4, and 13, 14, 21 and 22 at the ends.
             ix = target - shape.ynum
 
             ' 梁情報を入力
@@ -967,13 +967,13 @@ Module MainModule
             Next i
 
             For k = 0 To shape.znum - 1
-                If listFloor(k).dati(ix, 0, maxAxis + 2) > 0 Then
-                    frame(0, k, 4) = listFloor(k).dati(ix, 0, maxAxis + 2)
+                If listFloor(k).dati(ix, 0, 13) > 0 Then
+                    frame(0, k, 4) = listFloor(k).dati(ix, 0, 13)
                     frame(0, k, 6) = listFloor(k).dati(ix, 0, 21)
                 End If
 
-                If listFloor(k).dati(ix, shape.ynum - 1, maxAxis + 3) > 0 Then
-                    frame(shape.ynum - 1, k, 5) = listFloor(k).dati(ix, shape.ynum - 1, maxAxis + 3)
+                If listFloor(k).dati(ix, shape.ynum - 1, 14) > 0 Then
+                    frame(shape.ynum - 1, k, 5) = listFloor(k).dati(ix, shape.ynum - 1, 14)
                     frame(shape.ynum - 1, k, 7) = listFloor(k).dati(ix, shape.ynum - 1, 22)
                 End If
             Next k

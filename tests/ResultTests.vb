@@ -65,7 +65,7 @@ Public Class ResultTests
                 For i = 0 To 1
                     d(i, 0, 6) = 2 : d(i, 0, 7) = 1 : d(i, 0, 8) = 1
                 Next
-                d(0, 0, maxAxis) = 2
+                d(0, 0, 11) = 2
             End If
         Next
         listFloor(1).dati(0, 0, 6) = 1
@@ -208,7 +208,7 @@ Public Class ResultTests
         initSlabSetList(3) : listSlabSet(3).name = "CF1" : listSlabSet(3).type = 1
         listSlabSet(3).dati(0) = 5 : listSlabSet(3).dati(4) = 2 : listSlabSet(3).dati(7) = 1
         For k = 1 To 2
-            listFloor(k).dati(0, 1, maxAxis) = 2
+            listFloor(k).dati(0, 1, 11) = 2
             listFloor(k).dati(0, 0, 17) = 3
         Next
     End Sub
