@@ -986,8 +986,9 @@ Module MainModule
     ' １つのゾーンの位置と情報を取得
     Function getOneZone(ByVal target As Integer, ByVal floor As Integer, ByVal n As Integer) As Integer()
         ' Zone n, counted from 1, sits in zoneInfo slots numZoneData*(n-1)+1 to numZoneData*n,
-        ' and slot 0 holds the zone count. zone(0) adds the widths of zones 1 to n - 1, the start of zone n as in
-        ' getAllZone: with posFrame 100 and widths 30 and 40, n = 2 gives 130.
+        ' and slot 0 holds the zone count. zone(0) adds the widths of zones 1 to n - 1, the
+        ' start of zone n as in getAllZone: with posFrame 100 and widths 30 and 40, n = 2 gives
+        ' 130.
         Dim zone(numZoneData) As Integer
         Dim pos As Integer
         Dim i As Integer

@@ -6,12 +6,7 @@ Partial Public Class frmMain
     '== New
     Private Sub mnuNew_Click(sender As Object, e As EventArgs) Handles mnuNew.Click
 
-        If (saveChanged > 0) Then                           '--- Editing Data is exist
-            Select Case showConfirm(msgSave, 1)             '確認メッセージ (保存する)
-                Case 1 : mnuSave_Click(sender, e) : If saveChanged > 0 Then Exit Sub   '保存する
-                Case -1 : Exit Sub                          'キャンセル
-            End Select
-        End If
+        If Not saveIfChanged(sender, e) Then Exit Sub
 
         clearModel()
         showModel()

@@ -334,6 +334,19 @@ Partial Public Class frmMain
     End Sub
 
 
+    '== 変更があれば保存を確かめる. 続けてよいとき (変更なし, 保存した, 保存しない) True,
+    '   キャンセルか保存されなかったとき False
+    Private Function saveIfChanged(sender As Object, e As EventArgs) As Boolean
+        If (saveChanged > 0) Then                           '--- Editing Data is exist
+            Select Case showConfirm(msgSave, 1)             '確認メッセージ (保存する)
+                Case 1 : mnuSave_Click(sender, e) : Return Not (saveChanged > 0)   '保存する
+                Case -1 : Return False                      'キャンセル
+            End Select
+        End If
+        Return True
+    End Function
+
+
     '== Save Button
     Private Sub btnSave_Click(sender As Object, e As EventArgs) Handles btnSave.Click
 
@@ -348,12 +361,7 @@ Partial Public Class frmMain
         ' The file is chosen before the unsaved-changes prompt. An answer of 0 opens it without
         ' saving, and -1 cancels.
         If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
-        If (saveChanged > 0) Then                           '--- Editing Data is exist
-            Select Case showConfirm(msgSave, 1)             '確認メッセージ (保存する)
-                Case 1 : mnuSave_Click(sender, e) : If saveChanged > 0 Then Exit Sub   '保存する
-                Case -1 : Exit Sub                          'キャンセル
-            End Select
-        End If
+        If Not saveIfChanged(sender, e) Then Exit Sub
         showData(OpenFileDialog1.FileName)
 
     End Sub
@@ -507,13 +515,8 @@ Partial Public Class frmMain
     '== ウィンドウクローズ時に保存が必要
     Private Sub frmMain_FormClosing(sender As System.Object, e As FormClosingEventArgs) Handles Me.FormClosing
 
-        ' An answer of 0 closes without saving, and -1 keeps the form open.
-        If (saveChanged > 0) Then
-            Select Case showConfirm(msgSave, 1)                 '確認メッセージ (保存する)
-                Case 1 : mnuSave_Click(sender, e) : e.Cancel = saveChanged > 0     '保存する (保存されなければ閉じない)
-                Case -1 : e.Cancel = True                       'キャンセル
-            End Select
-        End If
+        ' An answer of 0 closes without saving, and -1 or a failed save keeps the form open.
+        If Not saveIfChanged(sender, e) Then e.Cancel = True
 
     End Sub
 
